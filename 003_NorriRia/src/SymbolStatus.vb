@@ -1,0 +1,9 @@
+''' <summary>
+''' Online is the implicit 0, so a default status reads as Online.
+''' </summary>
+Public Enum SymbolStatus
+	Online
+	Invalid
+	Rejected
+	Offline
+End Enum

@@ -1,0 +1,750 @@
+Imports QuoteMedia.Streamer.Client
+Imports NorriRia.CustomParsing.XLS
+Imports System.Runtime.InteropServices
+Partial Public Class XLLModule1
+    Inherits AddinExpress.MSO.ADXXLLModule
+
+    Partial Friend Class XLLContainer
+
+        '~~> Start of Code used to create HyperFeeds UDFs
+
+
+        Public Shared Function hf_Accumulated_Depreciation_and_Depletion(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
+
+            ' This check runs outside the Try, so an exception thrown by CheckSymbol itself is not
+            ' turned into "NA" here.
+            If Not ExcelHelper.CheckSymbol(Symbol) Then
+                hf_Accumulated_Depreciation_and_Depletion = "NA"
+                Exit Function
+            End If
+            Try
+                ' This check runs before any request is built, so an unlicensed user never causes
+                ' a call to the service.
+                If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
+                    hf_Accumulated_Depreciation_and_Depletion = msg
+                    Exit Function
+                End If
+                Dim cacheitem As String = "ACCDEP"
+                ' The key is built from quarter exactly as passed, before the empty-quarter
+                ' default below is applied. Moving this line after that default would change the
+                ' key for blank quarters. Symbol is upper-cased for this key only.
+                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+
+                Dim ws As String = ""
+                ' An omitted quarter argument arrives as "1", but a quarter passed as an empty
+                ' string becomes "2". That default reaches only the request path; finditem was
+                ' already built from the empty value.
+                If quarter = "" Then quarter = "2"
+                ' Symbol goes into the path as typed, not upper-cased, and year is inserted
+                ' unchecked, so a blank year leaves an empty path segment. Right keeps the last
+                ' three characters of finditem, or the whole string when it is shorter. TTM
+                ' reaches the request only through those characters. For Symbol "msft", year
+                ' "2020" and a blank quarter, the path is "getFundamentalValue/msft/ACCDEP/", then
+                ' those three characters, then "/2020/2".
+                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
+                Dim ty As String = getURLString(ws, True)
+                ' IsNumeric and CDbl both follow the current culture's number format, so they read
+                ' the reply the same way. Returning a Double lets Excel treat the cell as a
+                ' number: a reply of "1234.5" becomes 1234.5, not text.
+                If IsNumeric(ty) Then
+                    hf_Accumulated_Depreciation_and_Depletion = CDbl(ty)
+                    Exit Function
+                End If
+                ' A non-numeric reply is passed to the cell unchanged as text, not replaced by
+                ' "NA".
+                hf_Accumulated_Depreciation_and_Depletion = ty
+
+            Catch ex As Exception
+                ' A failure in the licence check, key building or request also shows "NA", the
+                ' same value as an invalid symbol, so the cell alone cannot tell the two cases
+                ' apart.
+                hf_Accumulated_Depreciation_and_Depletion = "NA"
+            End Try
+
+        End Function
+
+        ''' <summary>
+        ''' Same steps as the first function, with cacheitem "REVPERPLANT". The cacheitem string
+        ''' alone selects which figure the service returns.
+        ''' </summary>
+        Public Shared Function hf_Revenue_per_Dollar_Cash(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
+
+            If Not ExcelHelper.CheckSymbol(Symbol) Then
+                hf_Revenue_per_Dollar_Cash = "NA"
+                Exit Function
+            End If
+            Try
+                If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
+                    hf_Revenue_per_Dollar_Cash = msg
+                    Exit Function
+                End If
+                Dim cacheitem As String = "REVPERPLANT"
+                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+
+                Dim ws As String = ""
+                If quarter = "" Then quarter = "2"
+                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
+                Dim ty As String = getURLString(ws, True)
+                If IsNumeric(ty) Then
+                    hf_Revenue_per_Dollar_Cash = CDbl(ty)
+                    Exit Function
+                End If
+                hf_Revenue_per_Dollar_Cash = ty
+
+            Catch ex As Exception
+                hf_Revenue_per_Dollar_Cash = "NA"
+            End Try
+
+        End Function
+
+        ''' <summary>
+        ''' Same steps as the first function, with cacheitem "RETEQIND". A blank quarter becomes "2"
+        ''' in the path only after finditem is built.
+        ''' </summary>
+        Public Shared Function hf_Return_Equity_Indicator(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
+
+            If Not ExcelHelper.CheckSymbol(Symbol) Then
+                hf_Return_Equity_Indicator = "NA"
+                Exit Function
+            End If
+            Try
+                If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
+                    hf_Return_Equity_Indicator = msg
+                    Exit Function
+                End If
+                Dim cacheitem As String = "RETEQIND"
+                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+
+                Dim ws As String = ""
+                If quarter = "" Then quarter = "2"
+                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
+                Dim ty As String = getURLString(ws, True)
+                If IsNumeric(ty) Then
+                    hf_Return_Equity_Indicator = CDbl(ty)
+                    Exit Function
+                End If
+                hf_Return_Equity_Indicator = ty
+
+            Catch ex As Exception
+                hf_Return_Equity_Indicator = "NA"
+            End Try
+
+        End Function
+
+        ''' <summary>
+        ''' Same steps as the first function, with cacheitem "BEPSCUMEFF". A numeric reply is
+        ''' returned as a Double; anything else is returned as text.
+        ''' </summary>
+        Public Shared Function hf_Basic_EPS_from_Cumulative_Effect_of_Accounting_chg(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
+
+            If Not ExcelHelper.CheckSymbol(Symbol) Then
+                hf_Basic_EPS_from_Cumulative_Effect_of_Accounting_chg = "NA"
+                Exit Function
+            End If
+            Try
+                If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
+                    hf_Basic_EPS_from_Cumulative_Effect_of_Accounting_chg = msg
+                    Exit Function
+                End If
+                Dim cacheitem As String = "BEPSCUMEFF"
+                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+
+                Dim ws As String = ""
+                If quarter = "" Then quarter = "2"
+                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
+                Dim ty As String = getURLString(ws, True)
+                If IsNumeric(ty) Then
+                    hf_Basic_EPS_from_Cumulative_Effect_of_Accounting_chg = CDbl(ty)
+                    Exit Function
+                End If
+                hf_Basic_EPS_from_Cumulative_Effect_of_Accounting_chg = ty
+
+            Catch ex As Exception
+                hf_Basic_EPS_from_Cumulative_Effect_of_Accounting_chg = "NA"
+            End Try
+
+        End Function
+
+        ''' <summary>
+        ''' Same steps as the first function, with cacheitem "AUDREP". A non-numeric reply is
+        ''' returned as text rather than "NA", so the cell shows whatever the service sends.
+        ''' </summary>
+        Public Shared Function hf_Auditors_Report_Aud_Name_and_Aud_Op(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
+
+            If Not ExcelHelper.CheckSymbol(Symbol) Then
+                hf_Auditors_Report_Aud_Name_and_Aud_Op = "NA"
+                Exit Function
+            End If
+            Try
+                If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
+                    hf_Auditors_Report_Aud_Name_and_Aud_Op = msg
+                    Exit Function
+                End If
+                Dim cacheitem As String = "AUDREP"
+                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+
+                Dim ws As String = ""
+                If quarter = "" Then quarter = "2"
+                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
+                Dim ty As String = getURLString(ws, True)
+                If IsNumeric(ty) Then
+                    hf_Auditors_Report_Aud_Name_and_Aud_Op = CDbl(ty)
+                    Exit Function
+                End If
+                hf_Auditors_Report_Aud_Name_and_Aud_Op = ty
+
+            Catch ex As Exception
+                hf_Auditors_Report_Aud_Name_and_Aud_Op = "NA"
+            End Try
+
+        End Function
+
+        ''' <summary>
+        ''' Same steps as the first function, with cacheitem "PRCCASHFLOW". Only the cacheitem
+        ''' string distinguishes this request from the others.
+        ''' </summary>
+        Public Shared Function hf_Price_Cash_Flow_Ratio(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
+
+            If Not ExcelHelper.CheckSymbol(Symbol) Then
+                hf_Price_Cash_Flow_Ratio = "NA"
+                Exit Function
+            End If
+            Try
+                If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
+                    hf_Price_Cash_Flow_Ratio = msg
+                    Exit Function
+                End If
+                Dim cacheitem As String = "PRCCASHFLOW"
+                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+
+                Dim ws As String = ""
+                If quarter = "" Then quarter = "2"
+                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
+                Dim ty As String = getURLString(ws, True)
+                If IsNumeric(ty) Then
+                    hf_Price_Cash_Flow_Ratio = CDbl(ty)
+                    Exit Function
+                End If
+                hf_Price_Cash_Flow_Ratio = ty
+
+            Catch ex As Exception
+                hf_Price_Cash_Flow_Ratio = "NA"
+            End Try
+
+        End Function
+
+        ''' <summary>
+        ''' Same steps as the first function, with cacheitem "NETCHANGEINCASH". Invalid symbols and
+        ''' any exception inside the Try both give "NA".
+        ''' </summary>
+        Public Shared Function hf_Net_Change_in_Cash_and_Cash_Equivalents(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
+
+            If Not ExcelHelper.CheckSymbol(Symbol) Then
+                hf_Net_Change_in_Cash_and_Cash_Equivalents = "NA"
+                Exit Function
+            End If
+            Try
+                If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
+                    hf_Net_Change_in_Cash_and_Cash_Equivalents = msg
+                    Exit Function
+                End If
+                Dim cacheitem As String = "NETCHANGEINCASH"
+                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+
+                Dim ws As String = ""
+                If quarter = "" Then quarter = "2"
+                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
+                Dim ty As String = getURLString(ws, True)
+                If IsNumeric(ty) Then
+                    hf_Net_Change_in_Cash_and_Cash_Equivalents = CDbl(ty)
+                    Exit Function
+                End If
+                hf_Net_Change_in_Cash_and_Cash_Equivalents = ty
+
+            Catch ex As Exception
+                hf_Net_Change_in_Cash_and_Cash_Equivalents = "NA"
+            End Try
+
+        End Function
+
+        ''' <summary>
+        ''' Same steps as the first function, with cacheitem "YTDREV". The quarter default of "2"
+        ''' applies only when an empty string is passed explicitly.
+        ''' </summary>
+        Public Shared Function hf_Revenues_Year_to_Date(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
+
+            If Not ExcelHelper.CheckSymbol(Symbol) Then
+                hf_Revenues_Year_to_Date = "NA"
+                Exit Function
+            End If
+            Try
+                If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
+                    hf_Revenues_Year_to_Date = msg
+                    Exit Function
+                End If
+                Dim cacheitem As String = "YTDREV"
+                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+
+                Dim ws As String = ""
+                If quarter = "" Then quarter = "2"
+                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
+                Dim ty As String = getURLString(ws, True)
+                If IsNumeric(ty) Then
+                    hf_Revenues_Year_to_Date = CDbl(ty)
+                    Exit Function
+                End If
+                hf_Revenues_Year_to_Date = ty
+
+            Catch ex As Exception
+                hf_Revenues_Year_to_Date = "NA"
+            End Try
+
+        End Function
+
+        ''' <summary>
+        ''' Same steps as the first function, with cacheitem "INTANGPCTBOOK". The figure is returned
+        ''' exactly as the service computes it; no scaling is done here.
+        ''' </summary>
+        Public Shared Function hf_Intangibles_as_Percentage_Book_Value(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
+
+            If Not ExcelHelper.CheckSymbol(Symbol) Then
+                hf_Intangibles_as_Percentage_Book_Value = "NA"
+                Exit Function
+            End If
+            Try
+                If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
+                    hf_Intangibles_as_Percentage_Book_Value = msg
+                    Exit Function
+                End If
+                Dim cacheitem As String = "INTANGPCTBOOK"
+                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+
+                Dim ws As String = ""
+                If quarter = "" Then quarter = "2"
+                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
+                Dim ty As String = getURLString(ws, True)
+                If IsNumeric(ty) Then
+                    hf_Intangibles_as_Percentage_Book_Value = CDbl(ty)
+                    Exit Function
+                End If
+                hf_Intangibles_as_Percentage_Book_Value = ty
+
+            Catch ex As Exception
+                hf_Intangibles_as_Percentage_Book_Value = "NA"
+            End Try
+
+        End Function
+
+        ''' <summary>
+        ''' Same steps as the first function, with cacheitem "PRCCASHIND". It requires the same
+        ''' Type4 licence as every other function in this class.
+        ''' </summary>
+        Public Shared Function hf_Price_Cash_Indicator(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
+
+            If Not ExcelHelper.CheckSymbol(Symbol) Then
+                hf_Price_Cash_Indicator = "NA"
+                Exit Function
+            End If
+            Try
+                If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
+                    hf_Price_Cash_Indicator = msg
+                    Exit Function
+                End If
+                Dim cacheitem As String = "PRCCASHIND"
+                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+
+                Dim ws As String = ""
+                If quarter = "" Then quarter = "2"
+                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
+                Dim ty As String = getURLString(ws, True)
+                If IsNumeric(ty) Then
+                    hf_Price_Cash_Indicator = CDbl(ty)
+                    Exit Function
+                End If
+                hf_Price_Cash_Indicator = ty
+
+            Catch ex As Exception
+                hf_Price_Cash_Indicator = "NA"
+            End Try
+
+        End Function
+
+        ''' <summary>
+        ''' Same steps as the first function, with cacheitem "ADJTOREV". Symbol goes into the path
+        ''' as typed, not upper-cased.
+        ''' </summary>
+        Public Shared Function hf_Adjustments_to_Revenue(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
+
+            If Not ExcelHelper.CheckSymbol(Symbol) Then
+                hf_Adjustments_to_Revenue = "NA"
+                Exit Function
+            End If
+            Try
+                If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
+                    hf_Adjustments_to_Revenue = msg
+                    Exit Function
+                End If
+                Dim cacheitem As String = "ADJTOREV"
+                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+
+                Dim ws As String = ""
+                If quarter = "" Then quarter = "2"
+                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
+                Dim ty As String = getURLString(ws, True)
+                If IsNumeric(ty) Then
+                    hf_Adjustments_to_Revenue = CDbl(ty)
+                    Exit Function
+                End If
+                hf_Adjustments_to_Revenue = ty
+
+            Catch ex As Exception
+                hf_Adjustments_to_Revenue = "NA"
+            End Try
+
+        End Function
+
+        ''' <summary>
+        ''' Same steps as the first function, with cacheitem "REVPERCASH". The cacheitem string
+        ''' alone decides which figure comes back.
+        ''' </summary>
+        Public Shared Function hf_RandD_Expense_as_Percentage_of_Revenue(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
+
+            If Not ExcelHelper.CheckSymbol(Symbol) Then
+                hf_RandD_Expense_as_Percentage_of_Revenue = "NA"
+                Exit Function
+            End If
+            Try
+                If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
+                    hf_RandD_Expense_as_Percentage_of_Revenue = msg
+                    Exit Function
+                End If
+                Dim cacheitem As String = "REVPERCASH"
+                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+
+                Dim ws As String = ""
+                If quarter = "" Then quarter = "2"
+                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
+                Dim ty As String = getURLString(ws, True)
+                If IsNumeric(ty) Then
+                    hf_RandD_Expense_as_Percentage_of_Revenue = CDbl(ty)
+                    Exit Function
+                End If
+                hf_RandD_Expense_as_Percentage_of_Revenue = ty
+
+            Catch ex As Exception
+                hf_RandD_Expense_as_Percentage_of_Revenue = "NA"
+            End Try
+
+        End Function
+
+        ''' <summary>
+        ''' Same steps as the first function, with cacheitem "OTHINV". TTM affects the request only
+        ''' through the last three characters of finditem.
+        ''' </summary>
+        Public Shared Function hf_Other_Inventories(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
+
+            If Not ExcelHelper.CheckSymbol(Symbol) Then
+                hf_Other_Inventories = "NA"
+                Exit Function
+            End If
+            Try
+                If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
+                    hf_Other_Inventories = msg
+                    Exit Function
+                End If
+                Dim cacheitem As String = "OTHINV"
+                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+
+                Dim ws As String = ""
+                If quarter = "" Then quarter = "2"
+                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
+                Dim ty As String = getURLString(ws, True)
+                If IsNumeric(ty) Then
+                    hf_Other_Inventories = CDbl(ty)
+                    Exit Function
+                End If
+                hf_Other_Inventories = ty
+
+            Catch ex As Exception
+                hf_Other_Inventories = "NA"
+            End Try
+
+        End Function
+
+        ''' <summary>
+        ''' Same steps as the first function, with cacheitem "LEVRATIND". A failed licence check
+        ''' returns the shared msg text instead of "NA".
+        ''' </summary>
+        Public Shared Function hf_Level_Rate_Indicator(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
+
+            If Not ExcelHelper.CheckSymbol(Symbol) Then
+                hf_Level_Rate_Indicator = "NA"
+                Exit Function
+            End If
+            Try
+                If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
+                    hf_Level_Rate_Indicator = msg
+                    Exit Function
+                End If
+                Dim cacheitem As String = "LEVRATIND"
+                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+
+                Dim ws As String = ""
+                If quarter = "" Then quarter = "2"
+                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
+                Dim ty As String = getURLString(ws, True)
+                If IsNumeric(ty) Then
+                    hf_Level_Rate_Indicator = CDbl(ty)
+                    Exit Function
+                End If
+                hf_Level_Rate_Indicator = ty
+
+            Catch ex As Exception
+                hf_Level_Rate_Indicator = "NA"
+            End Try
+
+        End Function
+
+        ''' <summary>
+        ''' Same steps as the first function, with cacheitem "TOTDEBTPCTASS". The figure is returned
+        ''' exactly as the service sends it.
+        ''' </summary>
+        Public Shared Function hf_Total_Liabilities_as_a_Percentage_of_Total_Assets(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
+
+            If Not ExcelHelper.CheckSymbol(Symbol) Then
+                hf_Total_Liabilities_as_a_Percentage_of_Total_Assets = "NA"
+                Exit Function
+            End If
+            Try
+                If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
+                    hf_Total_Liabilities_as_a_Percentage_of_Total_Assets = msg
+                    Exit Function
+                End If
+                Dim cacheitem As String = "TOTDEBTPCTASS"
+                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+
+                Dim ws As String = ""
+                If quarter = "" Then quarter = "2"
+                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
+                Dim ty As String = getURLString(ws, True)
+                If IsNumeric(ty) Then
+                    hf_Total_Liabilities_as_a_Percentage_of_Total_Assets = CDbl(ty)
+                    Exit Function
+                End If
+                hf_Total_Liabilities_as_a_Percentage_of_Total_Assets = ty
+
+            Catch ex As Exception
+                hf_Total_Liabilities_as_a_Percentage_of_Total_Assets = "NA"
+            End Try
+
+        End Function
+
+        ''' <summary>
+        ''' Same steps as the first function, with cacheitem "FORSALES". year is inserted into the
+        ''' path unchecked.
+        ''' </summary>
+        Public Shared Function hf_Foreign_Sales(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
+
+            If Not ExcelHelper.CheckSymbol(Symbol) Then
+                hf_Foreign_Sales = "NA"
+                Exit Function
+            End If
+            Try
+                If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
+                    hf_Foreign_Sales = msg
+                    Exit Function
+                End If
+                Dim cacheitem As String = "FORSALES"
+                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+
+                Dim ws As String = ""
+                If quarter = "" Then quarter = "2"
+                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
+                Dim ty As String = getURLString(ws, True)
+                If IsNumeric(ty) Then
+                    hf_Foreign_Sales = CDbl(ty)
+                    Exit Function
+                End If
+                hf_Foreign_Sales = ty
+
+            Catch ex As Exception
+                hf_Foreign_Sales = "NA"
+            End Try
+
+        End Function
+
+        ''' <summary>
+        ''' Same steps as the first function, with cacheitem "INTERESTINC". A numeric reply is
+        ''' converted with CDbl under the current culture.
+        ''' </summary>
+        Public Shared Function hf_Interest_Income(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
+
+            If Not ExcelHelper.CheckSymbol(Symbol) Then
+                hf_Interest_Income = "NA"
+                Exit Function
+            End If
+            Try
+                If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
+                    hf_Interest_Income = msg
+                    Exit Function
+                End If
+                Dim cacheitem As String = "INTERESTINC"
+                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+
+                Dim ws As String = ""
+                If quarter = "" Then quarter = "2"
+                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
+                Dim ty As String = getURLString(ws, True)
+                If IsNumeric(ty) Then
+                    hf_Interest_Income = CDbl(ty)
+                    Exit Function
+                End If
+                hf_Interest_Income = ty
+
+            Catch ex As Exception
+                hf_Interest_Income = "NA"
+            End Try
+
+        End Function
+
+        ''' <summary>
+        ''' Same steps as the first function, with cacheitem "ISSUESTOCK". An exception from the
+        ''' request shows as "NA".
+        ''' </summary>
+        Public Shared Function hf_Issuance_of_Capital_Stock(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
+
+            If Not ExcelHelper.CheckSymbol(Symbol) Then
+                hf_Issuance_of_Capital_Stock = "NA"
+                Exit Function
+            End If
+            Try
+                If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
+                    hf_Issuance_of_Capital_Stock = msg
+                    Exit Function
+                End If
+                Dim cacheitem As String = "ISSUESTOCK"
+                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+
+                Dim ws As String = ""
+                If quarter = "" Then quarter = "2"
+                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
+                Dim ty As String = getURLString(ws, True)
+                If IsNumeric(ty) Then
+                    hf_Issuance_of_Capital_Stock = CDbl(ty)
+                    Exit Function
+                End If
+                hf_Issuance_of_Capital_Stock = ty
+
+            Catch ex As Exception
+                hf_Issuance_of_Capital_Stock = "NA"
+            End Try
+
+        End Function
+
+        ''' <summary>
+        ''' Same steps as the first function, with cacheitem "DEPUNRECON". The key is built before
+        ''' the blank-quarter default is applied.
+        ''' </summary>
+        Public Shared Function hf_Depreciation_Unreconciled(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
+
+            If Not ExcelHelper.CheckSymbol(Symbol) Then
+                hf_Depreciation_Unreconciled = "NA"
+                Exit Function
+            End If
+            Try
+                If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
+                    hf_Depreciation_Unreconciled = msg
+                    Exit Function
+                End If
+                Dim cacheitem As String = "DEPUNRECON"
+                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+
+                Dim ws As String = ""
+                If quarter = "" Then quarter = "2"
+                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
+                Dim ty As String = getURLString(ws, True)
+                If IsNumeric(ty) Then
+                    hf_Depreciation_Unreconciled = CDbl(ty)
+                    Exit Function
+                End If
+                hf_Depreciation_Unreconciled = ty
+
+            Catch ex As Exception
+                hf_Depreciation_Unreconciled = "NA"
+            End Try
+
+        End Function
+
+        ''' <summary>
+        ''' Same steps as the first function, with cacheitem "LTDEBTPCTDEBT". The figure is returned
+        ''' exactly as the service sends it.
+        ''' </summary>
+        Public Shared Function hf_Long_Term_Debt_as_Percentage_of_Total_Liabilities(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
+
+            If Not ExcelHelper.CheckSymbol(Symbol) Then
+                hf_Long_Term_Debt_as_Percentage_of_Total_Liabilities = "NA"
+                Exit Function
+            End If
+            Try
+                If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
+                    hf_Long_Term_Debt_as_Percentage_of_Total_Liabilities = msg
+                    Exit Function
+                End If
+                Dim cacheitem As String = "LTDEBTPCTDEBT"
+                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+
+                Dim ws As String = ""
+                If quarter = "" Then quarter = "2"
+                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
+                Dim ty As String = getURLString(ws, True)
+                If IsNumeric(ty) Then
+                    hf_Long_Term_Debt_as_Percentage_of_Total_Liabilities = CDbl(ty)
+                    Exit Function
+                End If
+                hf_Long_Term_Debt_as_Percentage_of_Total_Liabilities = ty
+
+            Catch ex As Exception
+                hf_Long_Term_Debt_as_Percentage_of_Total_Liabilities = "NA"
+            End Try
+
+        End Function
+
+        ''' <summary>
+        ''' Same steps as the first function, with cacheitem "NETPROFIND". A non-numeric reply is
+        ''' returned to the cell as text.
+        ''' </summary>
+        Public Shared Function hf_Net_Profit_Indicator(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
+
+            If Not ExcelHelper.CheckSymbol(Symbol) Then
+                hf_Net_Profit_Indicator = "NA"
+                Exit Function
+            End If
+            Try
+                If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
+                    hf_Net_Profit_Indicator = msg
+                    Exit Function
+                End If
+                Dim cacheitem As String = "NETPROFIND"
+                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+
+                Dim ws As String = ""
+                If quarter = "" Then quarter = "2"
+                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
+                Dim ty As String = getURLString(ws, True)
+                If IsNumeric(ty) Then
+                    hf_Net_Profit_Indicator = CDbl(ty)
+                    Exit Function
+                End If
+                hf_Net_Profit_Indicator = ty
+
+            Catch ex As Exception
+                hf_Net_Profit_Indicator = "NA"
+            End Try
+
+        End Function
+
+        '~~> End of Code used to create HyperFeeds UDFs
+
+    End Class
+
+End Class

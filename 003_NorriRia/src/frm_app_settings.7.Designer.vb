@@ -1,0 +1,67 @@
+Partial Class frm_app_settings
+    Inherits DevExpress.XtraEditors.XtraForm
+
+    Friend WithEvents UptrendDowntrendTab As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents LayoutControl15 As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents UDDescriptionRichTextBox As System.Windows.Forms.RichTextBox
+    Friend WithEvents PictureBox5 As System.Windows.Forms.PictureBox
+    Friend WithEvents UDUserNameTextEdit As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents UDPasswordTextEdit As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents SaveUDSettingsButton As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents TestUDConnectionButton As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents GetUDSubscriptionButton As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents LayoutControlGroup22 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents LayoutControlItem80 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem81 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem82 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem83 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem84 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem85 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem86 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents XtraUserControl1 As DevExpress.XtraEditors.XtraUserControl
+    Friend WithEvents DataSourcesTab As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents XtraTabControl_DataSubscription As DevExpress.XtraTab.XtraTabControl
+    Friend WithEvents XtraTab_DSQuoteMedia As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents LayoutControl_QuoteMediaNew As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents LayoutControl10 As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents GroupControl4 As DevExpress.XtraEditors.GroupControl
+    Friend WithEvents LayoutControl11 As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents DataCenterRadioGroup As DevExpress.XtraEditors.RadioGroup
+    Friend WithEvents CheckEdit_professional_mode As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents CheckEdit_QM_Data_Replace_Warning As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents SimpleButton_QM_Knowledgebase As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents SimpleButton_QM_GetSubscription As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Button_QM_Reset As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents LayoutControlItem_QM_Reset As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents Button_QM_Test As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents qm_password As DevExpress.XtraEditors.ButtonEdit
+    Friend WithEvents qm_username As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents Button_QM_Save As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents RichTextBox3 As System.Windows.Forms.RichTextBox
+    Friend WithEvents RichTextBox4 As System.Windows.Forms.RichTextBox
+    Friend WithEvents LayoutControlItem50 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlGroup16 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents LayoutControlItem57 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents qm_username_label As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents qm_password_label As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem45 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem51 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem48 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem49 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem56 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem43 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem6 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents DataCenter As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlGroup17 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents LayoutControlItem61 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlGroup18 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents LayoutControlItem62 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents XtraTab_DSBarchart As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents LayoutControl_Barchart As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents LayoutControl4 As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents GroupControl3 As DevExpress.XtraEditors.GroupControl
+    Friend WithEvents LayoutControl3 As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents CheckEdit_Barchart_RTD As DevExpress.XtraEditors.CheckEdit
+
+End Class

@@ -1,0 +1,18 @@
+Namespace NorriRia.Common.Analytics.UptrendDowntrend.Requests
+Public Class GetTrendTableRequest
+    Implements IUptrendDowntrendTableRequest
+
+    Private _norriRiaEncryptedUsername As Object
+    Private _norriRiaHost As String
+
+    Public Sub New(norriRiaHost As String, norriRiaEncryptedUsername As String)
+        _norriRiaEncryptedUsername = norriRiaEncryptedUsername
+        _norriRiaHost = norriRiaHost
+    End Sub
+
+    Public Function GetData(symbol As String) As DataTable Implements IUptrendDowntrendTableRequest.GetData
+        Dim dataTable As DataTable = WebRequestHelper.GetData($"{_norriRiaHost}b_ud_trend/{symbol}/series?u={_norriRiaEncryptedUsername}", DefaultSerializers.CsvSerializer)
+        Return dataTable
+    End Function
+End Class
+End Namespace
