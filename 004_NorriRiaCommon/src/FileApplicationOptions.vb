@@ -191,10 +191,9 @@ Public Class FileApplicationOptions
 	End Property
 
 	''' <summary>
-	''' This property is not on IApplicationOptions, so it is reachable only through this class.
-	''' It is still saved and loaded with the rest.
+	''' It is saved and loaded with the rest.
 	''' </summary>
-	Public Property ChatGPTEndpoint As String
+	Public Property ChatGPTEndpoint As String Implements IApplicationOptions.ChatGPTEndpoint
 		Set(value As String)
 			_options.ChatGPTEndpoint = value
 			RaiseEvent OptionsChanged("ChatGPTEndpoint")

@@ -27,6 +27,7 @@ Public Interface IApplicationOptions
 	Property UDPassword As String
 	Property ChatGPTApiKey As String
 	Property ChatGPTModel As String
+	ReadOnly Property ChatGPTEndpoint As String
 
 	''' <summary>
 	''' In FileApplicationOptions, a path passed to Save or Load is remembered for later calls

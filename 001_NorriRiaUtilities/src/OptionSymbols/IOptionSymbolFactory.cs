@@ -1,4 +1,4 @@
-using NorriRia.Utilities.Brokers;
+using NorriRia.Utilities.Models;
 using System;
 
 namespace NorriRia.Utilities.OptionSymbols
