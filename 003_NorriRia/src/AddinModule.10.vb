@@ -166,7 +166,7 @@ Partial Public Class AddinModule
                 For j = 0 To dt.Columns.Count - 1
                     If j = time_column Then
 
-                        CurrentInstance.ExcelApp.ActiveCell.Offset(i + 2, j).Value = datetimevalue(dt.Rows(i).Item(j).ToString)
+                        CurrentInstance.ExcelApp.ActiveCell.Offset(i + 2, j).Value = DataSeller.datetimevalue(dt.Rows(i).Item(j).ToString)
                     Else
                         CurrentInstance.ExcelApp.ActiveCell.Offset(i + 2, j).Value = dt.Rows(i).Item(j)
                     End If

@@ -16,7 +16,7 @@ Imports System.Runtime.InteropServices
 Partial Public Class AddinModule
     Inherits AddinExpress.MSO.ADXAddinModule
 
-    Public Shared msg As String = Nothing
+    Public Shared msg As String = "Invalid License, please purchase your license from http://norriria.com/pricing/"
 
     Public Shared SettingSelected As Boolean = False
     Public Shared SettingAskSelected As Boolean = False
@@ -98,6 +98,26 @@ Partial Public Class AddinModule
 
     Private Sub btUpdates_OnClick_OnClick(ByVal sender As System.Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean)
         CheckForUpdates()
+    End Sub
+
+    ''' <summary>
+    ''' Compares the installed version with the one the service publishes, as ApplyLicense does,
+    ''' and tells the user whether a newer one is out.
+    ''' </summary>
+    Private Sub CheckForUpdates()
+        Try
+            Dim latest_version As String = FetchControlPlane(mainurlforapisetting & "activeclientversion")
+            Dim current_version As String = System.Reflection.Assembly.GetExecutingAssembly().GetName().Version.ToString()
+            If latest_version = "" OrElse Not IsNumeric(latest_version.Replace(".", "")) Then
+                MsgBox("Please check if you are connected to the internet or try after sometime")
+            ElseIf CInt(current_version.Replace(".", "")) < CInt(latest_version.Replace(".", "")) Then
+                MsgBox("A newer version of NorriRia is available. Check the versions at https://norriria.com/version-history/", vbInformation, "NorriRia")
+            Else
+                MsgBox("NorriRia is up to date.", vbInformation, "NorriRia")
+            End If
+        Catch ex As Exception
+            LogMessageToFile(ex, Nothing)
+        End Try
     End Sub
     Private Sub AdxRibbonButton2_OnClick(ByVal sender As System.Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles AdxRibbonButton2.OnClick
         ' The settings form and its password storage share the same options object. Show opens it

@@ -248,7 +248,7 @@ Partial Public Class AddinModule
 
     End Sub
 
-    Private Sub ixretraChatGpt_OnClick(sender As System.Object, control As AddinExpress.MSO.IRibbonControl, pressed As System.Boolean) Handles ixretraChatGpt.OnClick
+    Private Sub ixretraChatGpt_OnClick(sender As System.Object, control As AddinExpress.MSO.IRibbonControl, pressed As System.Boolean) Handles mxlsChatGpt.OnClick
 
         Try
             ' Errors from opening the page are written to the log file rather than shown to the

@@ -75,6 +75,18 @@ Partial Public Class AddinModule
 #End Region
 #Region "ADXRibbonButton AdxRibbonButton168"
 
+    ''' <summary>
+    ''' Writes the header row that "Add Multiple" (AdxRibbonButton182) reads, at the active cell:
+    ''' the columns ValidateTransactionRow checks, in its order.
+    ''' </summary>
+    Private Sub AdxRibbonButton168_OnClick_1(sender As Object, control As IRibbonControl, pressed As Boolean) Handles AdxRibbonButton168.OnClick
+        If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type3) Then Licensing.ShowErrorMessageBox() : Exit Sub
+        Dim headers = {"Portfolio Name", "Symbol", "Transaction Type", "Price", "Commission", "Tax", "Quantity", "Transaction Date", "Currency", "Amount"}
+        For i = 0 To headers.Length - 1
+            ExcelApp.ActiveCell.Offset(0, i).Value = headers(i)
+        Next
+        MsgBox("Fill one transaction per row below these headers (Transaction Type: Buy, Sell, Split, Invest Dividend or Rights Issue; Transaction Date: MM/dd/yyyy; Currency: USD, CAD, EUR or GBP), then select the Portfolio Name cells and press Add Multiple.", vbInformation, "NorriRia")
+    End Sub
 #End Region
 #Region "ADXRibbonButton AdxRibbonButton182"
 

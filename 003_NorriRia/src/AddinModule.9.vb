@@ -330,8 +330,8 @@ Partial Public Class AddinModule
     End Function
 #Region "local database"
     Public Function RunDBReturnValue_local(ByVal Query As String, Optional connectionString As String = "") As String
-        Dim conn As New System.Data.SqlClient.SqlConnection()
-        Dim comm As New System.Data.SqlClient.SqlCommand()
+        Dim conn As New System.Data.SQLite.SQLiteConnection()
+        Dim comm As New System.Data.SQLite.SQLiteCommand()
 
         Dim result As String = ""
         Try
@@ -342,7 +342,7 @@ Partial Public Class AddinModule
 
             comm.Connection = conn
             comm.CommandText = Query
-            Using reader As SqlClient.SqlDataReader = comm.ExecuteReader()
+            Using reader As System.Data.SQLite.SQLiteDataReader = comm.ExecuteReader()
 
                 ' Loop over the results.
                 While (reader.Read())
@@ -360,8 +360,8 @@ Partial Public Class AddinModule
     End Function
 
     Public Sub RunDB_local(ByVal Query As String, Optional connectionString As String = "")
-        Dim conn As New System.Data.SqlClient.SqlConnection()
-        Dim comm As New System.Data.SqlClient.SqlCommand()
+        Dim conn As New System.Data.SQLite.SQLiteConnection()
+        Dim comm As New System.Data.SQLite.SQLiteCommand()
 
         Try
             conn.ConnectionString = "Data Source =" & My.Settings.portfolio_database_path
@@ -377,8 +377,8 @@ Partial Public Class AddinModule
     End Sub
 
     Public Function RunDBScalarInt_local(ByVal Query As String, Optional connectionString As String = "") As Integer
-        Dim conn As New System.Data.SqlClient.SqlConnection()
-        Dim comm As New System.Data.SqlClient.SqlCommand()
+        Dim conn As New System.Data.SQLite.SQLiteConnection()
+        Dim comm As New System.Data.SQLite.SQLiteCommand()
         Dim result As Integer
         Try
             If connectionString = "" Then
@@ -399,8 +399,8 @@ Partial Public Class AddinModule
     End Function
 
     Public Function RunDBandReturnSuccess_local(ByVal Query As String, Optional connectionString As String = "") As Integer
-        Dim conn As New System.Data.SqlClient.SqlConnection()
-        Dim comm As New System.Data.SqlClient.SqlCommand()
+        Dim conn As New System.Data.SQLite.SQLiteConnection()
+        Dim comm As New System.Data.SQLite.SQLiteCommand()
 
         Try
             If connectionString = "" Then
@@ -423,8 +423,8 @@ Partial Public Class AddinModule
     End Function
 
     Public Function RunDBScalarValue_local(ByVal Query As String, Optional connectionString As String = "") As VariantType
-        Dim conn As New System.Data.SqlClient.SqlConnection()
-        Dim comm As New System.Data.SqlClient.SqlCommand()
+        Dim conn As New System.Data.SQLite.SQLiteConnection()
+        Dim comm As New System.Data.SQLite.SQLiteCommand()
         Dim result As Integer
         Try
             If connectionString = "" Then
@@ -446,8 +446,8 @@ Partial Public Class AddinModule
     End Function
 
     Public Function ReturnDBDataTable_local(ByVal Query As String, Optional ByVal stored_proc As Boolean = False, Optional ByVal parameters As Array = Nothing, Optional connectionString As String = "") As DataTable
-        Dim conn As New System.Data.SqlClient.SqlConnection()
-        Dim comm As New System.Data.SqlClient.SqlCommand()
+        Dim conn As New System.Data.SQLite.SQLiteConnection()
+        Dim comm As New System.Data.SQLite.SQLiteCommand()
         Dim daResults As New DataTable()
         Dim Results As DataTable = Nothing
 
@@ -468,7 +468,7 @@ Partial Public Class AddinModule
             Else
                 comm.CommandText = Query
             End If
-            Dim da As New System.Data.SqlClient.SqlDataAdapter(comm)
+            Dim da As New System.Data.SQLite.SQLiteDataAdapter(comm)
             da.Fill(daResults)
             Results = daResults
             conn.Close()

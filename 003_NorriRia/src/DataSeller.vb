@@ -640,7 +640,7 @@ Public MustInherit Class DataSeller
     ''' Anything else, including an empty string, is returned unchanged. The result is text, so
     ''' Excel parses it again when it is written.
     ''' </summary>
-    Public Function datetimevalue(datetimestring As String) As Object
+    Public Shared Function datetimevalue(datetimestring As String) As Object
         Dim mytime As DateTime
         ' TryParse without a provider uses the current culture, so the day-month order of the
         ' input depends on the user's regional settings.

@@ -1,0 +1,34 @@
+-- The skeleton portfolio database (SQLite) that My.Settings.portfolio_database_path names:
+-- create it with `sqlite3 portfolio.db < portfolio.sql`. Its tables and columns are those the
+-- portfolio jobs' queries use (AddinModule.10.vb, AddinModule.32.vb).
+CREATE TABLE currency_detail (
+    currency_id INTEGER PRIMARY KEY,
+    base_currency TEXT NOT NULL UNIQUE
+);
+CREATE TABLE p_transaction_type_detail (
+    transaction_type_id INTEGER PRIMARY KEY,
+    transaction_type TEXT NOT NULL UNIQUE
+);
+CREATE TABLE p_user_portfolio_detail (
+    user_portfolio_id INTEGER PRIMARY KEY,
+    user_id INTEGER NOT NULL DEFAULT 1,
+    portfolio_name TEXT NOT NULL,
+    description TEXT
+);
+CREATE TABLE p_transaction_detail (
+    transaction_id INTEGER PRIMARY KEY,
+    user_portfolio_id INTEGER NOT NULL REFERENCES p_user_portfolio_detail (user_portfolio_id),
+    currency_id INTEGER REFERENCES currency_detail (currency_id),
+    transaction_type_id INTEGER REFERENCES p_transaction_type_detail (transaction_type_id),
+    ticker_symbol TEXT NOT NULL,
+    buyorsellprice REAL,
+    commission REAL,
+    tax REAL,
+    amount REAL,
+    quantity REAL,
+    transaction_date TEXT,
+    created_date TEXT,
+    updated_date TEXT
+);
+INSERT INTO currency_detail (base_currency) VALUES ('USD'), ('CAD'), ('EUR'), ('GBP');
+INSERT INTO p_transaction_type_detail (transaction_type) VALUES ('Buy'), ('Sell'), ('Split'), ('Invest Dividend'), ('Rights Issue');
