@@ -6,7 +6,6 @@ Imports System.Security.Policy
 Imports AddinExpress.XL
 Imports System.Web
 Imports Newtonsoft.Json.Linq
-Imports System.Collections.IEnumerable
 Imports DevExpress.XtraEditors
 Imports NorriRia.Utilities
 Imports System.Xml.Serialization

@@ -41,7 +41,7 @@ Public Class ChatgptTaskPane
         InitializeComponent()
         ' Options are loaded once per pane. The key sent on 'excelChatWrapperReady' comes from
         ' this copy, and 'saveOpenAIKey' writes through it.
-        _applicationOptions = New Common.ApplicationOptions()
+        _applicationOptions = New ApplicationOptions()
         _applicationOptions.Load()
     End Sub
 

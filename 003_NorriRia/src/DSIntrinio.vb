@@ -193,7 +193,7 @@ Public Class DSIntrinio
 
 				For Each Item In datalist.data
 					Dim row As DataRow = outputtable.NewRow()
-					For Each data In Item.Children(Of JProperty)()
+					For Each data As JProperty In Item.Children(Of JProperty)()
 						Dim key As String = data.Name
 						Dim value As Object = GeneralFunctions.ConvertToAppropriateType(data.Value)
 						' Each column is created when its key first appears and typed from

@@ -45,7 +45,7 @@ Public Class ExtendedMemoryCache
     ''' <param name="data">The value to store in the cache</param>
     ''' <param name="shouldOverwrite">Determines whether items should be added or updated</param>
     ''' <remarks>In "write" mode, the cache is not watched for smart update, but instead we store the write until next expiration </remarks>
-    Public Sub Add(url As String, data As String, Optional shouldOverwrite As Boolean = True)
+    Public Sub Add(url As String, data As String, Optional shouldOverwrite As Boolean = True) Implements IApplicationCache.Add
         ' derive cache expiration from URL, Granularity is Day
         ' convert url into shorter string for efficient disk seek
         url = XLLContainer.ShortURL(url).ToUpper()
@@ -58,7 +58,7 @@ Public Class ExtendedMemoryCache
     ''' <summary>
     ''' Unlike the other Add, this overload always overwrites an existing key.
     ''' </summary>
-    Public Sub Add(url As String, data As String, expiryTime As DateTime)
+    Public Sub Add(url As String, data As String, expiryTime As DateTime) Implements IApplicationCache.Add
         url = XLLContainer.ShortURL(url).ToUpper()
         'we will override expiry to avoid a live cache hit on top - It is never less than 30 seconds
         Dim minimumExpiration As DateTime = DateTime.Now.AddSeconds(30.0)
@@ -73,7 +73,7 @@ Public Class ExtendedMemoryCache
     End Sub
 
 
-    Public Function GetCacheValue(key As String) As String
+    Public Function GetCacheValue(key As String) As String Implements IApplicationCache.GetCacheValue
         Dim cacheItem As CacheItem
         ' Add stores keys upper-cased, so lookups must be upper-cased too. The key must not be
         ' Nothing.
@@ -93,7 +93,7 @@ Public Class ExtendedMemoryCache
         End If
     End Function
 
-    Public Sub Clear()
+    Public Sub Clear() Implements IApplicationCache.Clear
 
         If Me.GetCount() < 1 Then
             MsgBox("Cache is already empty.")
@@ -111,7 +111,7 @@ Public Class ExtendedMemoryCache
 
     End Sub
 
-    Public Sub ClearKeys(ParamArray keys() As String)
+    Public Sub ClearKeys(ParamArray keys() As String) Implements IApplicationCache.ClearKeys
         If Me.GetCount() < 1 Then Return
         For Each key As String In keys
             Try
@@ -126,7 +126,7 @@ Public Class ExtendedMemoryCache
     ''' The match is case-sensitive. Keys added through Add are upper-case, so pass an upper-case
     ''' pattern.
     ''' </summary>
-    Public Sub ClearKeysStartingWith(pattern As String)
+    Public Sub ClearKeysStartingWith(pattern As String) Implements IApplicationCache.ClearKeysStartingWith
         If Me.GetCount() < 1 Then Return
         For Each item As KeyValuePair(Of String, Object) In Me
             Try
@@ -137,7 +137,7 @@ Public Class ExtendedMemoryCache
         Next
     End Sub
 
-    Public Sub ClearDatasellerKeys(datasellerShortName As String)
+    Public Sub ClearDatasellerKeys(datasellerShortName As String) Implements IApplicationCache.ClearDatasellerKeys
         ' There is no separator after the short name, so this also clears any seller whose short
         ' name starts with this one.
         ClearKeysStartingWith($"DATASELLER_{datasellerShortName.ToUpper()}")
@@ -146,7 +146,7 @@ Public Class ExtendedMemoryCache
     ''' <summary>
     ''' Example: ("abc", "msft", "price") gives "DATASELLER_ABC/MSFT/PRICE".
     ''' </summary>
-    Public Function GetDatasellerKey(datasellerShortName As String, symbol As String, metric As String)
+    Public Function GetDatasellerKey(datasellerShortName As String, symbol As String, metric As String) As Object Implements IApplicationCache.GetDatasellerKey
         Return $"DATASELLER_{datasellerShortName.ToUpper()}/{symbol.ToUpper()}/{metric.ToUpper()}"
     End Function
 
@@ -157,7 +157,7 @@ Public Class ExtendedMemoryCache
         If shouldOverwrite Then
             Me.Set(key, value, value.Expiration)
         Else
-            Me.Add(key, value, value.Expiration)
+            MyBase.Add(key, value, value.Expiration)
         End If
     End Sub
 
@@ -322,7 +322,7 @@ Public Class ExtendedMemoryCache
     ''' Values are the stored ExtendedCacheItem objects. An error part-way returns what was copied
     ''' so far.
     ''' </summary>
-    Public Function ShowContents() As Hashtable
+    Public Function ShowContents() As Hashtable Implements IApplicationCache.ShowContents
         Dim comprehensiveCache As New Hashtable()
         Try
             For Each item As KeyValuePair(Of String, Object) In Me
@@ -340,7 +340,7 @@ Public Class ExtendedMemoryCache
     ''' <summary>
     ''' Saves the cache to a file
     ''' </summary>
-    Public Sub SaveToFile()
+    Public Sub SaveToFile() Implements IApplicationCache.SaveToFile
         Try
             ' An empty cache leaves any earlier file in place rather than writing an empty one.
             If Me.GetCount() = 0 Then
@@ -374,7 +374,7 @@ Public Class ExtendedMemoryCache
     ''' <summary>
     ''' Loads the cache from a file
     ''' </summary>
-    Public Sub LoadFromFile()
+    Public Sub LoadFromFile() Implements IApplicationCache.LoadFromFile
         Try
             Dim filePath As String = GetCacheFilePath()
 
@@ -410,7 +410,7 @@ Public Class ExtendedMemoryCache
     ''' <summary>
     ''' Clears the cache file
     ''' </summary>
-    Public Sub ClearFile()
+    Public Sub ClearFile() Implements IApplicationCache.ClearFile
         Try
             Dim filePath As String = GetCacheFilePath()
 

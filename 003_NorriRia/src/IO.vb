@@ -1,6 +1,6 @@
 Imports System.IO
 Imports System.IO.Compression
-Public Module IO
+Public Module IOHelper
 
     ''' <summary>
     ''' One lock is shared by save, load and clear, so a read never overlaps a write or delete of

@@ -536,7 +536,7 @@ Partial Public Class XLLModule1
                     dt.Columns.Add("Volume", GetType(Object))
                     Dim series1 As New Windows.Forms.DataVisualization.Charting.Series()
                     ' Add values to one series
-                    For Each data In publicvars.SymbolQuoteDicHistory(mysymbol)
+                    For Each data As KeyValuePair(Of String, Object) In publicvars.SymbolQuoteDicHistory(mysymbol)
 
                         dt.Rows.Add(data.Key, data.Value.symbol, data.Value.Ask, data.Value.Bid)
                         ' X values are OLE Automation dates, so sorting by X puts the points in

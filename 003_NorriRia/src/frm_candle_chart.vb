@@ -183,7 +183,7 @@ Public Class frm_candle_chart
                 Next i
 
                 'Annotations
-                For d = 1 To ch1.Series("Stock Prices").Points.Count
+                For d As Integer = 1 To ch1.Series("Stock Prices").Points.Count
                     If d <= UBound(series_array_2) + 1 Then
                         If CInt(series_array_2(d - 1, 0)) <> 0 Then
                             Dim abc As SeriesPoint = ch1.Series("Stock Prices").Points(d - 1)
@@ -361,7 +361,7 @@ Public Class frm_candle_chart
                 Next i
 
                 'Annotations
-                For d = 1 To ch1.Series("Stock Prices").Points.Count
+                For d As Integer = 1 To ch1.Series("Stock Prices").Points.Count
                     If d <= UBound(series_array_2) + 1 Then
                         If CInt(series_array_2(d - 1, 0)) <> 0 Then
                             Dim abc As SeriesPoint = ch1.Series("Stock Prices").Points(d - 1)
@@ -568,7 +568,7 @@ Public Class frm_candle_chart
                 Next i
 
                 'Annotations
-                For d = 1 To ch1.Series("Stock Prices").Points.Count
+                For d As Integer = 1 To ch1.Series("Stock Prices").Points.Count
                     ' d - 1 indexes both the pattern row and the price point, so row k of the
                     ' selection marks the k-th candle. Candles past the last selected row get no
                     ' mark.

@@ -68,7 +68,7 @@ Public Class frm_date_picker
                 ' plus close gives "oc". GetValidationErrors guarantees at least one letter.
                 url = $"{publicvars.mainurlforapisetting}mult_periodicity1/from/{startDateString}/to/{endDateString}/{tickers}/{PeridiocityComboBoxEdit.EditValue}" & "/" & temp
             End If
-            Dim dtResult As DataTable = WebRequestHelper.GetData(url, CsvSerializer)
+            Dim dtResult As DataTable = WebRequestHelper.GetData(url, DefaultSerializers.CsvSerializer)
 
             Dim dtResultWithDateTime As DataTable = dtResult.ApplyTypeToColumnAndReturnNewDataTable(Of DateTime)("Date")
 

@@ -7,7 +7,6 @@ Imports NorriRia.Functions.UC
 Partial Public Class frm_screener_options
     Inherits DevExpress.XtraEditors.XtraForm
 
-    Private Property RemoveZeroContractsCheckEdit As DevExpress.XtraEditors.CheckEdit
 
     ''' <summary>
     ''' Checking every rho or none both mean no rho filter; otherwise the grid keeps only rows whose

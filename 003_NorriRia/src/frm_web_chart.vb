@@ -12,7 +12,7 @@ Public Class frm_web_chart
     Private Sub frm_web_chart_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Matches on the URL's last characters only; Right returns the whole string when it is
         ' shorter, and an empty string for Nothing.
-        If Right(WebChartURL, 6) = "stocks" Then
+        If Strings.Right(WebChartURL, 6) = "stocks" Then
             Me.SplitContainer1.Panel1.Hide()
             WebView2.LoadUrl(WebChartURL)
 
@@ -23,13 +23,13 @@ Public Class frm_web_chart
         Dim formWidth As Integer = Me.Width
         ' Enlarges "range" charts relative to the designer size; a 1000×800 form becomes
         ' 1200×1040, rounded back to Integer.
-        If Right(WebChartURL, 5) = "range" Then
+        If Strings.Right(WebChartURL, 5) = "range" Then
             Me.Height = formHeight * 1.3
             Me.Width = formWidth * 1.2
 
         End If
 
-        If Right(WebChartURL, 13) = "businessquant" Then
+        If Strings.Right(WebChartURL, 13) = "businessquant" Then
             Me.SplitContainer1.Panel1.Hide()
             WebView2.LoadUrl(WebChartURL)
 
