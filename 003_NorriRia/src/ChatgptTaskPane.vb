@@ -296,7 +296,7 @@ Public Class ChatgptTaskPane
                 Return String.Empty
             End If
             selectedRange = CType(selection, office.Range)
-        Catch ex As Runtime.InteropServices.COMException
+        Catch ex As System.Runtime.InteropServices.COMException
             If ex.ErrorCode = -2146827284 Then ' User escaped
                 LogMessageToUI("Range selection dialog closed/escaped by user.", "Info")
                 publicvars.SelectedAIRangeAddress = String.Empty : publicvars.SelectedAIRangeData = String.Empty

@@ -1,0 +1,162 @@
+' Part of the DataServer stand-in: the live tick poll that the streaming stand-ins
+' (QuoteMedia.Streamer.Client, ddfplus) read, Intrinio's data_point/historical_data, Barchart's
+' ddfplus (getdataserver, queryeod, quotes) and ondemand JSON, StockTwits' message post and the AI
+' chat completions endpoint. Values come from Market's rule.
+Imports System.Xml.Linq
+Imports Newtonsoft.Json.Linq
+
+Public Module Feeds
+    ''' <summary>The model names the chat endpoint below answers for.</summary>
+    Public ReadOnly ChatModels As String() = {"gpt-4o", "gpt-4o-mini"}
+
+    Private Function Symbols(r As Req) As List(Of String)
+        Return (r.Q("symbols") & "," & r.Q("symbol") & "," & r.Q("identifier")).Split(","c).Select(Function(x) x.Trim()).Where(Function(x) x <> "").ToList()
+    End Function
+
+    Private Function Json(o As JToken, Optional status As Integer = 200) As Reply
+        Return New Reply(o.ToString(Newtonsoft.Json.Formatting.None), "application/json", status)
+    End Function
+
+    ''' <summary>GET .../stream?symbols=A,B: one line a symbol, "SYMBOL,last,timestampISO,size,volume,vwap"; unknown symbols are left out.</summary>
+    Public Function Ticks(r As Req) As Reply
+        Dim now = NowEastern(), stamp = Date.UtcNow.ToString("yyyy-MM-dd'T'HH:mm:ss.fff'Z'", Inv)
+        Dim session = Math.Min(390, Math.Max(0, CInt(now.TimeOfDay.TotalMinutes) - 570))
+        Dim lines = Symbols(r).Where(AddressOf IsSymbol).Select(Function(s)
+            Dim day = Bar(s, now.Date)
+            Dim prices = Enumerable.Range(0, session + 1).Select(Function(m) PriceAt(s, now.Date.AddMinutes(570 + m))).ToArray()
+            Return String.Join(",", s, Num(PriceAt(s, now)), stamp, 100 * (1 + now.Second Mod 9), Num(Math.Round(day(4) * session / 390)), Num(prices.Average()))
+        End Function)
+        Return New Reply(String.Join(vbLf, lines))
+    End Function
+
+    ' ---- Intrinio (HTTP basic credentials; any user is accepted) ----
+
+    Private Function Challenge(r As Req) As Reply
+        If Not String.IsNullOrEmpty(r.Authorization) Then Return Nothing
+        Return New Reply("credentials required", status:=401) With {.Challenge = "Basic realm=""Intrinio"""}
+    End Function
+
+    Private Function Datum(s As String, item As String) As JObject
+        Dim v = If(IsSymbol(s), Scalar(s, item, NowEastern()), "na")
+        Dim d As Double
+        Return New JObject From {{"identifier", s}, {"item", item}, {"value", If(Double.TryParse(v, Globalization.NumberStyles.Float, Inv, d), CType(d, JToken), v)}}
+    End Function
+
+    ''' <summary>data_point?identifier=A[,B]&amp;item=x: one Datum, or {data:[...]} for several identifiers.</summary>
+    Public Function IntrinioDataPoint(r As Req) As Reply
+        Dim c = Challenge(r)
+        If c IsNot Nothing Then Return c
+        Dim ids = Symbols(r)
+        If ids.Count = 1 Then Return Json(Datum(ids(0), r.Q("item")))
+        Return Json(New JObject From {{"data", New JArray(ids.Select(Function(s) Datum(s, r.Q("item"))))}, {"result_count", ids.Count}, {"api_call_credits", ids.Count}})
+    End Function
+
+    ''' <summary>historical_data?identifier=A&amp;item=close_price&amp;start_date=&amp;end_date=: one page of {date, value}.</summary>
+    Public Function IntrinioHistory(r As Req) As Reply
+        Dim c = Challenge(r)
+        If c IsNot Nothing Then Return c
+        Dim s = Symbols(r).FirstOrDefault()
+        Dim first, last As Date
+        If Not Date.TryParse(r.Q("start_date"), Inv, Globalization.DateTimeStyles.None, first) Then first = MarketDay().AddMonths(-3)
+        If Not Date.TryParse(r.Q("end_date"), Inv, Globalization.DateTimeStyles.None, last) Then last = MarketDay()
+        Dim field = {"open", "high", "low", "close", "volume"}.ToList().FindIndex(Function(f) r.Q("item").ToLower().Contains(f))
+        Dim rows = If(IsSymbol(s), TradingDays(first, last).AsEnumerable().Reverse().Select(Function(d) New JObject From {
+            {"date", d.ToString("yyyy-MM-dd", Inv)}, {"value", If(field >= 0, Bar(s, d)(field), Val(Scalar(s, r.Q("item"), d)))}}), Enumerable.Empty(Of JObject)())
+        Return Json(New JObject From {{"data", New JArray(rows)}, {"identifier", s}, {"item", r.Q("item")}, {"current_page", 1}, {"total_pages", 1}})
+    End Function
+
+    ' ---- Barchart ddfplus and ondemand ----
+
+    ''' <summary>getdataserver.htx: 17 characters, then the quote server's address (this server).</summary>
+    Public Function DdfServer(r As Req) As Reply
+        Return New Reply("ddf data server: " & New Uri(r.Root).Authority & vbCrLf)
+    End Function
+
+    ''' <summary>historical/queryeod.ashx?symbol=&amp;data=daily|weekly|monthly|minute|tick&amp;interval=&amp;maxrecords=&amp;order=: CSV lines, no header.</summary>
+    Public Function DdfHistory(r As Req) As Reply
+        Dim s = r.Q("symbol")
+        If Not IsSymbol(s) Then Return New Reply("")
+        Dim kind = r.Q("data").ToLowerInvariant(), max = CInt(Val(If(r.Q("maxrecords") = "", "100", r.Q("maxrecords")))), now = NowEastern()
+        Dim lines As New List(Of String)
+        If kind.StartsWith("minute") OrElse kind.StartsWith("tick") Then
+            Dim minutes = Math.Max(1, CInt(Val(If(r.Q("interval") = "", "1", r.Q("interval")))))
+            Dim t = LastTradingDay(now).AddMinutes(570)
+            While t.AddMinutes(minutes) <= now AndAlso t.TimeOfDay.TotalMinutes < 960
+                Dim b = MinuteBar(s, t, minutes)
+                lines.Add(If(kind.StartsWith("tick"), String.Join(",", s, t.ToString("yyyy-MM-dd HH:mm:ss", Inv), t.ToString("yyyy-MM-dd", Inv), Num(b(3)), 100),
+                             String.Join(",", s, t.ToString("yyyy-MM-dd HH:mm", Inv), t.ToString("yyyy-MM-dd", Inv), Num(b(0)), Num(b(1)), Num(b(2)), Num(b(3)), Num(b(4)))))
+                t = t.AddMinutes(minutes)
+            End While
+        Else
+            Dim stepDays = If(kind.StartsWith("week"), 5, If(kind.StartsWith("month"), 21, 1))
+            Dim days = TradingDays(now.AddDays(-Math.Min(max * stepDays * 7 / 5 + 7, 20000)), now)
+            For i = days.Count - 1 To 0 Step -stepDays
+                Dim b = Bar(s, days(i))
+                lines.Insert(0, String.Join(",", s, days(i).ToString("yyyy-MM-dd", Inv), Num(b(0)), Num(b(1)), Num(b(2)), Num(b(3)), Num(b(4))))
+            Next
+        End If
+        If r.Q("order").ToLower() = "desc" Then lines.Reverse()
+        Return New Reply(String.Join(vbLf, lines.Take(max)), "text/csv")
+    End Function
+
+    ''' <summary>stream/quotes.jsx?symbols=A,B: &lt;data&gt;&lt;QUOTE symbol=..&gt;&lt;SESSION .../&gt;&lt;/QUOTE&gt;&lt;/data&gt;.</summary>
+    Public Function DdfQuotes(r As Req) As Reply
+        Dim now = NowEastern()
+        Return New Reply(New XElement("data", Symbols(r).Where(AddressOf IsSymbol).Select(Function(s)
+            Dim b = Bar(s, LastTradingDay(now)), last = PriceAt(s, now), prev = Close(s, LastTradingDay(now.Date.AddDays(-1)))
+            Return New XElement("QUOTE", New XAttribute("symbol", s), New XAttribute("name", CompanyName(s)), New XAttribute("exchange", Exchange(s)),
+                New XAttribute("ask", Num(last + 0.01)), New XAttribute("asksize", 4), New XAttribute("bid", Num(last - 0.01)), New XAttribute("bidsize", 3),
+                New XElement("SESSION", New XAttribute("id", "combined"), New XAttribute("last", Num(last)), New XAttribute("lastsize", 100), New XAttribute("open", Num(b(0))),
+                    New XAttribute("high", Num(b(1))), New XAttribute("low", Num(b(2))), New XAttribute("close", Num(last)), New XAttribute("previous", Num(prev)),
+                    New XAttribute("change", Num(last - prev)), New XAttribute("volume", Num(b(4))), New XAttribute("openinterest", 0), New XAttribute("timestamp", now.ToString("yyyyMMddHHmmss", Inv))))
+        End Function)).ToString(), "application/xml")
+    End Function
+
+    ''' <summary>ondemand getEquityOptionsExpirations.json?symbols= and getEquityOptionsHistory.json?symbol=: {results:[...]}.</summary>
+    Public Function OnDemand(r As Req) As Reply
+        Dim s = Symbols(r).FirstOrDefault(), now = NowEastern()
+        If r.Q("apikey") = "" OrElse s Is Nothing OrElse Not IsSymbol(s) Then Return Json(New JObject From {{"status", New JObject From {{"code", 400}, {"message", "invalid apikey or symbol"}}}, {"results", Nothing}})
+        If r.Path.ToLower().Contains("expirations") Then
+            Return Json(New JObject From {{"status", New JObject From {{"code", 200}}}, {"results", New JArray(New JObject From {{"underlying_symbol", s.ToUpper()},
+                {"expirationDates", New JArray(Expirations(now).Select(Function(d) d.ToString("yyyy-MM-dd", Inv)))}})}})
+        End If
+        Dim under = "", expiry As Date, isCall As Boolean = True, strike As Double
+        If Not ParseOption(s, under, expiry, isCall, strike) Then
+            under = s.ToUpper() : expiry = Expirations(now).First(AddressOf IsMonthly)
+            strike = Math.Round(Close(under, LastTradingDay(now)) / StrikeStep(Close(under, LastTradingDay(now)))) * StrikeStep(Close(under, LastTradingDay(now)))
+        End If
+        Dim rows = TradingDays(now.AddDays(-28), now).Select(Function(d)
+            Dim o = OptionValues(under, expiry, isCall, strike, d)
+            Return New JObject From {{"symbol", OptionSymbol(under, expiry, isCall, strike).Replace(" ", "").TrimStart("@"c)}, {"underlying_symbol", under}, {"type", If(isCall, "Call", "Put")},
+                {"strike", strike}, {"expirationDate", expiry.ToString("yyyy-MM-dd", Inv)}, {"date", d.ToString("yyyy-MM-dd", Inv)}, {"close", o("last")}, {"volume", o("volume")},
+                {"openInterest", o("openinterest")}, {"impliedVolatility", o("impvol")}, {"delta", o("delta")}}
+        End Function)
+        Return Json(New JObject From {{"status", New JObject From {{"code", 200}}}, {"results", New JArray(rows)}})
+    End Function
+
+    ''' <summary>StockTwits messages/create.json?access_token=&amp;body=: any token is accepted; the reply echoes the message.</summary>
+    Public Function StockTwitsPost(r As Req) As Reply
+        If r.Q("access_token") = "" Then Return Json(New JObject From {{"response", New JObject From {{"status", 401}}}, {"errors", New JArray(New JObject From {{"message", "access_token missing"}})}}, 401)
+        Return Json(New JObject From {{"response", New JObject From {{"status", 200}}}, {"message", New JObject From {{"id", CInt(Frac(r.Q("body")) * 100000000)}, {"body", r.Q("body")}, {"created_at", Date.UtcNow.ToString("s", Inv) & "Z"}}}})
+    End Function
+
+    ' ---- AI chat (OpenAI-style chat completions) ----
+
+    ''' <summary>POST {model, messages, max_tokens} with a Bearer key: the reply counts and quotes the request's last message.</summary>
+    Public Function Chat(r As Req) As Reply
+        If r.Method <> "POST" Then Return New Reply("POST only", status:=405)
+        If Not If(r.Authorization, "").StartsWith("Bearer ") OrElse r.Authorization.Trim().Length <= 7 Then
+            Return Json(New JObject From {{"error", New JObject From {{"message", "No API key provided."}, {"type", "invalid_request_error"}}}}, 401)
+        End If
+        Dim body = JObject.Parse(r.Body), messages = If(TryCast(body("messages"), JArray), New JArray())
+        Dim model = If(CStr(body("model")), "")
+        If Not ChatModels.Contains(model) Then Return Json(New JObject From {{"error", New JObject From {{"message", "The model '" & model & "' does not exist"}, {"type", "invalid_request_error"}}}}, 404)
+        Dim lastText = If(messages.Count > 0, CStr(messages.Last()("content")), "")
+        Dim words = ("Received " & messages.Count & " message(s); the last has " & lastText.Length & " characters: " & lastText).Split(" "c)
+        Dim limit = If(body("max_tokens") Is Nothing, words.Length, CInt(body("max_tokens")))
+        Dim answer = String.Join(" ", words.Take(limit))
+        Return Json(New JObject From {{"id", "chatcmpl-" & CInt(Frac(r.Body) * 1000000000)}, {"object", "chat.completion"}, {"created", CLng((Date.UtcNow - New Date(1970, 1, 1)).TotalSeconds)},
+            {"model", model}, {"choices", New JArray(New JObject From {{"index", 0}, {"message", New JObject From {{"role", "assistant"}, {"content", answer}}},
+            {"finish_reason", If(limit < words.Length, "length", "stop")}})}, {"usage", New JObject From {{"prompt_tokens", lastText.Split(" "c).Length}, {"completion_tokens", Math.Min(limit, words.Length)}}}})
+    End Function
+End Module
