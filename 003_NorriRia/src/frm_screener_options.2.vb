@@ -29,8 +29,7 @@ Partial Public Class frm_screener_options
             _stocks = _lastPrices.Select(Function(x) x.Key).Distinct.ToArray
             ' One ascending array of distinct strikes per stock; a missing strike counts as 0. For
             ' example, strikes 105, 100, empty, 100 become {0, 100, 105}.
-            _orderedStockStrikes = _stocks.ToDictionary(Function(x) x,
-                                                        Function(x) _tableData.AsEnumerable.Where(Function(t) t("symbolstring") = x).Select(Function(t) If(t.Field(Of Object)("strike") IsNot Nothing, t.Field(Of Double)("strike"), 0)).Distinct.OrderBy(Function(t) t).ToArray)
+            _orderedStockStrikes = _stocks.ToDictionary(Function(x) x, Function(x) GetStrikeForPopulateStrike(x))
             ' Dates are made distinct and sorted as DateTime before formatting, so the list is
             ' chronological and not alphabetical by month name. A value that will not parse throws
             ' and ends in the catch below.

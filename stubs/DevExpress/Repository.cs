@@ -319,9 +319,9 @@ namespace DevExpress.XtraEditors.Controls
 
     public class CheckedListBoxItemCollection : Collection<CheckedListBoxItem>
     {
-        public void Add(object value) { Add(value as CheckedListBoxItem ?? new CheckedListBoxItem(value)); }
-        public void Add(object value, bool isChecked) { Add(new CheckedListBoxItem(value, isChecked)); }
+        public void Add(object value) { base.Add(value as CheckedListBoxItem ?? new CheckedListBoxItem(value)); }
+        public void Add(object value, bool isChecked) { base.Add(new CheckedListBoxItem(value, isChecked)); }
         public void AddRange(object[] items) { foreach (var i in items) Add(i); }
-        public void AddRange(CheckedListBoxItem[] items) { foreach (var i in items) Add(i); }
+        public void AddRange(CheckedListBoxItem[] items) { foreach (var i in items) base.Add(i); }
     }
 }
