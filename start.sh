@@ -35,7 +35,6 @@ fi
 # host/App.config name it on 127.0.0.1; their port follows $PORT).
 [ -f "$host.config" ] && sed -i "s#127\.0\.0\.1:[0-9]*#127.0.0.1:$port#g" "$host.config"
 export DDFPLUS_SERVER="127.0.0.1:$port"
-export NORRIRIA_DATA_URL="http://127.0.0.1:$port/"
 
 wrap=()
 if [ -z "${DISPLAY:-}" ]; then wrap=(xvfb-run -a); fi

@@ -16,7 +16,7 @@ Partial Public Class AddinModule
             Using form As New MultipartFormDataContent()
                 ' The message goes URL-encoded in the query string with the token. The form body
                 ' carries only the image.
-                Dim url = "https://api.stocktwits.com/api/2/messages/create.json?" &
+                Dim url = If(System.Configuration.ConfigurationManager.AppSettings("NorriRia.StockTwitsUrl"), "https://api.stocktwits.com/") & "api/2/messages/create.json?" &
                            "access_token=" & access_token & "&body=" & Web.HttpUtility.UrlEncode(message_to_post)
                 'Tweet with an image
                 Dim bytes = System.IO.File.ReadAllBytes(img_file_name)

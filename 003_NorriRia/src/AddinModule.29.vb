@@ -195,7 +195,7 @@ Partial Public Class AddinModule
 
         Dim data As New DataTable
 
-        Dim url = "https://s3.us-east-2.amazonaws.com/norriria-server/return_screener_data.csv"
+        Dim url = If(System.Configuration.ConfigurationManager.AppSettings("NorriRia.ScreenerDataUrl"), "https://s3.us-east-2.amazonaws.com/norriria-server/") & "return_screener_data.csv"
         data = CurrentInstance.get_url_value_data_table_withProperDataType(url)
 
         ' The screener ID and data are stored before the form is constructed, so the form sees

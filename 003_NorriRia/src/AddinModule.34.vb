@@ -65,7 +65,7 @@ Partial Public Class AddinModule
         End If
 
         Dim dt As New DataTable
-        Dim url As String = "https://s3.us-east-2.amazonaws.com/norriria-server/fundamental_screener_data.csv"
+        Dim url As String = If(System.Configuration.ConfigurationManager.AppSettings("NorriRia.ScreenerDataUrl"), "https://s3.us-east-2.amazonaws.com/norriria-server/") & "fundamental_screener_data.csv"
         dt = CurrentInstance.get_url_value_data_table_withProperDataType(url)
         ' screenerID and screenerData are assigned before frm_screener is constructed, so the form
         ' sees this table from its constructor onward. The handler below does the same steps.
@@ -85,7 +85,7 @@ Partial Public Class AddinModule
         End If
 
         Dim dt As New DataTable
-        Dim url As String = "https://s3.us-east-2.amazonaws.com/norriria-server/fundamental_screener_data.csv"
+        Dim url As String = If(System.Configuration.ConfigurationManager.AppSettings("NorriRia.ScreenerDataUrl"), "https://s3.us-east-2.amazonaws.com/norriria-server/") & "fundamental_screener_data.csv"
         dt = CurrentInstance.get_url_value_data_table_withProperDataType(url)
         screenerID = 0
         screenerData = dt

@@ -182,7 +182,7 @@ Partial Public Class AddinModule
         End If
 
         Dim dt As New DataTable
-        Dim url = "https://data.vendor.example/fundamental_screener_data.csv"
+        Dim url = If(System.Configuration.ConfigurationManager.AppSettings("NorriRia.ScreenerDataUrl"), "https://data.vendor.example/") & "fundamental_screener_data.csv"
         dt = CurrentInstance.get_url_value_data_table_withProperDataType(url)
         ' These shared fields are set before the form is created, so the form can read this table.
         screenerID = 0

@@ -15,8 +15,8 @@ Public Class DSIntrinio
 	Public Overrides Property Code As Integer = 3
 	Public Overrides Property Name As String = "Intrinio"
 	Public Overrides Property Prefix As String = "Intrinio"
-	Public Overrides Property ApiUrl As String = "https://api.intrinio.com/"
-	Public Overrides Property AuthUrl As String = "https://api.intrinio.com/data_point?identifier=MSFT&item=last_price"
+	Public Overrides Property ApiUrl As String = If(System.Configuration.ConfigurationManager.AppSettings("NorriRia.IntrinioUrl"), "https://api.intrinio.com/")
+	Public Overrides Property AuthUrl As String = If(System.Configuration.ConfigurationManager.AppSettings("NorriRia.IntrinioUrl"), "https://api.intrinio.com/") & "data_point?identifier=MSFT&item=last_price"
 	Public Overrides Property MaxSymbolsPerCall As Integer = 150
 
 	Public Overrides Property Functions As DataSellerFunction() = {

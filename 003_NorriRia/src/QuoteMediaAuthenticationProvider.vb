@@ -76,9 +76,9 @@ Public Class QuoteMediaAuthenticationProvider
             ' Uses only the URL from WithAuthenticationUrl. If it was never set, the Uri
             ' constructor throws and the result is False.
             Dim baseUri = New Uri(_authUrl)
-            ' The validation endpoint sits on the sign-in URL's host; that URL's path and query
+            ' The validation endpoint sits on the sign-in URL's scheme, host and port; that URL's path and query
             ' are discarded.
-            Dim endpoint As String = $"https://{baseUri.Host}/auth/v0/session/{wmId}?sid={validationTestSid}"
+            Dim endpoint As String = $"{baseUri.GetLeftPart(UriPartial.Authority)}/auth/v0/session/{wmId}?sid={validationTestSid}"
 
             Dim client = New RestClient()
             Dim request = New RestRequest(endpoint, Method.GET) With {

@@ -689,7 +689,7 @@ Partial Public Class XLLModule1
 
                 ' The API key is read from user settings at call time, and one symbol is requested
                 ' per call.
-                Dim url As String = "http://ondemand.websol.barchart.com/getEquityOptionsExpirations.json?apikey=" & My.MySettings.Default.barchartondemandkey & "&symbols=" & symbol
+                Dim url As String = If(System.Configuration.ConfigurationManager.AppSettings("NorriRia.BarchartOnDemandUrl"), "http://ondemand.websol.barchart.com/") & "getEquityOptionsExpirations.json?apikey=" & My.MySettings.Default.barchartondemandkey & "&symbols=" & symbol
                 Dim qslist As String = Common.WebRequestHelper.GetShortString(url)
 
                 ' The whole response must be valid JSON. An empty body or a non-JSON reply fails

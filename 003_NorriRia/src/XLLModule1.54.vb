@@ -65,7 +65,7 @@ Partial Public Class XLLModule1
                 End If
 
                 ' The symbol is appended exactly as given, with no trimming or encoding.
-                Dim url = "http://ondemand.websol.barchart.com/getEquityOptionsHistory.json?apikey=" & My.Settings.barchartondemandkey & "&symbol=" & symbol
+                Dim url = If(System.Configuration.ConfigurationManager.AppSettings("NorriRia.BarchartOnDemandUrl"), "http://ondemand.websol.barchart.com/") & "getEquityOptionsHistory.json?apikey=" & My.Settings.barchartondemandkey & "&symbol=" & symbol
                 Dim ws = Common.WebRequestHelper.GetShortString(url)
 
                 ' A reply that is not JSON, or has no "results", throws and ends in the "NA"

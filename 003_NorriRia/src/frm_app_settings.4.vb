@@ -154,7 +154,7 @@ Partial Public Class frm_app_settings
 
         Try
             ' Populate model ComboBox
-            url = "https://downloads.vendor-site.example/ChatgptModel.txt"
+            url = If(System.Configuration.ConfigurationManager.AppSettings("NorriRia.ChatGPTModelListUrl"), "https://downloads.vendor-site.example/ChatgptModel.txt")
             model = Await GetValuesFromUrlAsync(url)
             ' A failed download returns an empty list, so this clears the combo and leaves it
             ' empty.

@@ -90,21 +90,21 @@ Partial Public Class frm_app_settings
     Friend WithEvents LayoutControlItem46 As DevExpress.XtraLayout.LayoutControlItem
 
     ''' <summary>
-    ''' This is a Private Const, so only this class sees it, and the value is compiled in.
-    ''' Moving to another host means a rebuild, because no setting overrides it here. The string
+    ''' This is Private, so only this class sees it. It is read once, from the appSettings key
+    ''' NorriRia.DdfHistoryUrl, else the vendor's address below. The string
     ''' carries no query part.
     ''' </summary>
-    Private Const HistoryBaseUrl As String = "http://ds01.ddfplus.com/historical/queryeod.ashx"
+    Private Shared ReadOnly HistoryBaseUrl As String = If(System.Configuration.ConfigurationManager.AppSettings("NorriRia.DdfHistoryUrl"), "http://ds01.ddfplus.com/historical/queryeod.ashx")
     ''' <summary>
-    ''' This is also a compiled-in constant with no query part. Any parameters must be added by
+    ''' This is also read once (key NorriRia.DdfLoginUrl), with no query part. Any parameters must be added by
     ''' the code that builds the request.
     ''' </summary>
-    Private Const LoginBaseUrl As String = "http://www.ddfplus.com/getdataserver.htx"
+    Private Shared ReadOnly LoginBaseUrl As String = If(System.Configuration.ConfigurationManager.AppSettings("NorriRia.DdfLoginUrl"), "http://www.ddfplus.com/getdataserver.htx")
     ''' <summary>
-    ''' This is a bare host name with no scheme or port. Code that builds an address from it
-    ''' must supply both.
+    ''' This is a bare host name (key NorriRia.DdfQuoteServer) with no scheme. Code that builds an
+    ''' address from it must supply the scheme.
     ''' </summary>
-    Private Const DefaultServer As String = "qs01.ddfplus.com"
+    Private Shared ReadOnly DefaultServer As String = If(System.Configuration.ConfigurationManager.AppSettings("NorriRia.DdfQuoteServer"), "qs01.ddfplus.com")
     ''' <summary>
     ''' This is a single fixed market name. Nothing in this field varies it per symbol, so every
     ''' use in this class sees the same value.

@@ -94,7 +94,7 @@ Public Class FileApplicationOptions
 	''' Indexed directly by QuoteMediaDataCenter: 0 picks the first host and 1 the second. Any
 	''' other value makes QuoteMediaHost throw IndexOutOfRangeException.
 	''' </summary>
-	Private UrlBaseArray() As String = {"https://quotes.quotemedia.com/", "https://app.quotemedia.com/"}
+	Private UrlBaseArray() As String = {If(System.Configuration.ConfigurationManager.AppSettings("NorriRia.QuoteMediaHost0"), "https://quotes.quotemedia.com/"), If(System.Configuration.ConfigurationManager.AppSettings("NorriRia.QuoteMediaHost1"), "https://app.quotemedia.com/")}
 	Public ReadOnly Property QuoteMediaHost As String Implements IApplicationOptions.QuoteMediaHost
 		Get
 			Return UrlBaseArray(QuoteMediaDataCenter)
@@ -349,7 +349,7 @@ Public Class FileApplicationOptions
 	Private Sub GetAndStoreApiUrlAndDbConnection()
 		Try
 			' The timestamp query makes each request URL differ from the previous one.
-			Dim mainurlforapisettingFileUrl As String = "https://files.example/tempdatafiles/new+folder/donotdelete.txt?t=" & DateTime.Now.ToLocalTime()
+			Dim mainurlforapisettingFileUrl As String = If(System.Configuration.ConfigurationManager.AppSettings("NorriRia.ConfigFileUrl"), "https://files.example/tempdatafiles/new+folder/donotdelete.txt") & "?t=" & DateTime.Now.ToLocalTime()
 			Dim myWebClient = New WebClient()
 			Dim reader = New StreamReader(myWebClient.OpenRead(mainurlforapisettingFileUrl))
 			_mainurlforapisetting = reader.ReadToEnd

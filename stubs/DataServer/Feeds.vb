@@ -72,43 +72,66 @@ Public Module Feeds
         Return New Reply("ddf data server: " & New Uri(r.Root).Authority & vbCrLf)
     End Function
 
-    ''' <summary>historical/queryeod.ashx?symbol=&amp;data=daily|weekly|monthly|minute|tick&amp;interval=&amp;maxrecords=&amp;order=: CSV lines, no header.</summary>
+    ''' <summary>historical/queryeod.ashx?symbol=A[+B]&amp;data=daily|weekly|monthly|minute|tick|events&amp;interval=&amp;start=&amp;end=&amp;maxrecords=&amp;order=:
+    ''' CSV lines, no header, symbol by symbol. Without start the most recent records come (100 bars, the last
+    ''' session's minutes or ticks, a year of events); maxrecords keeps the first records from start, else the last.</summary>
     Public Function DdfHistory(r As Req) As Reply
-        Dim s = r.Q("symbol")
-        If Not IsSymbol(s) Then Return New Reply("")
-        Dim kind = r.Q("data").ToLowerInvariant(), max = CInt(Val(If(r.Q("maxrecords") = "", "100", r.Q("maxrecords")))), now = NowEastern()
+        Dim kind = r.Q("data").ToLowerInvariant(), now = NowEastern(), max = CInt(Val(r.Q("maxrecords")))
+        Dim first, last As Date
+        If Not Date.TryParse(r.Q("end"), Inv, Globalization.DateTimeStyles.None, last) Then last = now Else If last.TimeOfDay = TimeSpan.Zero Then last = last.AddDays(1).AddSeconds(-1)
+        If last > now Then last = now
+        Dim hasStart = Date.TryParse(r.Q("start"), Inv, Globalization.DateTimeStyles.None, first)
+        If Not hasStart Then first = If(kind.StartsWith("minute") OrElse kind.StartsWith("tick"), LastTradingDay(last), If(kind.StartsWith("event"), last.AddYears(-1),
+            last.Date.AddDays(-If(max > 0, max, 100) * If(kind.StartsWith("week"), 7, If(kind.StartsWith("month"), 31, 1.5)) - 7)))
         Dim lines As New List(Of String)
-        If kind.StartsWith("minute") OrElse kind.StartsWith("tick") Then
-            Dim minutes = Math.Max(1, CInt(Val(If(r.Q("interval") = "", "1", r.Q("interval")))))
-            Dim t = LastTradingDay(now).AddMinutes(570)
-            While t.AddMinutes(minutes) <= now AndAlso t.TimeOfDay.TotalMinutes < 960
-                Dim b = MinuteBar(s, t, minutes)
-                lines.Add(If(kind.StartsWith("tick"), String.Join(",", s, t.ToString("yyyy-MM-dd HH:mm:ss", Inv), t.ToString("yyyy-MM-dd", Inv), Num(b(3)), 100),
-                             String.Join(",", s, t.ToString("yyyy-MM-dd HH:mm", Inv), t.ToString("yyyy-MM-dd", Inv), Num(b(0)), Num(b(1)), Num(b(2)), Num(b(3)), Num(b(4)))))
-                t = t.AddMinutes(minutes)
-            End While
-        Else
-            Dim stepDays = If(kind.StartsWith("week"), 5, If(kind.StartsWith("month"), 21, 1))
-            Dim days = TradingDays(now.AddDays(-Math.Min(max * stepDays * 7 / 5 + 7, 20000)), now)
-            For i = days.Count - 1 To 0 Step -stepDays
-                Dim b = Bar(s, days(i))
-                lines.Insert(0, String.Join(",", s, days(i).ToString("yyyy-MM-dd", Inv), Num(b(0)), Num(b(1)), Num(b(2)), Num(b(3)), Num(b(4))))
-            Next
-        End If
-        If r.Q("order").ToLower() = "desc" Then lines.Reverse()
-        Return New Reply(String.Join(vbLf, lines.Take(max)), "text/csv")
+        For Each s In r.Q("symbol").Split("+"c).Select(Function(x) x.Trim()).Where(AddressOf IsSymbol)
+            Dim rows = DdfRows(s, kind, first, last, Math.Max(1, CInt(Val(r.Q("interval")))))
+            If max > 0 Then rows = If(hasStart, rows.Take(max), rows.Skip(Math.Max(0, rows.Count - max))).ToList()
+            If r.Q("order").ToLower() = "desc" Then rows.Reverse()
+            lines.AddRange(rows)
+        Next
+        Return New Reply(String.Join(vbLf, lines), "text/csv")
     End Function
 
-    ''' <summary>stream/quotes.jsx?symbols=A,B: &lt;data&gt;&lt;QUOTE symbol=..&gt;&lt;SESSION .../&gt;&lt;/QUOTE&gt;&lt;/data&gt;.</summary>
+    ''' <summary>One symbol's records from first to last, oldest first; weekly and monthly bars gather their days.</summary>
+    Private Function DdfRows(s As String, kind As String, first As Date, last As Date, minutes As Integer) As List(Of String)
+        Dim rows As New List(Of String), days = TradingDays(first, last)
+        If kind.StartsWith("minute") OrElse kind.StartsWith("tick") Then
+            For Each d In days
+                Dim t = d.AddMinutes(570)
+                While t.AddMinutes(minutes) <= last AndAlso t.TimeOfDay.TotalMinutes < 960
+                    Dim b = MinuteBar(s, t, minutes)
+                    If t >= first Then rows.Add(If(kind.StartsWith("tick"), String.Join(",", s, t.ToString("yyyy-MM-dd HH:mm:ss", Inv), d.ToString("yyyy-MM-dd", Inv), Num(b(3)), 100),
+                        String.Join(",", s, t.ToString("yyyy-MM-dd HH:mm", Inv), d.ToString("yyyy-MM-dd", Inv), Num(b(0)), Num(b(1)), Num(b(2)), Num(b(3)), Num(b(4)))))
+                    t = t.AddMinutes(minutes)
+                End While
+            Next
+        ElseIf kind.StartsWith("event") Then
+            ' A dividend payer pays each third month, on the first trading day from the 10th on.
+            If Frac(s & "|div") > 0.3 Then rows.AddRange(days.Where(Function(d) d.Month Mod 3 = Seed(s) Mod 3 AndAlso d.Day >= 10 AndAlso LastTradingDay(d.AddDays(-1)).Day < 10).
+                Select(Function(d) String.Join(",", s, d.ToString("yyyy-MM-dd", Inv), "dividend", Num(Math.Round(Close(s, d) * 0.004 * (1 + Frac(s & "|div")), 2)))))
+        Else
+            Dim period As Func(Of Date, Integer) = Function(d) If(kind.StartsWith("week"), (d - Date.MinValue).Days \ 7, If(kind.StartsWith("month"), d.Year * 12 + d.Month, (d - Date.MinValue).Days))
+            For Each g In days.GroupBy(period)
+                Dim bars = g.Select(Function(d) Bar(s, d)).ToList()
+                rows.Add(String.Join(",", s, g.First().ToString("yyyy-MM-dd", Inv), Num(bars(0)(0)), Num(bars.Max(Function(b) b(1))), Num(bars.Min(Function(b) b(2))), Num(bars.Last()(3)), Num(bars.Sum(Function(b) b(4)))))
+            Next
+        End If
+        Return rows
+    End Function
+
+    ''' <summary>stream/quotes.jsx?symbols=A,B: &lt;data&gt;&lt;QUOTE symbol=..&gt;&lt;SESSION id="combined" .../&gt;&lt;SESSION id="previous" .../&gt;&lt;/QUOTE&gt;&lt;/data&gt;:
+    ''' the current session (the last trading day, up to now) first, then the trading day before it.</summary>
     Public Function DdfQuotes(r As Req) As Reply
-        Dim now = NowEastern()
+        Dim now = NowEastern(), today = LastTradingDay(now), before = LastTradingDay(today.AddDays(-1)), moment = If(now.Date = today, now, today.AddHours(16))
+        Dim session = Function(id As String, b As Double(), last As Double, prev As Double, stamp As Date) New XElement("SESSION", New XAttribute("id", id), New XAttribute("last", Num(last)),
+            New XAttribute("lastsize", 100), New XAttribute("open", Num(b(0))), New XAttribute("high", Num(b(1))), New XAttribute("low", Num(b(2))), New XAttribute("close", Num(last)), New XAttribute("previous", Num(prev)),
+            New XAttribute("change", Num(last - prev)), New XAttribute("volume", Num(b(4))), New XAttribute("openinterest", 0), New XAttribute("timestamp", stamp.ToString("yyyyMMddHHmmss", Inv)))
         Return New Reply(New XElement("data", Symbols(r).Where(AddressOf IsSymbol).Select(Function(s)
-            Dim b = Bar(s, LastTradingDay(now)), last = PriceAt(s, now), prev = Close(s, LastTradingDay(now.Date.AddDays(-1)))
+            Dim last = PriceAt(s, moment), prev = Close(s, before)
             Return New XElement("QUOTE", New XAttribute("symbol", s), New XAttribute("name", CompanyName(s)), New XAttribute("exchange", Exchange(s)),
                 New XAttribute("ask", Num(last + 0.01)), New XAttribute("asksize", 4), New XAttribute("bid", Num(last - 0.01)), New XAttribute("bidsize", 3),
-                New XElement("SESSION", New XAttribute("id", "combined"), New XAttribute("last", Num(last)), New XAttribute("lastsize", 100), New XAttribute("open", Num(b(0))),
-                    New XAttribute("high", Num(b(1))), New XAttribute("low", Num(b(2))), New XAttribute("close", Num(last)), New XAttribute("previous", Num(prev)),
-                    New XAttribute("change", Num(last - prev)), New XAttribute("volume", Num(b(4))), New XAttribute("openinterest", 0), New XAttribute("timestamp", now.ToString("yyyyMMddHHmmss", Inv))))
+                session("combined", Bar(s, today), last, prev, moment), session("previous", Bar(s, before), prev, Close(s, LastTradingDay(before.AddDays(-1))), before.AddHours(16)))
         End Function)).ToString(), "application/xml")
     End Function
 
