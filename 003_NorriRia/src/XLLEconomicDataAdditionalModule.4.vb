@@ -18,6 +18,11 @@ Partial Public Class XLLEconomicDataAdditionalModule
     ''' <summary>
     ''' The container is created on first request and the same one is returned after that.
     ''' </summary>
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+    End Sub
+
     Public Overrides Function GetContainer() As IContainer
         If components Is Nothing Then
             components = New System.ComponentModel.Container

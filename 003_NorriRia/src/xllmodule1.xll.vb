@@ -33,6 +33,13 @@ Partial Public Class XLLModule1
 ''' Created on first request so the function and parameter descriptors have one container;
 ''' GetParameterNames and GetParameterDescriptions search it.
 ''' </summary>
+Public Sub New()
+    MyBase.New()
+    InitializeComponent()
+End Sub
+
+Private components As System.ComponentModel.IContainer
+
 Public Overrides Function GetContainer() As System.ComponentModel.IContainer
     If components Is Nothing Then
     components = New System.ComponentModel.Container
@@ -55,7 +62,7 @@ End Function
 ''' Logs only the inner exception, then marks the error handled so it does not reach Excel as an
 ''' add-in failure.
 ''' </summary>
-Private Sub XLLModule1_OnError(ByVal e As AddinExpress.MSO.ADXErrorEventArgs)
+Private Sub XLLModule1_OnError(ByVal e As AddinExpress.MSO.ADXErrorEventArgs) Handles Me.OnError
 	Dim ex As Exception = e.ADXError.InnerException
 	Call Logging.LogMessageToFile(ex, Nothing)
 	e.Handled = True
