@@ -261,7 +261,7 @@ Partial Public Class AddinModule
     End Function
 
     Public Function OnlyOneSelected() As Boolean
-        Dim sSelections As List(Of String)
+        Dim sSelections As String
         sSelections = CleanListOfSelection()
         ' True only when the cleaned selection yields exactly one unique entry.
         Dim numbersymbols As Integer = genericitems.NumberOfUniqueSymbols(sSelections, "+")

@@ -174,7 +174,7 @@ Partial Public Class AddinModule
         sheet.range(sheet.cells(startRow, startCol), sheet.cells(startRow, startCol + ColumnsCount - 1)).Value = Header
         sheet.range(sheet.cells(startRow + 1, startCol), sheet.cells(startRow + RowsCount, startCol + ColumnsCount - 1)).Value = Cells
     End Sub
-    Public Function get_url_value_data_table(ByVal url As String) As DataTable
+    Public Function url_value_data_table(ByVal url As String) As DataTable
 
         Dim csv_url As String = url
         Dim dt As DataTable = WebRequestHelper.GetData(csv_url, DefaultSerializers.CsvSerializer)

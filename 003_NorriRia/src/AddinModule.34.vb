@@ -407,7 +407,7 @@ Partial Public Class AddinModule
             ' After the request name, the arguments are passed as name/value pairs. Only the
             ' symbol, expire, money and callput pairs are used, and the remaining slots are
             ' Nothing.
-            dt = publicvars.QuoteMedia.RequestListVBAReturnDataTable("getoptionchainsymbols", "symbol", symbol, "expire", expire, "money", money, "callput", callput, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            dt = publicvars.QuoteMedia.RequestListVBAReturnDataTable("getoptionchainsymbols", "symbol", symbol, "expire", expire, "money", money, "callput", callput, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
 
             Dim item As String
             Dim strikeprice As String
@@ -472,7 +472,7 @@ Partial Public Class AddinModule
             If money = "" Or money Is Nothing Then money = "all"
             If callput = "" Or callput Is Nothing Then callput = "all"
 
-            dt = publicvars.QuoteMedia.RequestListVBAReturnDataTable("getoptionchainsymbols", "symbol", symbol, "expire", expire, "money", money, "callput", callput, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            dt = publicvars.QuoteMedia.RequestListVBAReturnDataTable("getoptionchainsymbols", "symbol", symbol, "expire", expire, "money", money, "callput", callput, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
             Dim expirydatetmp As String
             Dim expirydate As String
             Dim expirydates As New List(Of String)

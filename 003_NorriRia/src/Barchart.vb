@@ -77,7 +77,7 @@ Module Barchart
 
                     Else
 
-                        For Each x In tempApp.Workbook.Sheets
+                        For Each x In tempApp.ActiveWorkbook.Sheets
                             tempApp.DisplayAlerts = False
                             Try
                                 x.UsedRange.SpecialCells(XlCellType.xlCellTypeFormulas).Replace("=rt_", "=rt_", XlLookAt.xlPart, XlSearchOrder.xlByRows, False, False, False)

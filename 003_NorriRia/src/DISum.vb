@@ -88,3 +88,15 @@ Public Enum NearestStrikeType
 	''' </summary>
 	<ComponentModel.Description("Custom")> Custom = 21
 End Enum
+
+Public Module EnumExtensions
+	''' <summary>
+	''' The text of the member's Description attribute, or its name when it has none.
+	''' </summary>
+	<Runtime.CompilerServices.Extension()>
+	Public Function ToDescriptionString(value As [Enum]) As String
+		Dim field = value.GetType().GetField(value.ToString())
+		Dim description = TryCast(Attribute.GetCustomAttribute(field, GetType(ComponentModel.DescriptionAttribute)), ComponentModel.DescriptionAttribute)
+		Return If(description Is Nothing, value.ToString(), description.Description)
+	End Function
+End Module

@@ -869,7 +869,7 @@ Public MustInherit Class DataSeller
     ''' success. RecordCount 0 writes all rows. A RecordCount above the row count throws on Rows(j),
     ''' and the method returns ERROR.
     ''' </summary>
-    Public Function PrintListwithCallerAssignToRangeWithDataTable(ByVal mydataTable As Excel.DataLabel, ByRef MyCaller As Excel.Range, ByVal RecordCount As Integer, ByVal ParamArray Args() As String) As String
+    Public Function PrintListwithCallerAssignToRangeWithDataTable(ByVal mydataTable As DataTable, ByRef MyCaller As Excel.Range, ByVal RecordCount As Integer, ByVal ParamArray Args() As String) As String
         Try
             Dim TimeIndex As Integer = 1000
 

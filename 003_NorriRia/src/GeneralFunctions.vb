@@ -1,3 +1,4 @@
+Namespace Forms
 Module GeneralFunctions
     ''' <summary>
     ''' Swaps every "." for the culture's decimal separator only when the result is numeric; with
@@ -110,3 +111,4 @@ Module GeneralFunctions
     End Function
 
 End Module
+End Namespace

@@ -7,6 +7,7 @@ Module OptionGreeksCalculator
         Rho
         Vega
         Gamma
+        IntrinsicValue
     End Enum
 
     ''' <summary>

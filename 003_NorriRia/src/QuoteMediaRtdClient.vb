@@ -42,6 +42,20 @@ Public Class QuoteMediaRtdClient
     ' connect can run at a time.
     Private _connectWorkerRunning As Integer
 
+    Public Sub New(authenticationProvider As IAuthenticationProvider)
+        Me.authenticationProvider = authenticationProvider
+        Me.RTDConnectionLock = New Object
+        Me._symbolsLock = New Object
+        Me.RTDSymbols = New Dictionary(Of String, SymbolInfo)
+        Me.RTDCache = New Dictionary(Of String, Dictionary(Of String, Object))
+        Me.RTDTypes = {MarketdataType.PriceData}
+        ' Idle symbols are checked once a minute; the connection every ConnectAttemptIntervalSeconds.
+        Me.GarbageCollectorTimer = New System.Timers.Timer(60000)
+        AddHandler Me.GarbageCollectorTimer.Elapsed, AddressOf GarbageCollectorTimerElapsed
+        Me.KeepAliveRtdTimer = New System.Timers.Timer(ConnectAttemptIntervalSeconds * 1000)
+        AddHandler Me.KeepAliveRtdTimer.Elapsed, AddressOf KeepAliveRtdTimerElapsed
+    End Sub
+
     ''' <summary>
     ''' Is the stream updating the symbol list at the moment?
     ''' </summary>

@@ -54,7 +54,7 @@ Public Module RtiBarStore
         Return (If(symbol, "")).Trim().ToUpperInvariant()
     End Function
 
-    Public ReadOnly Property Count As Integer
+    Public ReadOnly Property SeriesCount As Integer
         Get
             Return _series.Count
         End Get

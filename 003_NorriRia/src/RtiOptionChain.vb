@@ -424,7 +424,7 @@ Public Module RtiOptionChain
                 ' refused.
                 Dim live = l.LiveBids.Where(Function(kv) kv.Value >= cutoff).Select(Function(kv) kv.Key).ToList()
                 If live.Count = 0 OrElse feed Is Nothing Then Return l.Expiration.ToString("yyyy-MM-dd", CultureInfo.InvariantCulture) & " " & summary
-                Dim statuses = live.Select(Function(s) feed.GetRtdSymbolStatus(s)).ToList()
+                Dim statuses = live.Select(Function(s) feed.GetRtdSymbolStatus(s)).ToArray()
                 Dim online = statuses.Count(Function(st) st = SymbolStatus.Online)
                 Dim refused = statuses.Count(Function(st) st = SymbolStatus.Rejected)
                 Return l.Expiration.ToString("yyyy-MM-dd", CultureInfo.InvariantCulture) & " " & summary &

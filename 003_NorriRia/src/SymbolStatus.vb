@@ -6,4 +6,5 @@ Public Enum SymbolStatus
 	Invalid
 	Rejected
 	Offline
+	Requested
 End Enum

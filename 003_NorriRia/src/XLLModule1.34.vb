@@ -21,7 +21,6 @@ Imports NorriRia.Common.Utils
 Imports System.Text.RegularExpressions
 Imports System.Net.Http
 Imports System.Net.Http.Headers
-Imports System.Web
 
 Imports NorriRia.Utilities
 Imports NorriRia.Utilities.OptionSymbols

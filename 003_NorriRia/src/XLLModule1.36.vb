@@ -17,7 +17,6 @@ Imports NorriRia.Utilities
 Imports NorriRia.Utilities.MCMC
 Imports System.Drawing
 Imports System.Drawing.Drawing2D
-Imports System.Windows.Forms
 Imports DevExpress.XtraCharts
 Imports System.Runtime.CompilerServices
 

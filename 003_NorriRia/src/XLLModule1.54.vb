@@ -379,7 +379,7 @@ Partial Public Class XLLModule1
                     Return "License is not valid."
                 End If
 
-                dt = AddinModule.CurrentInstance.get_url_value_data_table(publicvars.mainurlforapisetting & "getETFInfo/" & Symbol & "/holdings/")
+                dt = AddinModule.CurrentInstance.url_value_data_table(publicvars.mainurlforapisetting & "getETFInfo/" & Symbol & "/holdings/")
 
                 ' A missing or empty table stops here, before the warning, so no cells are
                 ' touched.

@@ -1,5 +1,4 @@
 Imports System.Linq
-Imports System.Windows.Forms
 Imports Microsoft.Office.Interop.Excel
 Imports NorriRia.Diagnostics
 Imports NorriRia.Utilities

@@ -1,5 +1,4 @@
 Imports System.Runtime.InteropServices
-Imports System.Windows.Forms
 Imports NorriRia.XLS.SDK
 Imports AddinExpress.MSO
 Imports System.ComponentModel

@@ -58,7 +58,7 @@ Partial Public Class frm_screener_options
             ' The form cannot close while Load is still running, so Close is posted to run after
             ' the handler returns. Zero opacity keeps the form from showing in the meantime.
             Me.Opacity = 0
-            Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
+            Me.BeginInvoke(New System.Windows.Forms.MethodInvoker(AddressOf Me.Close))
         End Try
 
     End Sub

@@ -271,11 +271,11 @@ Public Class ApplicationOptions
     End Property
 
     ''' <summary>
-    ''' Fixed value; it is not held in the settings file and no setter changes it.
+    ''' The appSettings key NorriRia.ChatGPTEndpoint, else the vendor's address; it is not held in the settings file and no setter changes it.
     ''' </summary>
     Public ReadOnly Property ChatGPTEndpoint As String Implements Common.IApplicationOptions.ChatGPTEndpoint
         Get
-            Return "https://api.openai.com/v1/chat/completions"
+            Return If(System.Configuration.ConfigurationManager.AppSettings("NorriRia.ChatGPTEndpoint"), "https://api.openai.com/v1/chat/completions")
         End Get
     End Property
 
@@ -707,7 +707,7 @@ Module publicvars
 
                 ' The t value changes every second, making each request URL distinct so an HTTP
                 ' cache cannot answer with an earlier copy.
-                Dim urlapipath As String = "https://config.example/new+folder/donotdelete.txt?t=" & DateTime.Now.ToLocalTime
+                Dim urlapipath As String = If(System.Configuration.ConfigurationManager.AppSettings("NorriRia.ConfigFileUrl"), "https://config.example/new+folder/donotdelete.txt") & "?t=" & DateTime.Now.ToLocalTime
                 Dim webClientapi As New Net.WebClient()
                 Dim streamapi As StreamReader = New StreamReader(webClientapi.OpenRead(urlapipath))
                 ' The whole response, including any trailing newline, becomes the base address,
@@ -730,7 +730,7 @@ Module publicvars
 
             Try
 
-                Dim urlapipath As String = "https://config.example/new+folder/donotdelete.txt?t=" & DateTime.Now.ToLocalTime
+                Dim urlapipath As String = If(System.Configuration.ConfigurationManager.AppSettings("NorriRia.ConfigFileUrl"), "https://config.example/new+folder/donotdelete.txt") & "?t=" & DateTime.Now.ToLocalTime
                 Dim webClientapi As New Net.WebClient()
                 Dim streamapi As StreamReader = New StreamReader(webClientapi.OpenRead(urlapipath))
                 _mainurlforapisetting = streamapi.ReadToEnd()

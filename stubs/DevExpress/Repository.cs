@@ -90,7 +90,7 @@ namespace DevExpress.XtraEditors.Controls
         public object this[int index] { get { return List[index]; } set { List[index] = value; } }
         internal Action Added;
         public int Add(object item) { int i = List.Add(item); Added?.Invoke(); return i; }
-        public void AddRange(object[] items) { foreach (var i in items) List.Add(i); Added?.Invoke(); }
+        public void AddRange(System.Collections.ICollection items) { foreach (var i in items) List.Add(i); Added?.Invoke(); }
         public void Clear() { List.Clear(); }
         public void Remove(object item) { List.Remove(item); }
         public void RemoveAt(int index) { List.RemoveAt(index); }
