@@ -101,7 +101,7 @@ Partial Public Class AddinModule
                     sheetExists = True
                     Exit For
                 End If
-                Marshal.ReleaseComObject(ws)
+                If Marshal.IsComObject(ws) Then Marshal.ReleaseComObject(ws)
             Next
             ' The base name is taken, so numbered names are tried from 1 upward. If "Stock Data"
             ' and "Stock Data 1" both exist, the loop ends with "Stock Data 2".
@@ -115,7 +115,7 @@ Partial Public Class AddinModule
                             sheetExists = True
                             Exit For
                         End If
-                        Marshal.ReleaseComObject(ws)
+                        If Marshal.IsComObject(ws) Then Marshal.ReleaseComObject(ws)
                     Next
                     ' The counter is incremented after the check, so sheetName still holds the
                     ' free name when the loop exits.
@@ -213,10 +213,10 @@ Partial Public Class AddinModule
 
             ' Release COM objects
             If Not worksheet Is Nothing Then
-                Marshal.ReleaseComObject(worksheet)
+                If Marshal.IsComObject(worksheet) Then Marshal.ReleaseComObject(worksheet)
             End If
             If Not workbook Is Nothing Then
-                Marshal.ReleaseComObject(workbook)
+                If Marshal.IsComObject(workbook) Then Marshal.ReleaseComObject(workbook)
             End If
         End Try
 

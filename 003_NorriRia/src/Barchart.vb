@@ -182,7 +182,7 @@ Module Barchart
                     End If
                 Catch
                 Finally
-                    System.Runtime.InteropServices.Marshal.ReleaseComObject(objExcel)
+                    If System.Runtime.InteropServices.Marshal.IsComObject(objExcel) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(objExcel)
                 End Try
                 Return tempval
             End If

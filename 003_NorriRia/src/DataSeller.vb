@@ -623,8 +623,8 @@ Public MustInherit Class DataSeller
 
         ' Releases the two Range objects created here so their COM references do not wait for
         ' garbage collection.
-        Runtime.InteropServices.Marshal.ReleaseComObject(myResultsPosition)
-        Runtime.InteropServices.Marshal.ReleaseComObject(rng)
+        If Runtime.InteropServices.Marshal.IsComObject(myResultsPosition) Then Runtime.InteropServices.Marshal.ReleaseComObject(myResultsPosition)
+        If Runtime.InteropServices.Marshal.IsComObject(rng) Then Runtime.InteropServices.Marshal.ReleaseComObject(rng)
     End Sub
 
     ''' <summary>

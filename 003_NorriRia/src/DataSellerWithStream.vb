@@ -68,7 +68,7 @@ Public MustInherit Class DataSellerWithStream
 			Return Nothing
 		Finally
 			If xlF IsNot Nothing Then
-				Runtime.InteropServices.Marshal.ReleaseComObject(xlF)
+				If Runtime.InteropServices.Marshal.IsComObject(xlF) Then Runtime.InteropServices.Marshal.ReleaseComObject(xlF)
 				xlF = Nothing
 			End If
 		End Try

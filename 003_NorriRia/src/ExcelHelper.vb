@@ -872,7 +872,7 @@ Module ExcelHelper
         End Try
         ' The range passed in is released here, so the caller must not use its own reference to it
         ' afterwards.
-        Marshal.ReleaseComObject(range)
+        If Marshal.IsComObject(range) Then Marshal.ReleaseComObject(range)
 
     End Sub
 

@@ -480,7 +480,7 @@ Partial Public Class XLLModule1
             Finally
                 ' wf is a COM object obtained per call. Releasing it in Finally covers the
                 ' early license, symbol and argument returns as well.
-                Runtime.InteropServices.Marshal.ReleaseComObject(wf)
+                If Runtime.InteropServices.Marshal.IsComObject(wf) Then Runtime.InteropServices.Marshal.ReleaseComObject(wf)
             End Try
         End Function
 
@@ -507,7 +507,7 @@ Partial Public Class XLLModule1
                 LogMessageToFile(ex)
                 Return "ERR"
             Finally
-                Runtime.InteropServices.Marshal.ReleaseComObject(wf)
+                If Runtime.InteropServices.Marshal.IsComObject(wf) Then Runtime.InteropServices.Marshal.ReleaseComObject(wf)
             End Try
         End Function
 

@@ -84,7 +84,7 @@ Partial Public Class XLLModule1
                 Finally
                     ' The WorksheetFunction COM reference is released even when RTD fails, so
                     ' Excel does not keep it alive.
-                    System.Runtime.InteropServices.Marshal.ReleaseComObject(worksheetFunction)
+                    If System.Runtime.InteropServices.Marshal.IsComObject(worksheetFunction) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(worksheetFunction)
                 End Try
 
                 ' check for valid license
