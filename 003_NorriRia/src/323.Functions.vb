@@ -133,7 +133,7 @@ Partial Public Class XLLModule1
         '
         'AdxExcelFunctionDescriptor173
         '
-        Me.AdxExcelFunctionDescriptor173.FunctionName = "SharesOutstanding"
+        Me.AdxExcelFunctionDescriptor173.FunctionName = "Shares_Outstanding"
         Me.AdxExcelFunctionDescriptor173.IsThreadSafe = True
         '
         'AdxExcelFunctionDescriptor174
@@ -1203,7 +1203,7 @@ Partial Public Class XLLModule1
         '
         'AdxExcelFunctionDescriptor1118
         '
-        Me.AdxExcelFunctionDescriptor1118.FunctionName = "EBITDAGrowthOneYear"
+        Me.AdxExcelFunctionDescriptor1118.FunctionName = "EBITDAOneYearGrowth"
         '
         'AdxExcelFunctionDescriptor1119
         '
@@ -1725,7 +1725,7 @@ Partial Public Class XLLModule1
         '
         'AdxExcelFunctionDescriptor1194
         '
-        Me.AdxExcelFunctionDescriptor1194.FunctionName = "LastUpdatedIvMxls"
+        Me.AdxExcelFunctionDescriptor1194.FunctionName = "LastUpdatedIvIxretra"
         Me.AdxExcelFunctionDescriptor1194.IsHidden = True
         '
         'AdxExcelFunctionDescriptor1195
@@ -1735,7 +1735,7 @@ Partial Public Class XLLModule1
         '
         'AdxExcelFunctionDescriptor1196
         '
-        Me.AdxExcelFunctionDescriptor1196.FunctionName = "LastUpdatedIvrpMxls"
+        Me.AdxExcelFunctionDescriptor1196.FunctionName = "LastUpdatedIvrpIxretra"
         Me.AdxExcelFunctionDescriptor1196.IsHidden = True
         '
         'AdxExcelFunctionDescriptor1197

@@ -461,7 +461,7 @@ Inherits ADXXLLModule
         '
         'AdxExcelFunctionDescriptor172
         '
-        Me.AdxExcelFunctionDescriptor172.FunctionName = "OLD1_52Weeks_High"
+        Me.AdxExcelFunctionDescriptor172.FunctionName = "OLD1_52WeeksHigh"
         Me.AdxExcelFunctionDescriptor172.IsHidden = True
         '
         'AdxExcelFunctionDescriptor696

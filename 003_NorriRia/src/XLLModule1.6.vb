@@ -82,6 +82,7 @@ Partial Public Class XLLModule1
         Me.AdxExcelFunctionCategory_NorriRia_FundamentalsHistory.FunctionDescriptors.Add(Me.AdxExcelFunctionDescriptor1043)
         Me.AdxExcelFunctionCategory_NorriRia_FundamentalsHistory.FunctionDescriptors.Add(Me.AdxExcelFunctionDescriptor1044)
         Me.AdxExcelFunctionCategory_NorriRia_FundamentalsHistory.FunctionDescriptors.Add(Me.AdxExcelFunctionDescriptor1077)
+        Me.AdxExcelFunctionDescriptor1077.FunctionName = "hf_FundamentalValue"
         '
         'AdxExcelFunctionDescriptor281
         '

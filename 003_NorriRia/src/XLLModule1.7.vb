@@ -93,7 +93,7 @@ Partial Public Class XLLModule1
         '
         'AdxExcelFunctionDescriptor450
         '
-        Me.AdxExcelFunctionDescriptor450.FunctionName = "RSI"
+        Me.AdxExcelFunctionDescriptor450.FunctionName = "RelativeStrengthIndex"
         '
         'AdxExcelFunctionDescriptor451
         '
@@ -509,7 +509,7 @@ Partial Public Class XLLModule1
         '
         'AdxExcelFunctionDescriptor554
         '
-        Me.AdxExcelFunctionDescriptor554.FunctionName = "QM_Stream_PercentChange"
+        Me.AdxExcelFunctionDescriptor554.FunctionName = "QM_Stream_PercentageChange"
         '
         'AdxExcelFunctionDescriptor555
         '
@@ -517,7 +517,7 @@ Partial Public Class XLLModule1
         '
         'AdxExcelFunctionDescriptor556
         '
-        Me.AdxExcelFunctionDescriptor556.FunctionName = "QM_Stream_LastTradeDateTime"
+        Me.AdxExcelFunctionDescriptor556.FunctionName = "QM_Stream_LastTradeTime"
         '
         'AdxExcelFunctionDescriptor557
         '

@@ -241,7 +241,7 @@ Partial Public Class XLLModule1
 
 
         Public Shared Function FirstDayInQuarter(ByVal QuarterValue As Integer, ByVal YearValue As Integer) As Date
-            Return DateSerial(YearValue, Int(QuarterValue * 3) + 1, 1)
+            Return DateSerial(YearValue, Int(QuarterValue * 3) - 2, 1)
         End Function
 
         ''' <summary>
