@@ -715,6 +715,7 @@ Module publicvars
                 ' "X/" leads to a request for "X/urlstringfordatabase", so the stored text must
                 ' end with a separator.
                 _mainurlforapisetting = streamapi.ReadToEnd()
+                streamapi.Close()
 
 
                 _databaseConnectionString = Common.WebRequestHelper.GetShortString(_mainurlforapisetting & "urlstringfordatabase")
@@ -734,6 +735,7 @@ Module publicvars
                 Dim webClientapi As New Net.WebClient()
                 Dim streamapi As StreamReader = New StreamReader(webClientapi.OpenRead(urlapipath))
                 _mainurlforapisetting = streamapi.ReadToEnd()
+                streamapi.Close()
 
 
                 _databaseConnectionString = Common.WebRequestHelper.GetShortString(_mainurlforapisetting & "urlstringfordatabase")
