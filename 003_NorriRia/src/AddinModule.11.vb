@@ -101,12 +101,12 @@ Partial Public Class AddinModule
         ElseIf ExcelApp.WorksheetFunction.IsErr(pRange) = True Then    ' Error
             sCellVal = "Error"
 
-        ElseIf InStr(pRange.Text, "/") <> 0 And
+        ElseIf InStr(pRange.Text, "/") <> 0 AndAlso
             ExcelApp.WorksheetFunction.IsError(
                 DateValue(pRange.Text)) = False Then    ' Date
             sCellVal = "Date"
 
-        ElseIf InStr(1, pRange.Text, ":") <> 0 And _
+        ElseIf InStr(1, pRange.Text, ":") <> 0 AndAlso _
                ExcelApp.WorksheetFunction.IsError(TimeValue(pRange.Text)) = False Then    ' Time
             sCellVal = "Time"
 

@@ -410,7 +410,7 @@ Partial Public Class AddinModule
         MsgBox("Select a desired indicator from the menu dropdown.", MsgBoxStyle.Information, "NorriRia")
     End Sub
 
-    Private Sub AdxRibbonSplitButton8_OnClick(ByVal sender As System.Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles AdxRibbonSplitButton8.OnClick
+    Private Sub AdxRibbonSplitButton8_OnClick(ByVal sender As System.Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles AdxRibbonSplitButton8.OnClick, AdxRibbonSplitButton2.OnClick, AdxRibbonSplitButton11.OnClick
         MsgBox("Select a desired indicator from the menu dropdown.", MsgBoxStyle.Information, "NorriRia")
     End Sub
 

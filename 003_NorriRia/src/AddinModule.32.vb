@@ -115,7 +115,7 @@ Partial Public Class AddinModule
    from  [p_transaction_detail] t , p_user_portfolio_detail up , p_transaction_type_detail ttd , currency_detail c
   where up.portfolio_name='" & Replace(CStr(ExcelApp.Selection.value), "'", "''") & "' and up.user_portfolio_id=t.user_portfolio_id and up.user_id=1 and c.currency_id=t.currency_id and t.transaction_type_id=ttd.transaction_type_id ;"
 
-        dtnew = ReturnDBDataTable(transactionlisting, False, Nothing, "")
+        dtnew = ReturnDBDataTable_local(transactionlisting, False, Nothing, "")
         ' Output goes to the existing sheet for 1 or a new sheet for 2. Any other setting writes
         ' nothing.
         If My.Settings.result_location = 1 Then put_table_in_existing_sheet(dtnew, True)

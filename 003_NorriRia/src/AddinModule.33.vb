@@ -286,7 +286,7 @@ EndofCode:
     ''' Copies the selection to the clipboard as a bitmap and saves it as a GIF in the temp folder.
     ''' It then opens the social media form, which can read the path through twt_get_image_path.
     ''' </summary>
-    Private Sub AdxRibbonButton186_OnClick(ByVal sender As System.Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles AdxRibbonButton186.OnClick
+    Private Sub AdxRibbonButton186_OnClick(ByVal sender As System.Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles AdxRibbonButton186.OnClick, AdxRibbonSplitButton21.OnClick
         Try
             If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type2) = True Then
                 MsgBox(msg, vbSystemModal, "NorriRia")

@@ -22,7 +22,7 @@ Imports System.Web.UI
 Partial Public Class AddinModule
 	Inherits ADXAddinModule
 
-    Private Sub AdxRibbonSplitButton28_OnClick(sender As Object, control As IRibbonControl, pressed As Boolean) Handles SplitBtnGetOptionChains.OnClick, AdxRibbonSplitButton28.OnClick
+    Private Sub AdxRibbonSplitButton28_OnClick(sender As Object, control As IRibbonControl, pressed As Boolean) Handles SplitBtnGetOptionChains.OnClick, AdxRibbonSplitButton28.OnClick, AdxRibbonSplitButton38.OnClick
 
         ' The license is checked before anything else, so an unlicensed user never triggers a
         ' request or edits the sheet.

@@ -56,6 +56,7 @@ Partial Public Class AddinModule
             reqs = WebRequest.Create(testurl)
             reqs.Timeout = 1500
             Dim resp = DirectCast(reqs.GetResponse(), HttpWebResponse)
+            resp.Close()
             If resp.StatusCode = HttpStatusCode.OK Then
                 Try
                     BonusSkins.Register()

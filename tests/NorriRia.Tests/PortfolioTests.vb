@@ -1,0 +1,91 @@
+Imports System.Data.SQLite
+Imports System.IO
+Imports Xunit
+Imports Excel = Microsoft.Office.Interop.Excel
+
+' The portfolio jobs (Add Multiple, List and Delete Transactions; licence Type3) from the code
+' behind their checks: the local database methods on a database made from the shipped schema,
+' portfolio.sql, and the checks of a transaction row.
+<Collection("DataServer")>
+Public Class PortfolioTests
+
+    Private Shared ReadOnly Settings As Global.NorriRia.My.MySettings = Global.NorriRia.My.MySettings.Default
+
+    ''' <summary>Loads the add-in with My.Settings.portfolio_database_path naming a new database
+    ''' made from portfolio.sql, holding the portfolio "O'Neil Growth".</summary>
+    Private Shared Sub WithPortfolio(test As Action(Of Excel.Application, AddinModule))
+        Dim folder = New DirectoryInfo(Path.GetDirectoryName(GetType(PortfolioTests).Assembly.Location))
+        While Not File.Exists(Path.Combine(folder.FullName, "NorriRia.sln"))
+            folder = folder.Parent
+        End While
+        Dim database = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".db")
+        Using connection As New SQLiteConnection("Data Source=" & database)
+            connection.Open()
+            Using command As New SQLiteCommand(File.ReadAllText(Path.Combine(folder.FullName, "003_NorriRia", "src", "portfolio.sql")) &
+                                               "INSERT INTO p_user_portfolio_detail (user_id, portfolio_name) VALUES (1, 'O''Neil Growth');", connection)
+                command.ExecuteNonQuery()
+            End Using
+        End Using
+        Try
+            ' After the start-up, which reloads the saved settings.
+            RibbonTests.WithAddin(Sub(app, host, addin)
+                                      Settings.portfolio_database_path = database
+                                      test(app, addin)
+                                  End Sub)
+        Finally
+            Settings.portfolio_database_path = ""
+            SQLiteConnection.ClearAllPools()
+            File.Delete(database)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LocalDatabaseMethodsAddFindAndDeleteTransactions()
+        WithPortfolio(Sub(app, addin)
+                          Assert.True(addin.Portfolio_Exists("O'Neil Growth"))
+                          Assert.False(addin.Portfolio_Exists("Income"))
+                          ' Add Multiple's insert: the ids come from the names by subselects.
+                          Assert.Equal(1, addin.RunDBandReturnSuccess_local("INSERT INTO p_transaction_detail (user_portfolio_id, currency_id, transaction_type_id, ticker_symbol, buyorsellprice, commission, tax, amount, created_date, updated_date, quantity, transaction_date) values ((select user_portfolio_id from p_user_portfolio_detail where portfolio_name='O''Neil Growth' and user_id='1'), (select currency_id from currency_detail where base_currency='EUR'), (select transaction_type_id from p_transaction_type_detail where transaction_type='Buy'), 'MSFT', 10.5, 1, 0, 106, '1700000000', '1700000000', 10, '03/15/2024');"))
+                          Assert.Equal(0, addin.RunDBandReturnSuccess_local("INSERT INTO no_such_table VALUES (1);"))
+                          Assert.Equal("MSFT", addin.RunDBReturnValue_local("SELECT ticker_symbol FROM p_transaction_detail WHERE currency_id = 3 AND transaction_type_id = 1;"))
+                          ' Delete Transactions: the id is looked up, then deleted.
+                          Dim id = addin.RunDBScalarInt_local("SELECT transaction_id FROM [p_transaction_detail] LIMIT 1;")
+                          Assert.True(id >= 1)
+                          addin.RunDB_local("delete from p_transaction_detail where transaction_id='" & id & "'")
+                          Assert.Equal("", addin.RunDBReturnValue_local("SELECT ticker_symbol FROM p_transaction_detail;"))
+                      End Sub)
+    End Sub
+
+    ' List Transactions puts the table beside the selected cell, Unix times as dates.
+    <Fact>
+    Public Sub ListedTransactionsGoBesideTheSelectionWithTimesAsDates()
+        WithPortfolio(Sub(app, addin)
+                          addin.RunDBandReturnSuccess_local("INSERT INTO p_transaction_detail (user_portfolio_id, ticker_symbol, created_date) VALUES (1, 'AAPL', '1700000000');")
+                          Dim table = addin.ReturnDBDataTable_local("SELECT ticker_symbol As Symbol, created_date As [Created Date] FROM p_transaction_detail;")
+                          app.ActiveSheet.Range("A1").Select()
+                          addin.put_table_in_existing_sheet(table, True)
+                          Dim sheet = CType(app.ActiveSheet, Excel.Worksheet)
+                          Assert.Equal({"Symbol", "Created Date", "AAPL"}, {sheet.Range("B1").Value, sheet.Range("C1").Value, sheet.Range("B2").Value})
+                          Assert.Equal(New Date(2023, 11, 14), CDate(sheet.Range("C2").Value).Date)
+                      End Sub)
+    End Sub
+
+    ' The checks of a row of the Add Multiple template that show no message box.
+    <Fact>
+    Public Sub TransactionRowCheckMarksTheFirstBadCell()
+        WithPortfolio(Sub(app, addin)
+                          Dim sheet = CType(app.ActiveSheet, Excel.Worksheet)
+                          sheet.Range("A2").Value = 12
+                          Assert.False(addin.ValidateTransactionRow(2, 1))
+                          Assert.Equal(45, CInt(sheet.Range("A2").Interior.ColorIndex))
+
+                          sheet.Range("A3").Value = "O'Neil Growth"
+                          sheet.Range("A3").Interior.ColorIndex = 45
+                          sheet.Range("B3").Value = 42
+                          Assert.False(addin.ValidateTransactionRow(3, 1))
+                          Assert.Equal(CInt(Excel.XlColorIndex.xlColorIndexNone), CInt(sheet.Range("A3").Interior.ColorIndex))
+                          Assert.Equal(45, CInt(sheet.Range("B3").Interior.ColorIndex))
+                      End Sub)
+    End Sub
+
+End Class

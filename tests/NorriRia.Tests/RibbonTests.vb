@@ -1,0 +1,163 @@
+Imports AddinExpress.MSO
+Imports Xunit
+Imports Excel = Microsoft.Office.Interop.Excel
+
+' The ribbon's jobs (class AddinModule), loaded into the Excel stand-in as the host loads it, with
+' the local data stand-in for the vendors. The licence is always refused, so a licence-gated job
+' is tried from the code just behind its check.
+<Collection("DataServer")>
+Public Class RibbonTests
+
+    Private Shared ReadOnly Settings As Global.NorriRia.My.MySettings = Global.NorriRia.My.MySettings.Default
+
+    ''' <summary>Starts Excel with one workbook, loads the add-in as the host does, runs the test
+    ''' and closes Excel.</summary>
+    Friend Shared Sub WithAddin(test As Action(Of Excel.Application, ADXHost, AddinModule))
+        Dim app As New Excel.Application()
+        app.Workbooks.Add()
+        Dim host As New ADXHost(app)
+        Try
+            test(app, host, CType(host.LoadAddin(GetType(AddinModule)), AddinModule))
+        Finally
+            host.Shutdown()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AddinStartsWithItsRibbonAndDataSellers()
+        WithAddin(Sub(app, host, addin)
+                      Dim shown = host.RibbonControls(True).Select(Function(c) c.Name).ToList()
+                      Assert.Contains("mxlsChatGpt", shown)
+                      Assert.Contains("AdxRibbonBtnClearCache", shown)
+                      Assert.DoesNotContain("AdxRibbonButton182", shown)
+                      Assert.Same(addin, AddinModule.CurrentInstance)
+                      Assert.Same(app, addin.ExcelApp)
+                      Assert.Equal(New DataSeller() {publicvars.QuoteMedia, publicvars.Intrinio}, publicvars.DataSellers.ToArray())
+                      Assert.True(publicvars.AsyncCacheFileLoaded)
+                      Assert.False(Settings.guser)
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LicenseInformationOpensAndTellsThereIsNoLicence()
+        WithAddin(Sub(app, host, addin)
+                      Assert.True(host.Click("btLicense_OnClick"))
+                      Dim form = Windows.Forms.Application.OpenForms.OfType(Of license_information_new)().Single()
+                      Try
+                          Assert.Equal("No license information found", form.LabelControl1.Text)
+                          Assert.Equal("No Active Subscription Found", form.LabelControl6.Text)
+                      Finally
+                          form.Close()
+                      End Try
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PopularFunctionButtonWritesItsSampleFormula()
+        WithAddin(Sub(app, host, addin)
+                      app.ActiveSheet.Range("C3").Select()
+                      Assert.True(host.Click("btnPopularLastPrice"))
+                      Assert.Equal("=Last(""MSFT"")", app.ActiveSheet.Range("C3").Formula)
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CreateExampleAddsAStockDataSheetUnderAFreeName()
+        WithAddin(Sub(app, host, addin)
+                      Assert.True(host.Click("AdxRibbonBtnCreateExample"))
+                      Assert.True(host.Click("AdxRibbonBtnCreateExample"))
+                      Dim names = app.ActiveWorkbook.Worksheets.Cast(Of Excel.Worksheet)().Select(Function(s) CStr(s.Name)).ToList()
+                      Assert.Contains("Stock Data", names)
+                      Assert.Contains("Stock Data 1", names)
+                      Dim sheet = CType(app.ActiveWorkbook.Worksheets("Stock Data"), Excel.Worksheet)
+                      Assert.Equal("Symbol", sheet.Range("A1").Value)
+                      Assert.Equal("Daily Volatility", sheet.Range("H1").Value)
+                      Assert.Equal("MSFT", sheet.Range("A2").Value)
+                      Assert.Equal("JNJ", sheet.Range("A20").Value)
+                      Assert.StartsWith("=LAST(", CStr(sheet.Range("C2").Formula))
+                  End Sub)
+    End Sub
+
+    ' Historical prices, option chains, statements and the data utilities all end in
+    ' get_url_value1: the vendor's CSV written where DownloadedDataPlacement says.
+    <Fact>
+    Public Sub DownloadWritesTheVendorTableToANewSheetOrBelowTheSelection()
+        WithAddin(Sub(app, host, addin)
+                      Dim first = CType(app.ActiveSheet, Excel.Worksheet)
+                      first.Range("B2").Value = "aapl"
+                      first.Range("B3").Value = "MSFT"
+                      first.Range("B2:B3").Select()
+                      Dim url = publicvars.mainurlforapisetting & "1YearPrice_d_mult/" & genericitems.CleanListOfStocks()
+                      Assert.EndsWith("/AAPL+MSFT", url)
+
+                      Settings.DownloadedDataPlacement = "Sheet"
+                      addin.get_url_value1(url, True, "Daily Prices")
+                      Dim added = CType(app.ActiveSheet, Excel.Worksheet)
+                      Assert.NotSame(first, added)
+                      Assert.Equal({"Date", "AAPL", "MSFT"}, {added.Range("A1").Value, added.Range("B1").Value, added.Range("C1").Value})
+                      Assert.True(CDbl(added.Range("B2").Value) > 0)
+                      Assert.NotNull(added.Range("A200").Value)
+
+                      first.Activate()
+                      first.Range("B2:B3").Select()
+                      Settings.DownloadedDataPlacement = "Selection"
+                      addin.get_url_value1(url)
+                      Assert.Equal("Date", first.Range("C4").Value)
+                      Assert.Equal("MSFT", first.Range("E4").Value)
+                      Assert.True(CDbl(first.Range("E5").Value) > 0)
+                  End Sub)
+    End Sub
+
+    ' Run Indicator Groups (frm_grouprun -> RunMultipleIndicators) asks for the ranges, stores them
+    ' in the settings and runs each indicator on them with its default values; the results go in
+    ' the first free columns of the row.
+    <Fact>
+    Public Sub IndicatorsOnThePriceRangeGoInTheNextFreeColumns()
+        WithAddin(Sub(app, host, addin)
+                      Dim sheet = CType(app.ActiveSheet, Excel.Worksheet)
+                      Dim closes = Enumerable.Range(0, 40).Select(Function(i) 100.0 + i Mod 7 - i / 4).ToArray()
+                      For i = 0 To 39
+                          sheet.Cells(i + 2, 1).Value = closes(i) - 1
+                          sheet.Cells(i + 2, 2).Value = closes(i) + 2
+                          sheet.Cells(i + 2, 3).Value = closes(i) - 2
+                          sheet.Cells(i + 2, 4).Value = closes(i)
+                          sheet.Cells(i + 2, 5).Value = 1000 + i
+                      Next
+                      Settings.OHLCDataRange = "$A$2:$D$41"
+                      Settings.VolumeDataRange = "$E$2:$E$41"
+                      Settings.DataSheetName = sheet.Name
+                      Settings.ResultCellSheet = sheet.Name
+                      addin.SetupEnvForMulti()
+
+                      addin.PlaceTechResultMulti(sheet.Range("A2"), addin.SMA1(), 1, "Simple Moving Average")
+                      addin.PlaceTechResultMulti(sheet.Range("A2"), addin.BBANDS1(), 3, "Upper Band", "Middle Band", "Lower Band")
+
+                      Assert.Equal({"Simple Moving Average", "Upper Band", "Middle Band", "Lower Band"},
+                                   {sheet.Range("F1").Value, sheet.Range("G1").Value, sheet.Range("H1").Value, sheet.Range("I1").Value})
+                      ' The newest row is on top: its 30-day average, 11 values in all for 40 rows.
+                      Assert.Equal(closes.Take(30).Average(), CDbl(sheet.Range("F2").Value), 6)
+                      Assert.Equal(closes.Skip(10).Take(30).Average(), CDbl(sheet.Range("F12").Value), 6)
+                      Assert.Null(sheet.Range("F13").Value)
+                      Assert.Equal(closes.Take(5).Average(), CDbl(sheet.Range("H2").Value), 6)
+                      Assert.True(CDbl(sheet.Range("G2").Value) > CDbl(sheet.Range("H2").Value))
+                      Assert.True(CDbl(sheet.Range("I2").Value) < CDbl(sheet.Range("H2").Value))
+                  End Sub)
+    End Sub
+
+    ' The screeners read the vendor's CSV into a typed table before frm_screener shows it.
+    <Fact>
+    Public Sub ScreenerDataComesTypedAndAMissingFileGivesAnEmptyTable()
+        WithAddin(Sub(app, host, addin)
+                      Dim url = Configuration.ConfigurationManager.AppSettings("NorriRia.ScreenerDataUrl") & "fundamental_screener_data.csv"
+                      Dim data = addin.get_url_value_data_table_withProperDataType(url)
+                      Assert.True(data.Rows.Count > 10)
+                      Assert.Equal(GetType(String), data.Columns("Symbol").DataType)
+                      Assert.Equal(GetType(Double), data.Columns("Price").DataType)
+                      Assert.True(CDbl(data.Rows(0)("Price")) > 0)
+
+                      Dim missing = addin.get_url_value_data_table_withProperDataType(url & ".none")
+                      Assert.Equal(0, missing.Columns.Count)
+                  End Sub)
+    End Sub
+
+End Class
