@@ -98,10 +98,11 @@ Public Module Backend
         Next
         f("getCacheValues") = Function(r, s) Text("60#3200#9000")
         f("set_user_password") = Function(r, s)
-                                     Passwords(s(1) & "/" & s(3)) = s(2)
+                                     ' The password comes compressed as the add-in compresses it (gzip, base64, "/" as "norriRia"): kept plain.
+                                     Passwords(s(1) & "/" & s(3)) = New IO.StreamReader(New IO.Compression.GZipStream(New IO.MemoryStream(Convert.FromBase64String(s(2).Replace("norriRia", "/"))), IO.Compression.CompressionMode.Decompress)).ReadToEnd()
                                      Return Text("True")
                                  End Function
-        ' Stored as the add-in's DecryptPassword expects: the compressed text's first three characters moved to the end.
+        ' Given back as the add-in's DecryptPassword expects: the password's first three characters moved to the end.
         f("get_user_password") = Function(r, s)
                                      Dim p = ""
                                      If Not Passwords.TryGetValue(s(1) & "/" & s(2), p) OrElse p.Length < 3 Then Return Text("")
