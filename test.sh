@@ -5,6 +5,9 @@
 set -u
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
+# The add-in keeps its options, cache, log and user settings under the user's folders: new ones
+# for each run, as on a new machine.
+export XDG_CONFIG_HOME=$(mktemp -d) XDG_DATA_HOME=$(mktemp -d)
 
 dotnet build NorriRia.sln -c Debug -nologo -v q -clp:ErrorsOnly || { echo "build failed"; echo "0 passed, 1 failed"; exit 1; }
 
@@ -18,7 +21,7 @@ for project in tests/*/; do
   name=$(basename "$project")
   dll="$project/bin/Debug/net48/$name.dll"
   [ -f "$dll" ] || { echo "missing $dll"; failed=$((failed + 1)); continue; }
-  out=$("${wrap[@]}" mono "$runner" "$dll" -noshadow 2>&1)
+  out=$(timeout 1800 "${wrap[@]}" mono "$runner" "$dll" -noshadow 2>&1)
   echo "$out" | grep -vE '^\s+at |^\s*$'
   summary=$(echo "$out" | grep -oE 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+' | tail -1)
   if [ -z "$summary" ]; then failed=$((failed + 1)); continue; fi

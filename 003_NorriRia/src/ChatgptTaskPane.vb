@@ -97,7 +97,7 @@ Public Class ChatgptTaskPane
     End Sub
 
     ' Handle mouse enter to properly focus WebBrowser for scrolling
-    Private Sub WebControl1_MouseEnter(sender As System.Object, e As System.EventArgs)
+    Private Sub WebControl1_MouseEnter(sender As System.Object, e As System.EventArgs) Handles WebControl1.MouseEnter
         ' Ensures the control has focus to receive wheel events
         WebControl1.Focus()
     End Sub

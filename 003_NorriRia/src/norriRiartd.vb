@@ -130,7 +130,7 @@ Public Class norriRiartd
         Dim indicator = TryCast(sender, ADXRTDTopic)
         ' An unset Date has year 1, so this check applies only after a message time has been
         ' stored.
-        If publicvars.qmTimeOfLastMessage.Year > 1 And (Date.Now - publicvars.qmTimeOfLastMessage).Seconds > 300 Then
+        If publicvars.qmTimeOfLastMessage.Year > 1 And (Date.Now - publicvars.qmTimeOfLastMessage).TotalSeconds > 300 Then
             AddinModule.CurrentInstance.RefreshAllVBA()
             Return ("Connection Lost")
         End If
@@ -188,7 +188,7 @@ Public Class norriRiartd
         End Select
         Return publicvars.QuoteMedia.RTDCacheGet(symbol, metric)
     End Function
-    Private Function AdxrtdTopic2_RefreshData(ByVal sender As Object) As Object
+    Private Function AdxrtdTopic2_RefreshData(ByVal sender As Object) As Object Handles AdxrtdTopic2.RefreshData
 
         Dim topic = TryCast(sender, ADXRTDTopic)
         Dim symbol = topic.String02.ToUpper
@@ -208,7 +208,7 @@ Public Class norriRiartd
 
     End Function
 
-    Private Sub AdxrtdTopic2_Connect(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub AdxrtdTopic2_Connect(ByVal sender As Object, ByVal e As System.EventArgs) Handles AdxrtdTopic2.Connect
         Barchart.ConnectBarchart()
     End Sub
 

@@ -353,6 +353,7 @@ Public Class FileApplicationOptions
 			Dim myWebClient = New WebClient()
 			Dim reader = New StreamReader(myWebClient.OpenRead(mainurlforapisettingFileUrl))
 			_mainurlforapisetting = reader.ReadToEnd
+			reader.Close()
 			' The response text is used unchanged as a prefix, so any trailing newline in it
 			' becomes part of both the host and this request.
 			_databaseConnectionString = WebRequestHelper.GetShortString(_mainurlforapisetting & "urlstringfordatabase")

@@ -1,0 +1,182 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports AddinExpress.MSO
+Imports Newtonsoft.Json.Linq
+Imports NorriRia.Common.NorriRia.Common.CloudStorage
+Imports Xunit
+Imports Excel = Microsoft.Office.Interop.Excel
+
+' Test helper: Excel's part for the add-in's panes and RTD server: the Excel stand-in's Application
+' with a workbook, the add-in loaded into it by the framework stand-in's host as Excel loads it
+' (its start creates publicvars.QuoteMedia), and the add-in's release after the tests.
+Public Class ExcelWithAddinFixture
+    Implements IDisposable
+
+    Public ReadOnly Application As New Excel.Application()
+    Public ReadOnly Host As ADXHost
+
+    Public Sub New()
+        Application.Workbooks.Add()
+        Host = New ADXHost(Application)
+        Host.LoadAddin(GetType(AddinModule))
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Host.Shutdown()
+    End Sub
+End Class
+
+' The settings dialog, the AI pane and the RTD server with the QuoteMedia stream behind it, as the
+' add-in joins them. The licence is refused, so the streaming that the add-in's start runs only when
+' it is licensed is started here from the code just behind that check.
+<Collection("DataServer")>
+Public Class FormsAndRtdTests
+    Implements IClassFixture(Of ExcelWithAddinFixture)
+
+    Private Const RtdServer = "NorriRia.norriRiartd"
+    Private ReadOnly _excel As ExcelWithAddinFixture
+
+    Public Sub New(excel As ExcelWithAddinFixture)
+        _excel = excel
+    End Sub
+
+    Private Shared ReadOnly Property OptionsFile As String
+        Get
+            Return Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "NorriRia", "appsettings.json")
+        End Get
+    End Property
+
+    ''' <summary>Asks again until the answer satisfies done, for at most the given seconds.</summary>
+    Private Shared Function WaitFor(ask As Func(Of Object), done As Func(Of Object, Boolean), seconds As Integer) As Object
+        Dim deadline = Date.UtcNow.AddSeconds(seconds)
+        Dim value = ask()
+        While Not done(value) AndAlso Date.UtcNow < deadline
+            Threading.Thread.Sleep(250)
+            value = ask()
+        End While
+        Return value
+    End Function
+
+    <Fact>
+    Public Sub SettingsDialogSavesTheRealTimeChoiceToTheOptionsFileAndShowsItWhenOpenedAgain()
+        ' The Barchart module loads the options file when it is first used: first used inside the
+        ' dialog's handler, it reloads the file over the choice being saved. Here it is in use
+        ' before the dialog opens, as after any Barchart job.
+        Dim before As Boolean = Barchart.RTDIsActive
+        Dim options = New ApplicationOptions()
+        options.Load()
+        Try
+            Using dialog = New frm_app_settings(options, New QuoteMediaPasswordStorage(options))
+                dialog.Show()
+                Assert.Equal(before, dialog.CheckEdit_Barchart_RTD.Checked)
+                ' What a click sets (under Mono, setting Checked raises no CheckStateChanged).
+                dialog.CheckEdit_Barchart_RTD.CheckState = If(before, CheckState.Unchecked, CheckState.Checked)
+            End Using
+            Assert.Equal(Not before, CBool(JObject.Parse(File.ReadAllText(OptionsFile))("BarChartUseRealTime")))
+
+            options.BarChartUseRealTime = before
+            Dim reopened = New ApplicationOptions()
+            reopened.Load()
+            Using dialog = New frm_app_settings(reopened, New QuoteMediaPasswordStorage(reopened))
+                dialog.Show()
+                Assert.Equal(Not before, dialog.CheckEdit_Barchart_RTD.Checked)
+                dialog.CheckEdit_Barchart_RTD.CheckState = If(before, CheckState.Checked, CheckState.Unchecked)
+            End Using
+        Finally
+            If options.BarChartUseRealTime <> before Then
+                options.BarChartUseRealTime = before
+                options.Save()
+            End If
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AiPaneAnswersThePagesCallsWithTheSelectedCellsAndKeepsTheKeyItIsGiven()
+        Dim sheet As Excel.Worksheet = _excel.Application.ActiveSheet
+        sheet.Range("B2").Value2 = "Symbol"
+        sheet.Range("C2").Value2 = "Last"
+        sheet.Range("B3").Value2 = "MSFT"
+        sheet.Range("C3").Value2 = 412.5
+        sheet.Range("B2:C3").Select()
+        Dim options = New ApplicationOptions()
+        options.Load()
+        Dim savedKey = options.ChatGPTApiKey
+        Try
+            Dim pane = CType(AddinModule.CurrentInstance.AdxExcelTaskPanesCollectionItemChatGpt.TaskPaneInstance, ChatgptTaskPane)
+            pane.Show()
+
+            Dim json = JObject.Parse(CStr(pane.WebView1.InvokeJSExtension("GetActiveRangeData")))
+            Assert.Equal({"Symbol", "Last", "MSFT", "412.5"}, json("data").SelectMany(Function(row) row.Values(Of String)()).ToArray())
+
+            pane.WebView1.InvokeJSExtension("saveOpenAIKey", "sk-test-123")
+            Dim reloaded = New ApplicationOptions()
+            reloaded.Load()
+            Assert.Equal("sk-test-123", reloaded.ChatGPTApiKey)
+            pane.WebView1.InvokeJSExtension("excelChatWrapperReady")
+            Assert.Contains(pane.WebView1.QueuedScripts, Function(script) script.Contains("setOpenAIKey_Wrapper('sk-test-123')"))
+        Finally
+            options.ChatGPTApiKey = savedKey
+            options.Save()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub QuoteMediaStreamFillsTheCacheThatTheRtdServerAnswersFrom()
+        Dim options = New ApplicationOptions()
+        options.Load()
+        options.QuoteMediaUser = "streamer"
+        options.QuoteMediaPassword = "secret"
+        options.QuoteMediaWebMasterId = "102926"
+        options.QuoteMediaIsActive = True
+        Dim quoteMedia = publicvars.QuoteMedia
+        Try
+            publicvars.QuoteMedia = Nothing
+            Assert.Equal("QuoteMedia service is down", _excel.Host.Rtd(RtdServer, "", {"RealTime", "MSFT", "LAST", "1"}))
+            publicvars.QuoteMedia = quoteMedia
+            ' A formula asks before the symbol streams: the symbol is queued and the cell waits.
+            Assert.Equal("Please Refresh", _excel.Host.Rtd(RtdServer, "", {"RealTime", "msft", "last", "1"}))
+            Assert.True(quoteMedia.IsRTDSymbolQueued("MSFT"))
+
+            quoteMedia.StartStreaming()
+            Dim last = WaitFor(Function() quoteMedia.GetLast("MSFT"), Function(v) v IsNot Nothing, 30)
+            Assert.Equal(SymbolStatus.Online, quoteMedia.GetRtdSymbolStatus("MSFT"))
+            Assert.True(CDbl(last) > 0)
+
+            Dim cell = _excel.Host.Rtd(RtdServer, "", {"RealTime", "MSFT", "LAST", "1"})
+            Assert.IsType(Of Double)(cell)
+            Assert.Equal(CDbl(quoteMedia.RTDCacheGet("MSFT", "LAST")), CDbl(cell))
+            ' The indicator topic reaches the RTI engine, whose series the stream feeds.
+            Dim status = WaitFor(Function() _excel.Host.Rtd(RtdServer, "", {"RealTimeIndicator", RtiEngine.BuildTopic("status", "MSFT", 3, 1, "", "", "")}),
+                                 Function(v) CStr(v).Contains("streaming, last trade"), 10)
+            Assert.Contains("streaming, last trade", CStr(status))
+            ' The Barchart indicator topic is served too: a symbol its feed has not sent is "NA".
+            Assert.Equal("NA", _excel.Host.Rtd(RtdServer, "", {"RealTimeTech", "ZZZZ", "RSI", "14"}))
+        Finally
+            publicvars.QuoteMedia = quoteMedia
+            quoteMedia.StopStreaming()
+            ' The last message time left behind would make later RealTime cells report a lost
+            ' connection once it is five minutes old.
+            Threading.Thread.Sleep(1000)
+            publicvars.qmTimeOfLastMessage = Nothing
+            options.QuoteMediaIsActive = False
+            options.QuoteMediaUser = ""
+            options.QuoteMediaPassword = ""
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub QuoteMediaRefusesEmptyCredentials()
+        Dim options = New ApplicationOptions()
+        options.Load()
+        options.QuoteMediaUser = ""
+        options.QuoteMediaPassword = ""
+        Try
+            Assert.False(publicvars.QuoteMedia.ValidateCredentials("", "secret", "102926"))
+            Assert.False(publicvars.QuoteMedia.ValidateCredentials("user", "", "102926"))
+            Assert.Null(publicvars.QuoteMedia.GetSessionId(forceNew:=True))
+            Assert.True(publicvars.QuoteMedia.ValidateCredentials("user", "secret", "102926"))
+        Finally
+            QouteMediaAuthenticationProviderShareSidDecorator.GetInstance(Nothing, Nothing).ForgetBackoff()
+        End Try
+    End Sub
+End Class
