@@ -196,7 +196,8 @@ Partial Public Class AddinModule
 
 
     Private Sub mxlsSearchAndHelp_OnClick(ByVal sender As Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles mxlsSearchAndHelp.OnClick
-        System.Diagnostics.Process.Start("https://www.vendor.example/functions")
+        ' The help hub: function search, FAQs and server status, as the button's tip says.
+        Call New NorriRia.Forms.frm_user_help().Show()
     End Sub
 
     Private Sub AddinModule_OnError(e As ADXErrorEventArgs) Handles Me.OnError
