@@ -1208,7 +1208,7 @@ Public Class NorriRiaTrading
         End If
 
         Dim duration_options As List(Of String)
-        If side = "LIMIT" Then
+        If type = "LIMIT" Then
             duration_options = New List(Of String) From {"DAY", "GTC", "EXT AM", "EXT PM", "EXTENDED HOURS", "GTC+EXTENDED"}
         Else
             duration_options = New List(Of String) From {"DAY", "GTC", "GTC+EXTENDED"}
@@ -1249,7 +1249,7 @@ Public Class NorriRiaTrading
             final_url = String.Join(space, {side, sideModified + quantity.ToString(), symbol_details, "MKT", duration_tos, openclose})
         ElseIf type = "LIMIT" Then
             final_url = String.Join(space, {side, sideModified + quantity.ToString(), symbol_details, "@" + price.ToString(), "LMT", duration_tos, openclose})
-        ElseIf type = "STOPLIMIT" Then
+        ElseIf type = "STOP" Then
             final_url = String.Join(space, {side, sideModified + quantity.ToString(), symbol_details, "STP", price.ToString(), duration_tos, openclose})
         Else
             If price = 0 Or trigger_price = 0 Then Return "Please enter both - price and trigger price"

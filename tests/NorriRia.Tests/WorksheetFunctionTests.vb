@@ -90,7 +90,11 @@ Public Class WorksheetFunctionTests
         ' Behind the check: the thinkorswim order text and the Tradier trade link.
         Assert.Equal("BUY +2 AAPL 100 18 DEC 26 250 CALL @3.5 LMT  [TO OPEN]", Behind(GetType(NorriRia.NorriRiaTrading.XLLContainer), "SingleLegTradeTos", "options", symbol, 2, "buytoopen", "limit", 3.5, 0.0, "day"))
         Assert.Equal("SELL -5 MSFT MKT  [TO CLOSE]", Behind(GetType(NorriRia.NorriRiaTrading.XLLContainer), "SingleLegTradeTos", "equity", "msft", 5, "sell", "market", 0.0, 0.0, "day"))
-        Assert.Equal("For a buy order, price must be greater than or equal to trigger price", Behind(GetType(NorriRia.NorriRiaTrading.XLLContainer), "SingleLegTradeTos", "equity", "msft", 5, "buy", "stop", 10.0, 11.0, "day"))
+        Assert.Equal("For a buy order, price must be greater than or equal to trigger price", Behind(GetType(NorriRia.NorriRiaTrading.XLLContainer), "SingleLegTradeTos", "equity", "msft", 5, "buy", "stoplimit", 10.0, 11.0, "day"))
+        Assert.Equal("BUY +5 MSFT STP 10  [TO OPEN]", Behind(GetType(NorriRia.NorriRiaTrading.XLLContainer), "SingleLegTradeTos", "equity", "msft", 5, "buy", "stop", 10.0, 0.0, "day"))
+        ' Extended hours are open to limit orders only.
+        Assert.Equal("SELL -5 MSFT @10 LMT EXT AM [TO CLOSE]", Behind(GetType(NorriRia.NorriRiaTrading.XLLContainer), "SingleLegTradeTos", "equity", "msft", 5, "sell", "limit", 10.0, 0.0, "ext am"))
+        Assert.Equal("Please enter a valid trade duration", Behind(GetType(NorriRia.NorriRiaTrading.XLLContainer), "SingleLegTradeTos", "equity", "msft", 5, "sell", "market", 0.0, 0.0, "ext am"))
         Assert.Equal("https://dash.tradier.com/tradelink?class=equity&symbol=msft&quantity=5&side=sell_short&type=limit&duration=gtc&price=310.5",
                      Behind(GetType(NorriRia.NorriRiaTrading.XLLContainer), "SingleLegTradeTradierLOgic", "equity", "MSFT", 5, "sellshort", "limit", "310.5", "", "gtc"))
         Assert.Equal("Please enter a valid trade side", Behind(GetType(NorriRia.NorriRiaTrading.XLLContainer), "SingleLegTradeTradierLOgic", "option", "MSFT", 5, "buy", "limit", "1", "", "day"))
