@@ -43,7 +43,7 @@ Partial Public Class AddinModule
             Try
                 ' eApp is still Nothing if CreateObject failed, and releasing Nothing throws, so
                 ' the release is wrapped in its own Try.
-                If Marshal.IsComObject(eApp) Then Marshal.ReleaseComObject(eApp)
+                Marshal.ReleaseComObject(eApp)
             Catch
             End Try
             ' Forces collection so the runtime wrapper of the separate Excel instance is let go

@@ -15,14 +15,14 @@ Partial Public Class XLLEconomicDataAdditionalModule
 
     'Excel Functions
 
-    ''' <summary>
-    ''' The container is created on first request and the same one is returned after that.
-    ''' </summary>
     Public Sub New()
         MyBase.New()
         InitializeComponent()
     End Sub
 
+    ''' <summary>
+    ''' The container is created on first request and the same one is returned after that.
+    ''' </summary>
     Public Overrides Function GetContainer() As IContainer
         If components Is Nothing Then
             components = New System.ComponentModel.Container

@@ -29,10 +29,6 @@ Partial Public Class XLLModule1
     Friend WithEvents AdxExcelParameterDescriptor386 As AddinExpress.MSO.ADXExcelParameterDescriptor
     Friend WithEvents AdxExcelParameterDescriptor387 As AddinExpress.MSO.ADXExcelParameterDescriptor
     Friend WithEvents AdxExcelParameterDescriptor388 As AddinExpress.MSO.ADXExcelParameterDescriptor
-''' <summary>
-''' Created on first request so the function and parameter descriptors have one container;
-''' GetParameterNames and GetParameterDescriptions search it.
-''' </summary>
 Public Sub New()
     MyBase.New()
     InitializeComponent()
@@ -40,6 +36,10 @@ End Sub
 
 Private components As System.ComponentModel.IContainer
 
+''' <summary>
+''' Created on first request so the function and parameter descriptors have one container;
+''' GetParameterNames and GetParameterDescriptions search it.
+''' </summary>
 Public Overrides Function GetContainer() As System.ComponentModel.IContainer
     If components Is Nothing Then
     components = New System.ComponentModel.Container
