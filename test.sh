@@ -12,17 +12,25 @@ export XDG_CONFIG_HOME=$(mktemp -d) XDG_DATA_HOME=$(mktemp -d)
 dotnet build NorriRia.sln -c Debug -nologo -v q -clp:ErrorsOnly || { echo "build failed"; echo "0 passed, 1 failed"; exit 1; }
 
 packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: *//')
-runner="$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
+runner_dir="$packages/xunit.runner.console/2.9.3/tools/net48"
+# Mono may crash while it unloads the tests' app domain, so the runner runs them in its own domain:
+# it is copied beside each test assembly, and that assembly's settings become the runner's own.
+# A crash reports no gdb backtrace, and a run that hangs is ended after its timeout.
+export MONO_DEBUG=no-gdb-backtrace MONO_CRASH_NOFILE=1
 wrap=()
 if [ -z "${DISPLAY:-}" ] && command -v xvfb-run >/dev/null; then wrap=(xvfb-run -a); fi
 
 passed=0; failed=0
 for project in tests/*/; do
   name=$(basename "$project")
-  dll="$project/bin/Debug/net48/$name.dll"
+  bin="$project/bin/Debug/net48"
+  dll="$bin/$name.dll"
   [ -f "$dll" ] || { echo "missing $dll"; failed=$((failed + 1)); continue; }
-  out=$(timeout 1800 "${wrap[@]}" mono "$runner" "$dll" -noshadow 2>&1)
-  echo "$out" | grep -vE '^\s+at |^\s*$'
+  cp "$runner_dir"/xunit.console.exe "$runner_dir"/xunit.runner.*.dll "$bin/"
+  if [ -f "$dll.config" ]; then cp "$dll.config" "$bin/xunit.console.exe.config"; else cp "$runner_dir/xunit.console.exe.config" "$bin/"; fi
+  log=$(mktemp)
+  timeout -k 30 900 "${wrap[@]}" mono "$bin/xunit.console.exe" "$dll" -noshadow -noappdomain </dev/null 2>&1 | tee "$log" | grep -vE '^\s+at |^\s*$'
+  out=$(cat "$log")
   summary=$(echo "$out" | grep -oE 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+' | tail -1)
   if [ -z "$summary" ]; then failed=$((failed + 1)); continue; fi
   read -r total errors fails skipped <<<"$(echo "$summary" | grep -oE '[0-9]+' | tr '\n' ' ')"

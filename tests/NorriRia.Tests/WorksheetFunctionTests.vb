@@ -194,6 +194,8 @@ Public Class WorksheetFunctionServerTests
 
             ' Behind the checks: QM_GetOptionChain's request as the request factory builds it.
             Dim auth = CType(GetType(NorriRia.DSQuoteMedia).GetField("_authenticationProvider", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), NorriRia.IAuthenticationProvider)
+            ' A sign-in that an earlier test's add-in failed (no user yet) must not hold this one back.
+            NorriRia.QouteMediaAuthenticationProviderShareSidDecorator.GetInstance(Nothing, Nothing).ForgetBackoff()
             Dim request = New NorriRia.DefaultQuoteMediaRequest(NorriRia.publicvars.QuoteMedia, auth, options, New NorriRia.ExcelProgressReporter(), Threading.CancellationToken.None)
             request.WithArgument("method", "getOptionQuotes")
             Dim validated = New NorriRia.ValidateGetOptionQuotesRequestDecorator(request)
