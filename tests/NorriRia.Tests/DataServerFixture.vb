@@ -26,8 +26,12 @@ Public Class DataServerFixture
         If folder Is Nothing Then Throw New FileNotFoundException("No NorriRia.sln above the test assembly.")
         Dim exe = Path.Combine(folder.FullName, "stubs", "DataServer", "bin", "Debug", "net48", "DataServer.exe")
         Environment.SetEnvironmentVariable("DDFPLUS_SERVER", $"127.0.0.1:{Port}")
-        _server = Process.Start(New ProcessStartInfo("mono", $"""{exe}"" {Port}") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        ' Both its outputs go through this process, so that the server holds no handle on the runner's
+        ' own output even if this process ends without stopping it.
+        _server = Process.Start(New ProcessStartInfo("mono", $"""{exe}"" {Port}") With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
+        AddHandler _server.ErrorDataReceived, Sub(s, e) If e.Data IsNot Nothing Then Console.Error.WriteLine(e.Data)
         _server.BeginOutputReadLine()
+        _server.BeginErrorReadLine()
         Dim deadline = Date.UtcNow.AddSeconds(30)
         Do
             Try
