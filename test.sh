@@ -30,8 +30,7 @@ for project in tests/*/; do
   if [ -f "$dll.config" ]; then cp "$dll.config" "$bin/xunit.console.exe.config"; else cp "$runner_dir/xunit.console.exe.config" "$bin/"; fi
   log=$(mktemp)
   timeout -k 30 900 "${wrap[@]}" mono "$bin/xunit.console.exe" "$dll" -noshadow -noappdomain </dev/null 2>&1 | tee "$log" | grep -vE '^\s+at |^\s*$'
-  out=$(cat "$log")
-  summary=$(echo "$out" | grep -oE 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+' | tail -1)
+  summary=$(grep -oE 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+' "$log" | tail -1)
   if [ -z "$summary" ]; then failed=$((failed + 1)); continue; fi
   read -r total errors fails skipped <<<"$(echo "$summary" | grep -oE '[0-9]+' | tr '\n' ' ')"
   passed=$((passed + total - errors - fails - skipped))

@@ -1,6 +1,5 @@
 Imports AddinExpress.MSO
 Imports Xunit
-Imports Excel = Microsoft.Office.Interop.Excel
 
 ' The start: the add-in loaded as the host program loads it (issue 12), on the local data stand-in.
 <Collection("DataServer")>
@@ -8,11 +7,7 @@ Public Class HostTests
 
     <Fact>
     Public Sub TheAddinStartsWithItsRibbonAndItsWorksheetFunctions()
-        Dim excelApp = New Excel.Application()
-        excelApp.Workbooks.Add()
-        Dim host = New ADXHost(excelApp)
-        Try
-            host.LoadAddin(GetType(NorriRia.AddinModule))
+        RibbonTests.WithAddin(Sub(app, host, addin)
             host.LoadXll(GetType(NorriRia.XLLModule1))
 
             Dim captions = host.RibbonControls(True).Select(Function(c) c.Caption).ToList()
@@ -23,9 +18,7 @@ Public Class HostTests
             Assert.Contains("FirstDayInMonth", names, StringComparer.OrdinalIgnoreCase)
             Assert.Contains("TFL_AbandonedBaby", names, StringComparer.OrdinalIgnoreCase)
             Assert.Equal(#3/1/2024#, host.CallFunction("FirstDayInMonth", {3.0, 2024.0}))
-        Finally
-            host.Shutdown()
-        End Try
+        End Sub)
     End Sub
 
 End Class

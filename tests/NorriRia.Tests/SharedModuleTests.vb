@@ -129,11 +129,7 @@ Public Class SharedModuleTests
 
     <Fact>
     Public Sub TheExcelHelpersPrintATableWithItsHeadersValuesAndABlankRow()
-        Dim excelApp = New Excel.Application()
-        excelApp.Workbooks.Add()
-        Dim host = New ADXHost(excelApp)
-        Try
-            host.LoadAddin(GetType(NorriRia.AddinModule))
+        RibbonTests.WithAddin(Sub(app, host, addin)
             Dim table = New DataTable()
             table.Columns.Add("Symbol")
             table.Columns.Add("Price", GetType(Double))
@@ -141,7 +137,7 @@ Public Class SharedModuleTests
             table.Rows.Add("AAPL", 150.5, "see" & vbLf & "notes")
             table.Rows.Add("MSFT", DBNull.Value, "https://example.com/msft")
 
-            Dim sheet As Excel.Worksheet = excelApp.ActiveSheet
+            Dim sheet As Excel.Worksheet = app.ActiveSheet
             sheet.Range("B5").Value2 = "left from an earlier print"
             Dim start As Excel.Range = sheet.Range("B2")
             ExcelHelper.PrintDataTable(table, start)
@@ -155,15 +151,13 @@ Public Class SharedModuleTests
 
             ExcelHelper.PrintDataTableToNewSheet(table, "Quotes")
             ExcelHelper.PrintDataTableToNewSheet(table, "Quotes")
-            Dim names = excelApp.ActiveWorkbook.Worksheets.Cast(Of Excel.Worksheet).Select(Function(s) s.Name).ToList()
+            Dim names = app.ActiveWorkbook.Worksheets.Cast(Of Excel.Worksheet).Select(Function(s) s.Name).ToList()
             Assert.Equal({"Quotes", "Quotes (1)"}, names.Skip(names.Count - 2).ToArray())
-            sheet = excelApp.ActiveSheet
+            sheet = app.ActiveSheet
             Assert.Equal("Quotes (1)", sheet.Name)
             Assert.Equal("Symbol", CStr(sheet.Range("A1").Value2))
             Assert.Equal("MSFT", CStr(sheet.Range("A3").Value2))
-        Finally
-            host.Shutdown()
-        End Try
+        End Sub)
     End Sub
 
 End Class
