@@ -226,7 +226,7 @@ Friend Partial Class XLLContainer
             ' spaces around them.
             Symbol = Trim(Symbol.ToUpper)
             ' Which cached list is searched depends on the LoadedSymbolsList setting.
-            Dim FullPath As String = GetTempFolder() + "\stk_lst" + My.Settings.LoadedSymbolsList + ".txt"
+            Dim FullPath As String = AddinModule.GetTempFolder() + "\stk_lst" + My.Settings.LoadedSymbolsList + ".txt"
             If Not File.Exists(FullPath) Then Return Nothing
             Using sr As New StreamReader(FullPath)
                 Dim LocCount As Integer = 0

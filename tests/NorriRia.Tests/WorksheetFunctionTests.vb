@@ -82,6 +82,22 @@ Public Class WorksheetFunctionTests
     End Sub
 
     <Fact>
+    Public Sub StockLocationFindsTheSymbolInTheListSavedWithMyLists()
+        Dim settings = NorriRia.My.MySettings.Default
+        Dim loaded = settings.LoadedSymbolsList
+        ' My Lists saves a list where frm_add_symbols keeps it, one symbol a line.
+        Dim list = NorriRia.AddinModule.GetTempFolder() & "\stk_lstTestList.txt"
+        IO.File.WriteAllLines(list, {"MSFT", "AAPL"})
+        settings.LoadedSymbolsList = "TestList"
+        Try
+            Assert.Equal(2, CInt(_host.CallFunction("StockLocation", {"aapl"})))
+        Finally
+            settings.LoadedSymbolsList = loaded
+            IO.File.Delete(list)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub TradingFunctionsBuildTheOrderTextAndTheTradeLink()
         Dim symbol = _host.CallFunction("NewSingleOSFormatOptionSymbol", {"AAPL Dec 18 '26 $250 Call"})
         Assert.Equal("aapl_18_Dec_26_250_Call", symbol)
