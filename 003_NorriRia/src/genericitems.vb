@@ -326,9 +326,9 @@ Module genericitems
         For Each Cell In AddinModule.CurrentInstance.ExcelApp.Selection
             If Not IsNumeric(Cell.value) Then
                 If Cell.value <> "" Then
-                    ' Values shorter than 8 characters are skipped; only longer ones are
-                    ' collected.
-                    If Len(Cell.VALUE) < 8 Then
+                    ' Values of 8 characters or more are skipped; only shorter ones (tickers)
+                    ' are collected.
+                    If Len(Cell.VALUE) >= 8 Then
                     Else
                         CleanListOfStocksIndex = CleanListOfStocksIndex & "+" & Cell.value.ToUpper
 

@@ -108,6 +108,21 @@ Public Class RibbonTests
                   End Sub)
     End Sub
 
+    ' The quick charts (MakeReadyMadeChart, codes 1 and 2) draw a series for each selected ticker.
+    <Fact>
+    Public Sub QuickChartDrawsASeriesForEachSelectedTicker()
+        WithAddin(Sub(app, host, addin)
+                      app.ActiveSheet.Range("B2").Value = "AAPL"
+                      app.ActiveSheet.Range("B3").Value = "MSFT"
+                      app.ActiveSheet.Range("B2:B3").Select()
+                      Using canvas As New chart_canvas With {.chart_Type_Val = "2"}
+                          canvas.Show()
+                          Dim chart As Object = canvas.SplitContainer1.Panel2.Controls(1)
+                          Assert.Equal(2, CInt(chart.Series.Count))
+                      End Using
+                  End Sub)
+    End Sub
+
     ' Run Indicator Groups (frm_grouprun -> RunMultipleIndicators) asks for the ranges, stores them
     ' in the settings and runs each indicator on them with its default values; the results go in
     ' the first free columns of the row.
