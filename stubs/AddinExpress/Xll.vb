@@ -120,7 +120,7 @@ Namespace AddinExpress.MSO
             container.Add(Me)
         End Sub
 
-        Public Property FunctionName As String
+        Public Property FunctionName As String = ""
         Public Property Description As String
         Public Property IsHidden As Boolean
         Public Property IsThreadSafe As Boolean

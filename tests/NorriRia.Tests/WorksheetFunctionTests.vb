@@ -98,6 +98,11 @@ Public Class WorksheetFunctionTests
     End Sub
 
     <Fact>
+    Public Sub ParameterNamesOfAFunctionAreListedWithTheirLength()
+        Assert.Equal("4=Data", _host.CallFunction("GetParameterNames", {"TFL_CounterAttack"}))
+    End Sub
+
+    <Fact>
     Public Sub TradingFunctionsBuildTheOrderTextAndTheTradeLink()
         Dim symbol = _host.CallFunction("NewSingleOSFormatOptionSymbol", {"AAPL Dec 18 '26 $250 Call"})
         Assert.Equal("aapl_18_Dec_26_250_Call", symbol)
