@@ -22,7 +22,7 @@ Public Module Compression
     End Function
 
     <Extension()> Public Function Decompress(str As String) As String
-        Using ms As New MemoryStream(Convert.FromBase64String(str))
+        Using ms As New MemoryStream(Convert.FromBase64String(Replace(str, "norriRia", "/")))
             Using gzipStream As New GZipStream(ms, CompressionMode.Decompress)
                 Using sr As New StreamReader(gzipStream)
                     Return sr.ReadToEnd()

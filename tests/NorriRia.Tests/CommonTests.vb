@@ -39,7 +39,7 @@ Public Class CommonTests
         Dim compressed = text.Compress()
 
         Assert.DoesNotContain("/", compressed)
-        Assert.Equal(text, compressed.Replace("norriRia", "/").Decompress())
+        Assert.Equal(text, compressed.Decompress())
         Assert.Equal(text, Compression.Unzip(Compression.Zip(text)))
     End Sub
 
