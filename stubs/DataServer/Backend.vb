@@ -228,8 +228,10 @@ Public Module Backend
                                    Return CsvReply({"Date"}.Concat(syms), times.Select(Function(t) Row({CObj(t.ToString("yyyy-MM-dd HH:mm", Inv))}.Concat(syms.Select(Function(x) CObj(PriceAt(x, t)))).ToArray())))
                                End Function
         f("1YearPrice_d_mult") = Function(r, s)
-                                     Dim syms = SymbolList(If(s.Length > 1, s(1), ""))
-                                     Return CsvReply({"Date"}.Concat(syms), TradingDays(MarketDay().AddYears(-1), MarketDay()).Select(Function(d) Row({CObj(d)}.Concat(syms.Select(Function(x) CObj(Close(x, d)))).ToArray())))
+                                     ' 1YearPrice_d_mult/{A+B}[/{n}]: the closes of a year, or of the last n trading days.
+                                     Dim syms = SymbolList(If(s.Length > 1, s(1), "")), n = CInt(Val(If(s.Length > 2, s(2), "0")))
+                                     Dim days = TradingDays(If(n > 0, MarketDay().AddDays(-2 * n - 7), MarketDay().AddYears(-1)), MarketDay())
+                                     Return CsvReply({"Date"}.Concat(syms), days.Skip(If(n > 0, Math.Max(0, days.Count - n), 0)).Select(Function(d) Row({CObj(d)}.Concat(syms.Select(Function(x) CObj(Close(x, d)))).ToArray())))
                                  End Function
         f("div_history") = Function(r, s) CsvReply({"Symbol", "Ex-Date", "Amount"}, SymbolList(If(s.Length > 1, s(1), "")).SelectMany(Function(x)
             Return TradingDays(MarketDay().AddYears(-3), MarketDay()).Where(Function(d) d.Month Mod 3 = 0 AndAlso d.Day <= 7 AndAlso d.DayOfWeek = DayOfWeek.Friday).Select(Function(d) Row(x, d, Close(x, d) * 0.005))

@@ -108,6 +108,18 @@ Public Class RibbonTests
                   End Sub)
     End Sub
 
+    ' Last 30 Trading Days (AdxRibbonButton6) asks for the last 30 days of the selected symbols.
+    <Fact>
+    Public Sub LastThirtyTradingDaysWritesThirtyRows()
+        WithAddin(Sub(app, host, addin)
+                      app.ActiveSheet.Range("B2").Value = "AAPL"
+                      app.ActiveSheet.Range("B2").Select()
+                      Settings.DownloadedDataPlacement = "Sheet"
+                      addin.get_url_value1(publicvars.mainurlforapisetting & "1YearPrice_d_mult/" & genericitems.CleanListOfStocks() & "/30", True, "Daily Prices")
+                      Assert.Equal(31, CInt(app.ActiveSheet.Range("A1").End(Excel.XlDirection.xlDown).Row))
+                  End Sub)
+    End Sub
+
     ' Run Indicator Groups (frm_grouprun -> RunMultipleIndicators) asks for the ranges, stores them
     ' in the settings and runs each indicator on them with its default values; the results go in
     ' the first free columns of the row.
