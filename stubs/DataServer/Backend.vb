@@ -39,9 +39,10 @@ Public Module Backend
         Return Date.TryParseExact(s, {"yyyy-M-d", "yyyyMMdd"}, Inv, Globalization.DateTimeStyles.None, d)
     End Function
 
+    ''' <summary>The dates in the path; a range may come in one segment as start^end.</summary>
     Private Function DatesIn(s As String()) As List(Of Date)
         Dim d As Date
-        Return s.Where(Function(x) ParseDate(x, d)).Select(Function(x)
+        Return s.SelectMany(Function(x) x.Split("^"c)).Where(Function(x) ParseDate(x, d)).Select(Function(x)
                                                                 ParseDate(x, d)
                                                                 Return d
                                                             End Function).ToList()
@@ -199,15 +200,22 @@ Public Module Backend
                                 Return Text(If(dates.Count = 0, "NA", If(IsTradingDay(dates(0)), "yes", "no")))
                             End Function
         f("get_next_expiry_strike") = Function(r, s)
-                                          ' get_next_expiry_strike/{symbol}/{n}/expiry|strike
+                                          ' get_next_expiry_strike/{symbol}/{offset}/expiry: 0 the next monthly expiration, 1 the one after, minus1 the last one before today.
+                                          ' get_next_expiry_strike/{symbol}/above_{price}_{k}|below_{price}_{k}|near_{price}/strike/{expiry|0}: the k-th strike above or below the price, or the nearest.
                                           If s.Length < 3 OrElse Not IsSymbol(s(1)) Then Return Text("NA")
-                                          Dim n = Math.Max(1, CInt(Val(s(2))))
                                           If s.Length > 3 AndAlso s(3).ToLower() = "strike" Then
-                                              Dim p = Close(s(1), LastTradingDay(MarketDay())), stepSize = StrikeStep(p)
-                                              Return Text(Num(Math.Ceiling(p / stepSize) * stepSize + (n - 1) * stepSize))
+                                              Dim m = Regex.Match(s(2), "^(above|below|near)_([0-9.]+)(?:_(\d+))?$", RegexOptions.IgnoreCase)
+                                              If Not m.Success Then Return Text("NA")
+                                              Dim p = Val(m.Groups(2).Value), stepSize = StrikeStep(p), k = Val(m.Groups(3).Value)
+                                              Select Case m.Groups(1).Value.ToLowerInvariant()
+                                                  Case "above" : Return Text(Num((Math.Floor(p / stepSize) + k) * stepSize))
+                                                  Case "below" : Return Text(Num((Math.Ceiling(p / stepSize) - k) * stepSize))
+                                              End Select
+                                              Return Text(Num(Math.Round(p / stepSize) * stepSize))
                                           End If
-                                          Dim e = Expirations(MarketDay()).Where(AddressOf IsMonthly).ElementAtOrDefault(n - 1)
-                                          Return Text(If(e = Nothing, "NA", e.ToString("yyyy-MM-dd", Inv)))
+                                          Dim all = Expirations(MarketDay().AddMonths(-3)).Concat(Expirations(MarketDay())).Where(AddressOf IsMonthly).Distinct().OrderBy(Function(x) x).ToList()
+                                          Dim i = all.FindIndex(Function(x) x >= MarketDay()) + CInt(Val(s(2).ToLowerInvariant().Replace("minus", "-")))
+                                          Return Text(If(i < 0 OrElse i >= all.Count, "NA", all(i).ToString("yyyy-MM-dd", Inv)))
                                       End Function
         f("optionGreeks") = Function(r, s)
                                 Dim under = "", expiry As Date, isCall As Boolean, strike As Double

@@ -108,6 +108,25 @@ Public Class VendorFamilyTests
         Assert.Equal("NA", price(#3/30/2024#, "Close"))
     End Sub
 
+    ' custom_dates_average sends its range in one segment, start^end.
+    <Fact>
+    Public Sub CustomDatesAverageIsTheMeanOfTheClosesInTheRange()
+        Dim closes = Enumerable.Range(1, 28).Select(Function(d) Fetched(Backend($"Historical/AAPL/2024-03-{d:00}/Close/No"))).OfType(Of Double)()
+        Assert.Equal(closes.Average(), CDbl(Fetched(Backend("mxls_db_query/historical/AAPL/close/average/2024-03-01^2024-03-28"))), 2)
+    End Sub
+
+    ' StrikeNext sends its strike code as ServerStrikeSpec writes it from the last price;
+    ' ExpirationNext sends its offset as given.
+    <Fact>
+    Public Sub StrikeNextAndExpirationNextStepFromThePriceAndToday()
+        Dim last = CDbl(Fetched(Backend("get_LastPrice/AAPL")))
+        Dim spec = Function(code As String) GetType(Container).GetMethod("ServerStrikeSpec", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, {code, last})
+        Dim strike = Function(code As String) CDbl(Fetched(Backend($"get_next_expiry_strike/AAPL/{spec(code)}/strike/0")))
+        Assert.True(strike("-1") < last AndAlso last <= strike("0") AndAlso strike("0") < strike("1"))
+        Dim expiry = Function(offset As String) CDate(Fetched(Backend($"get_next_expiry_strike/AAPL/{offset}/expiry")))
+        Assert.True(Date.Today <= expiry("0") AndAlso expiry("0") < expiry("1"))
+    End Sub
+
     <Fact>
     Public Sub QuoteMediaSignsInAndItsQuoteBatchFillsTheCacheWithConsistentFigures()
         Dim options = New ApplicationOptions()
