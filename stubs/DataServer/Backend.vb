@@ -128,6 +128,12 @@ Public Module Backend
         f("stock_twits_access_code") = Function(r, s) Text(If(s.Length > 1, "tok" & CInt(Frac(s(1)) * 100000000).ToString("D8"), "NA"))
         f("singleLegTrade") = Function(r, s) Text($"Order ticket (not sent): {s(3)} {s(2)} {s(1)} {s(4)} {s(5)} via {s(6)}")
         f("singleLegTradeTradier") = Function(r, s) Text($"{r.Root}api/tradelink?class={s(1)}&symbol={s(2)}&quantity={s(3)}&side={s(4)}&type={s(5)}&option_symbol={s(6)}&price={s(7)}&stop={s(8)}&duration={s(9)}")
+        ' multilegtradetradier/{type}/{option symbol}/{quantity}/{side} for four legs ("default" when unused)/{duration}/{price}.
+        f("multilegtradetradier") = Function(r, s)
+                                        If s.Length < 16 Then Return Text("NA")
+                                        Dim legs = Enumerable.Range(0, 4).Where(Function(i) s(2 + 3 * i) <> "default").Select(Function(i) $"&option_symbol[{i}]={Uri.EscapeDataString(s(2 + 3 * i))}&quantity[{i}]={s(3 + 3 * i)}&side[{i}]={s(4 + 3 * i)}")
+                                        Return Text($"{r.Root}api/tradelink?class=multileg&type={s(1).ToLower()}&duration={s(14)}&price={s(15)}" & String.Join("", legs))
+                                    End Function
         f("tradelink") = Function(r, s) New Reply(Html("Trade ticket", String.Join("", r.Query.AllKeys.Select(Function(k) $"<p>{k}: {r.Q(k)}</p>"))), "text/html")
 
         ' Prices over dates.
@@ -380,7 +386,7 @@ Public Module Backend
     ''' <summary>unusual*Scan*/...: option contracts of the universe ranked by the scan's measure; the first number in the path is the row count.</summary>
     Private Function Unusual(s As String()) As Reply
         Dim n = CInt(Val(If(s.Skip(1).FirstOrDefault(Function(x) IsNumeric(x)), "10"))), k = String.Join("/", s).ToLowerInvariant(), today = LastTradingDay(MarketDay())
-        Dim putsOnly = s.Any(Function(x) x.ToLower() = "put"), callsOnly = s.Any(Function(x) x.ToLower() = "call")
+        Dim putsOnly = s.Any(Function(x) {"put", "p"}.Contains(x.ToLower())), callsOnly = s.Any(Function(x) {"call", "c"}.Contains(x.ToLower()))
         Dim rows = From x In Universe From c In {True, False} Where Not (putsOnly AndAlso c) AndAlso Not (callsOnly AndAlso Not c)
                    Let e = Expirations(today).First(AddressOf IsMonthly), p = Close(x, today), strike = Math.Round(p / StrikeStep(p)) * StrikeStep(p)
                    Let o = OptionValues(x, e, c, strike, today), vol = Math.Round(o("volume") * (0.5 + 3 * Frac(x & c & today.ToString("yyyyMMdd", Inv))))

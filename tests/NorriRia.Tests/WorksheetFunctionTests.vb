@@ -181,6 +181,20 @@ Public Class WorksheetFunctionServerTests
         Assert.Equal("RealGDP", status.Name)
     End Sub
 
+    ' opt_UnusualOptionVolScanEOD sends its call/put flag as "C" or "P".
+    <Fact>
+    Public Sub UnusualOptionVolumeScanOfCallsHoldsOnlyCalls()
+        Dim table = NorriRia.AddinModule.CurrentInstance.url_value_data_table(NorriRia.publicvars.mainurlforapisetting & "unusualOptionVolScanEOD/5/C/US/0")
+        Assert.Equal({"Call"}, table.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("Type"))).Distinct())
+    End Sub
+
+    ' TradeMultiLegTradier's request for a two-leg debit order: the answer becomes a link in its cell.
+    <Fact>
+    Public Sub MultiLegTradierOrderComesBackAsALink()
+        Dim answer = NorriRia.GroupCalls.FetchControlPlaneWrite(NorriRia.publicvars.mainurlforapisetting & "multilegtradetradier/DEBIT/AAPL261218C00250000/1/buytoopen/AAPL261218C00260000/1/selltoopen/default/0/default/default/0/default/day/1.5")
+        Assert.StartsWith("http", answer)
+    End Sub
+
     <Fact>
     Public Sub QuoteMediaOptionChainRowsMatchTheirContractSymbols()
         Dim options = New NorriRia.ApplicationOptions()
