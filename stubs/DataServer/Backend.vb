@@ -90,13 +90,21 @@ Public Module Backend
         Dim f As New Dictionary(Of String, Func(Of Req, String(), Reply))(StringComparer.OrdinalIgnoreCase)
         ' Licence, subscription and machine-code checks: never licensed.
         f("check_user") = Function(r, s) Text("False+0")
-        For Each name In {"machine_code_in_DB", "FSSubscriptionActive", "SubscriptionInfo", "activeclientversion"}
+        For Each name In {"machine_code_in_DB", "FSSubscriptionActive", "SubscriptionInfo"}
             f(name) = Function(r, s) Text("False")
         Next
-        ' No database stands behind this stand-in: the SQL routes find no rows.
-        For Each name In {"RunDB", "RunDBReturnValue", "urlstringfordatabase"}
+        ' The published client version: that of this build, which the add-in built with it is not older than.
+        f("activeclientversion") = Function(r, s) Text(GetType(Backend).Assembly.GetName().Version.ToString())
+        ' No database stands behind this stand-in: the SQL routes find no rows, but for the look-up of a
+        ' symbol in ticker_detail (SQL encoded as the add-in's EncodedQuery does), which finds a well-formed symbol.
+        For Each name In {"RunDB", "urlstringfordatabase"}
             f(name) = Function(r, s) Text("")
         Next
+        f("RunDBReturnValue") = Function(r, s)
+                                    Dim sql = If(s.Length > 1, s(1), "").Replace("Qspace", " ").Replace("QsingleQuote", "'")
+                                    Dim m = Regex.Match(sql, "ticker_detail where ticker_symbol='([^']*)'", RegexOptions.IgnoreCase)
+                                    Return Text(If(m.Success AndAlso IsSymbol(m.Groups(1).Value), m.Groups(1).Value.ToUpperInvariant(), ""))
+                                End Function
         f("getCacheValues") = Function(r, s) Text("60#3200#9000")
         f("set_user_password") = Function(r, s)
                                      ' The password comes compressed as the add-in compresses it (gzip, base64, "/" as "norriRia"): kept plain.

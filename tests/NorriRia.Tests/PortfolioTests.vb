@@ -70,6 +70,12 @@ Public Class PortfolioTests
                       End Sub)
     End Sub
 
+    ' Add Multiple's row check asks the backend whether it knows the row's symbol.
+    <Fact>
+    Public Sub AKnownSymbolIsFoundForPortfolios()
+        RibbonTests.WithAddin(Sub(app, host, addin) Assert.True(addin.Symbol_Exists_for_portfolios("AAPL")))
+    End Sub
+
     ' The checks of a row of the Add Multiple template that show no message box.
     <Fact>
     Public Sub TransactionRowCheckMarksTheFirstBadCell()

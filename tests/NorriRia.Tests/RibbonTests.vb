@@ -52,6 +52,37 @@ Public Class RibbonTests
                   End Sub)
     End Sub
 
+    ' Apply License checks the published client version first, then refuses a made-up code.
+    <Fact>
+    Public Sub ApplyLicenseRefusesAMadeUpCode()
+        WithAddin(Sub(app, host, addin)
+                      Assert.True(host.Click("AdxRibbonButton16"))
+                      Dim form = Windows.Forms.Application.OpenForms.OfType(Of ApplyLicense)().Single()
+                      Try
+                          form.TextEdit1.Text = "MADE-UP-CODE"
+                          Assert.Contains("This licence code is not valid.", MessagesWhile(AddressOf form.SimpleButton1.PerformClick))
+                      Finally
+                          If Not form.IsDisposed Then form.Close()
+                      End Try
+                  End Sub)
+    End Sub
+
+    ''' <summary>The texts of the message boxes shown while the action runs, each closed as it opens.</summary>
+    Friend Shared Function MessagesWhile(action As Action) As List(Of String)
+        Dim texts As New List(Of String)
+        Using timer As New Windows.Forms.Timer With {.Interval = 100}
+            AddHandler timer.Tick, Sub()
+                                       For Each box In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+                                           texts.Add(CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)))
+                                           box.Close()
+                                       Next
+                                   End Sub
+            timer.Start()
+            action()
+        End Using
+        Return texts
+    End Function
+
     <Fact>
     Public Sub PopularFunctionButtonWritesItsSampleFormula()
         WithAddin(Sub(app, host, addin)
