@@ -39,9 +39,10 @@ Public Module Backend
         Return Date.TryParseExact(s, {"yyyy-M-d", "yyyyMMdd"}, Inv, Globalization.DateTimeStyles.None, d)
     End Function
 
+    ''' <summary>The dates in the path; a range may come in one segment as start^end.</summary>
     Private Function DatesIn(s As String()) As List(Of Date)
         Dim d As Date
-        Return s.Where(Function(x) ParseDate(x, d)).Select(Function(x)
+        Return s.SelectMany(Function(x) x.Split("^"c)).Where(Function(x) ParseDate(x, d)).Select(Function(x)
                                                                 ParseDate(x, d)
                                                                 Return d
                                                             End Function).ToList()
@@ -89,13 +90,21 @@ Public Module Backend
         Dim f As New Dictionary(Of String, Func(Of Req, String(), Reply))(StringComparer.OrdinalIgnoreCase)
         ' Licence, subscription and machine-code checks: never licensed.
         f("check_user") = Function(r, s) Text("False+0")
-        For Each name In {"machine_code_in_DB", "FSSubscriptionActive", "SubscriptionInfo", "activeclientversion"}
+        For Each name In {"machine_code_in_DB", "FSSubscriptionActive", "SubscriptionInfo"}
             f(name) = Function(r, s) Text("False")
         Next
-        ' No database stands behind this stand-in: the SQL routes find no rows.
-        For Each name In {"RunDB", "RunDBReturnValue", "urlstringfordatabase"}
+        ' The published client version: that of this build, which the add-in built with it is not older than.
+        f("activeclientversion") = Function(r, s) Text(GetType(Backend).Assembly.GetName().Version.ToString())
+        ' No database stands behind this stand-in: the SQL routes find no rows, but for the look-up of a
+        ' symbol in ticker_detail (SQL encoded as the add-in's EncodedQuery does), which finds a well-formed symbol.
+        For Each name In {"RunDB", "urlstringfordatabase"}
             f(name) = Function(r, s) Text("")
         Next
+        f("RunDBReturnValue") = Function(r, s)
+                                    Dim sql = If(s.Length > 1, s(1), "").Replace("Qspace", " ").Replace("QsingleQuote", "'")
+                                    Dim m = Regex.Match(sql, "ticker_detail where ticker_symbol='([^']*)'", RegexOptions.IgnoreCase)
+                                    Return Text(If(m.Success AndAlso IsSymbol(m.Groups(1).Value), m.Groups(1).Value.ToUpperInvariant(), ""))
+                                End Function
         f("getCacheValues") = Function(r, s) Text("60#3200#9000")
         f("set_user_password") = Function(r, s)
                                      ' The password comes compressed as the add-in compresses it (gzip, base64, "/" as "norriRia"): kept plain.
@@ -127,6 +136,12 @@ Public Module Backend
         f("stock_twits_access_code") = Function(r, s) Text(If(s.Length > 1, "tok" & CInt(Frac(s(1)) * 100000000).ToString("D8"), "NA"))
         f("singleLegTrade") = Function(r, s) Text($"Order ticket (not sent): {s(3)} {s(2)} {s(1)} {s(4)} {s(5)} via {s(6)}")
         f("singleLegTradeTradier") = Function(r, s) Text($"{r.Root}api/tradelink?class={s(1)}&symbol={s(2)}&quantity={s(3)}&side={s(4)}&type={s(5)}&option_symbol={s(6)}&price={s(7)}&stop={s(8)}&duration={s(9)}")
+        ' multilegtradetradier/{type}/{option symbol}/{quantity}/{side} for four legs ("default" when unused)/{duration}/{price}.
+        f("multilegtradetradier") = Function(r, s)
+                                        If s.Length < 16 Then Return Text("NA")
+                                        Dim legs = Enumerable.Range(0, 4).Where(Function(i) s(2 + 3 * i) <> "default").Select(Function(i) $"&option_symbol[{i}]={Uri.EscapeDataString(s(2 + 3 * i))}&quantity[{i}]={s(3 + 3 * i)}&side[{i}]={s(4 + 3 * i)}")
+                                        Return Text($"{r.Root}api/tradelink?class=multileg&type={s(1).ToLower()}&duration={s(14)}&price={s(15)}" & String.Join("", legs))
+                                    End Function
         f("tradelink") = Function(r, s) New Reply(Html("Trade ticket", String.Join("", r.Query.AllKeys.Select(Function(k) $"<p>{k}: {r.Q(k)}</p>"))), "text/html")
 
         ' Prices over dates.
@@ -199,15 +214,22 @@ Public Module Backend
                                 Return Text(If(dates.Count = 0, "NA", If(IsTradingDay(dates(0)), "yes", "no")))
                             End Function
         f("get_next_expiry_strike") = Function(r, s)
-                                          ' get_next_expiry_strike/{symbol}/{n}/expiry|strike
+                                          ' get_next_expiry_strike/{symbol}/{offset}/expiry: 0 the next monthly expiration, 1 the one after, minus1 the last one before today.
+                                          ' get_next_expiry_strike/{symbol}/above_{price}_{k}|below_{price}_{k}|near_{price}/strike/{expiry|0}: the k-th strike above or below the price, or the nearest.
                                           If s.Length < 3 OrElse Not IsSymbol(s(1)) Then Return Text("NA")
-                                          Dim n = Math.Max(1, CInt(Val(s(2))))
                                           If s.Length > 3 AndAlso s(3).ToLower() = "strike" Then
-                                              Dim p = Close(s(1), LastTradingDay(MarketDay())), stepSize = StrikeStep(p)
-                                              Return Text(Num(Math.Ceiling(p / stepSize) * stepSize + (n - 1) * stepSize))
+                                              Dim m = Regex.Match(s(2), "^(above|below|near)_([0-9.]+)(?:_(\d+))?$", RegexOptions.IgnoreCase)
+                                              If Not m.Success Then Return Text("NA")
+                                              Dim p = Val(m.Groups(2).Value), stepSize = StrikeStep(p), k = Val(m.Groups(3).Value)
+                                              Select Case m.Groups(1).Value.ToLowerInvariant()
+                                                  Case "above" : Return Text(Num((Math.Floor(p / stepSize) + k) * stepSize))
+                                                  Case "below" : Return Text(Num((Math.Ceiling(p / stepSize) - k) * stepSize))
+                                              End Select
+                                              Return Text(Num(Math.Round(p / stepSize) * stepSize))
                                           End If
-                                          Dim e = Expirations(MarketDay()).Where(AddressOf IsMonthly).ElementAtOrDefault(n - 1)
-                                          Return Text(If(e = Nothing, "NA", e.ToString("yyyy-MM-dd", Inv)))
+                                          Dim all = Expirations(MarketDay().AddMonths(-3)).Concat(Expirations(MarketDay())).Where(AddressOf IsMonthly).Distinct().OrderBy(Function(x) x).ToList()
+                                          Dim i = all.FindIndex(Function(x) x >= MarketDay()) + CInt(Val(s(2).ToLowerInvariant().Replace("minus", "-")))
+                                          Return Text(If(i < 0 OrElse i >= all.Count, "NA", all(i).ToString("yyyy-MM-dd", Inv)))
                                       End Function
         f("optionGreeks") = Function(r, s)
                                 Dim under = "", expiry As Date, isCall As Boolean, strike As Double
@@ -228,8 +250,10 @@ Public Module Backend
                                    Return CsvReply({"Date"}.Concat(syms), times.Select(Function(t) Row({CObj(t.ToString("yyyy-MM-dd HH:mm", Inv))}.Concat(syms.Select(Function(x) CObj(PriceAt(x, t)))).ToArray())))
                                End Function
         f("1YearPrice_d_mult") = Function(r, s)
-                                     Dim syms = SymbolList(If(s.Length > 1, s(1), ""))
-                                     Return CsvReply({"Date"}.Concat(syms), TradingDays(MarketDay().AddYears(-1), MarketDay()).Select(Function(d) Row({CObj(d)}.Concat(syms.Select(Function(x) CObj(Close(x, d)))).ToArray())))
+                                     ' 1YearPrice_d_mult/{A+B}[/{n}]: the closes of a year, or of the last n trading days.
+                                     Dim syms = SymbolList(If(s.Length > 1, s(1), "")), n = CInt(Val(If(s.Length > 2, s(2), "0")))
+                                     Dim days = TradingDays(If(n > 0, MarketDay().AddDays(-2 * n - 7), MarketDay().AddYears(-1)), MarketDay())
+                                     Return CsvReply({"Date"}.Concat(syms), days.Skip(If(n > 0, Math.Max(0, days.Count - n), 0)).Select(Function(d) Row({CObj(d)}.Concat(syms.Select(Function(x) CObj(Close(x, d)))).ToArray())))
                                  End Function
         f("div_history") = Function(r, s) CsvReply({"Symbol", "Ex-Date", "Amount"}, SymbolList(If(s.Length > 1, s(1), "")).SelectMany(Function(x)
             Return TradingDays(MarketDay().AddYears(-3), MarketDay()).Where(Function(d) d.Month Mod 3 = 0 AndAlso d.Day <= 7 AndAlso d.DayOfWeek = DayOfWeek.Friday).Select(Function(d) Row(x, d, Close(x, d) * 0.005))
@@ -370,7 +394,7 @@ Public Module Backend
     ''' <summary>unusual*Scan*/...: option contracts of the universe ranked by the scan's measure; the first number in the path is the row count.</summary>
     Private Function Unusual(s As String()) As Reply
         Dim n = CInt(Val(If(s.Skip(1).FirstOrDefault(Function(x) IsNumeric(x)), "10"))), k = String.Join("/", s).ToLowerInvariant(), today = LastTradingDay(MarketDay())
-        Dim putsOnly = s.Any(Function(x) x.ToLower() = "put"), callsOnly = s.Any(Function(x) x.ToLower() = "call")
+        Dim putsOnly = s.Any(Function(x) {"put", "p"}.Contains(x.ToLower())), callsOnly = s.Any(Function(x) {"call", "c"}.Contains(x.ToLower()))
         Dim rows = From x In Universe From c In {True, False} Where Not (putsOnly AndAlso c) AndAlso Not (callsOnly AndAlso Not c)
                    Let e = Expirations(today).First(AddressOf IsMonthly), p = Close(x, today), strike = Math.Round(p / StrikeStep(p)) * StrikeStep(p)
                    Let o = OptionValues(x, e, c, strike, today), vol = Math.Round(o("volume") * (0.5 + 3 * Frac(x & c & today.ToString("yyyyMMdd", Inv))))

@@ -52,6 +52,37 @@ Public Class RibbonTests
                   End Sub)
     End Sub
 
+    ' Apply License checks the published client version first, then refuses a made-up code.
+    <Fact>
+    Public Sub ApplyLicenseRefusesAMadeUpCode()
+        WithAddin(Sub(app, host, addin)
+                      Assert.True(host.Click("AdxRibbonButton16"))
+                      Dim form = Windows.Forms.Application.OpenForms.OfType(Of ApplyLicense)().Single()
+                      Try
+                          form.TextEdit1.Text = "MADE-UP-CODE"
+                          Assert.Contains("This licence code is not valid.", MessagesWhile(AddressOf form.SimpleButton1.PerformClick))
+                      Finally
+                          If Not form.IsDisposed Then form.Close()
+                      End Try
+                  End Sub)
+    End Sub
+
+    ''' <summary>The texts of the message boxes shown while the action runs, each closed as it opens.</summary>
+    Friend Shared Function MessagesWhile(action As Action) As List(Of String)
+        Dim texts As New List(Of String)
+        Using timer As New Windows.Forms.Timer With {.Interval = 100}
+            AddHandler timer.Tick, Sub()
+                                       For Each box In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+                                           texts.Add(CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)))
+                                           box.Close()
+                                       Next
+                                   End Sub
+            timer.Start()
+            action()
+        End Using
+        Return texts
+    End Function
+
     <Fact>
     Public Sub PopularFunctionButtonWritesItsSampleFormula()
         WithAddin(Sub(app, host, addin)
@@ -120,6 +151,18 @@ Public Class RibbonTests
                           Dim chart As Object = canvas.SplitContainer1.Panel2.Controls(1)
                           Assert.Equal(2, CInt(chart.Series.Count))
                       End Using
+                  End Sub)
+    End Sub
+
+    ' Last 30 Trading Days (AdxRibbonButton6) asks for the last 30 days of the selected symbols.
+    <Fact>
+    Public Sub LastThirtyTradingDaysWritesThirtyRows()
+        WithAddin(Sub(app, host, addin)
+                      app.ActiveSheet.Range("B2").Value = "AAPL"
+                      app.ActiveSheet.Range("B2").Select()
+                      Settings.DownloadedDataPlacement = "Sheet"
+                      addin.get_url_value1(publicvars.mainurlforapisetting & "1YearPrice_d_mult/" & genericitems.CleanListOfStocks() & "/30", True, "Daily Prices")
+                      Assert.Equal(31, CInt(app.ActiveSheet.Range("A1").End(Excel.XlDirection.xlDown).Row))
                   End Sub)
     End Sub
 
