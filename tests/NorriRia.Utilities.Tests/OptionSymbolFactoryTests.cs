@@ -56,6 +56,37 @@ namespace NorriRia.Utilities.Tests
         }
 
         [Theory]
+        [InlineData(BrokerCodes.QuoteMedia)]
+        [InlineData(BrokerCodes.CharlesShwab)]
+        [InlineData(BrokerCodes.YahooFinance)]
+        [InlineData(BrokerCodes.TradeStation)]
+        [InlineData(BrokerCodes.BarChart)]
+        [InlineData(BrokerCodes.ESignal)]
+        [InlineData(BrokerCodes.ETrade)]
+        [InlineData(BrokerCodes.TDAmeritrade)]
+        [InlineData(BrokerCodes.ThinkOrSwim)]
+        [InlineData(BrokerCodes.InteractiveBrokers)]
+        [InlineData(BrokerCodes.MetaStock)]
+        [InlineData(BrokerCodes.Orion)]
+        [InlineData(BrokerCodes.Tradier)]
+        public void EachBrokersSymbolIsReadBackAsItsContract(string brokerCode)
+        {
+            var contracts = new[]
+            {
+                ("AAPL", new DateTime(2026, 12, 18), OptionSymbolType.Call, 250.0),
+                ("SPY", new DateTime(2025, 6, 20), OptionSymbolType.Put, 432.5),
+                ("GOOGL", new DateTime(2025, 1, 17), OptionSymbolType.Call, 1250.0)
+            };
+            foreach (var contract in contracts)
+            {
+                var text = _factory.Create(contract.Item1, contract.Item2, contract.Item3, contract.Item4, brokerCode).ToString();
+                var read = _factory.Create(text, brokerCode);
+
+                Assert.Equal(contract, (read.Symbol, read.ExpiryDate, read.Type, read.StrikePrice));
+            }
+        }
+
+        [Theory]
         [InlineData("CS", "AAPL 01/15/2021 150.50 P")]
         [InlineData("BC", "AAPL|20210115|150.50P")]
         [InlineData("ET", "AAPL Jan 15 '21 $150.5 Put")]

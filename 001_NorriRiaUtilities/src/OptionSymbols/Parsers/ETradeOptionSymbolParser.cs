@@ -9,7 +9,7 @@ namespace NorriRia.Utilities.OptionSymbols.Parsers
         public bool TryParse(string text, out OptionSymbolModel optionSymbol)
         {
             optionSymbol = null;
-            if (!OptionSymbolLengthIsValid(text) || !TryGetSymbol(text, out var symbol) || !TryGetDate(text, out var date) || !TryGetType(text, out var type) || !TryGetPrice(text, out var price))
+            if (!OptionSymbolLengthIsValid(text) || !OptionSymbolIsValid(text) || !TryGetSymbol(text, out var symbol) || !TryGetDate(text, out var date) || !TryGetType(text, out var type) || !TryGetPrice(text, out var price))
                 return false;
             optionSymbol = new OptionSymbolModel { Symbol = symbol, ExpiryDate = date, Type = type, StrikePrice = price };
             return true;
@@ -19,6 +19,13 @@ namespace NorriRia.Utilities.OptionSymbols.Parsers
         /// Fits "AAPL Jan 15 '21 $150 Call" style text (25 characters for this example).
         /// </summary>
         bool OptionSymbolLengthIsValid(string optionSymbol) => optionSymbol.Length > 19 && optionSymbol.Length < 30;
+
+        bool OptionSymbolIsValid(string optionSymbol)
+        {
+            // Six space-separated parts, the fifth the "$" strike; the helpers below rely on this.
+            var properties = optionSymbol.Split(' ');
+            return properties.Length == 6 && properties[4].StartsWith("$");
+        }
 
         bool TryGetSymbol(string optionSymbol, out string symbol)
         {
@@ -38,7 +45,6 @@ namespace NorriRia.Utilities.OptionSymbols.Parsers
 
         bool TryGetType(string optionSymbol, out OptionSymbolType type)
         {
-            // A string without "$" makes index 1 throw instead of returning false.
             var properties = optionSymbol.Split('$');
             // After "$" the text is "strike type", so part 1 is "Call" or "Put", matched
             // case-sensitively.

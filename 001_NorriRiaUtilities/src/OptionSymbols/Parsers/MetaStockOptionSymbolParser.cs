@@ -17,6 +17,7 @@ namespace NorriRia.Utilities.OptionSymbols.Parsers
             optionSymbol = null;
 
             if (!(OptionSymbolLengthIsValid(text) &&
+                OptionSymbolIsValid(text) &&
                 TryGetSymbol(text, out string symbol) &&
                 TryGetDate(text, out DateTime expiryDate) &&
                 TryGetType(text, out OptionSymbolType type)))
@@ -37,14 +38,25 @@ namespace NorriRia.Utilities.OptionSymbols.Parsers
         }
 
         /// <summary>
-        /// The accepted length is 13 to 14 characters, for example "XYZA1501245.00", which is 14.
+        /// The accepted length is 13 to 18 characters, for example "XYZA150124500.U", which is 15:
+        /// a ticker of 1 to 5 letters, the month letter, ddyy, the strike in cents and ".U".
         /// </summary>
-        private bool OptionSymbolLengthIsValid(string optionSymbol) => optionSymbol.Length  > 12 && optionSymbol.Length < 16;
+        private bool OptionSymbolLengthIsValid(string optionSymbol) => optionSymbol.Length  > 12 && optionSymbol.Length < 19;
+
+        /// <summary>
+        /// Only a letter run and a digit run long enough for the date; text of other formats
+        /// splits into other parts, and is not read here.
+        /// </summary>
+        private bool OptionSymbolIsValid(string optionSymbol)
+        {
+            var splitOpt = SplitCharsAndNumbers(optionSymbol).Split(' ');
+            return splitOpt.Length == 2 && splitOpt[0].IsAlphabets() && splitOpt[1].Length > 4;
+        }
 
         /// <summary>
         /// Inserts a space wherever a letter meets a digit, in either order, so that
-        /// "XYZA1501245.00" becomes "XYZA 1501245.00". A '.' is neither a letter nor a digit, so it
-        /// stays inside its digit run.
+        /// "XYZA150124500.U" becomes "XYZA 150124500.U". A '.' is neither a letter nor a digit, so
+        /// it and the letter after it stay inside the digit run.
         /// </summary>
         private string SplitCharsAndNumbers(string text)
         {
@@ -85,7 +97,7 @@ namespace NorriRia.Utilities.OptionSymbols.Parsers
             string spacedOpt = SplitCharsAndNumbers(optionSymbol);
             var splitOpt = spacedOpt.Split(' ');
 
-            // The digit run starts with the day and then the two-digit year: "1501245.00" gives
+            // The digit run starts with the day and then the two-digit year: "150124500.U" gives
             // day 15 and year 01.
             var day = splitOpt[1].Substring(0, 2);
             var ionth = GetMonth(splitOpt[0].Substring(splitOpt[0].Length - 1));
@@ -256,15 +268,17 @@ namespace NorriRia.Utilities.OptionSymbols.Parsers
             string spacedOpt = SplitCharsAndNumbers(optionSymbol);
             var splitOpt = spacedOpt.Split(' ');
 
-            // The strike starts after the four date digits: "1501245.00" gives "245.00".
+            // The strike starts after the four date digits: "150124500.U" gives "24500.U".
             var priceString = splitOpt[1].Substring(4);
             var prices = priceString.Split('.');
 
-            // Only the whole-number part before '.' is kept, so "245.00" gives 245 and "245.50"
-            // would also give 245.
+            // The part before ".U" is the strike in cents, so "24500" gives 245 and "24550" 245.5.
             var priceValue = prices[0];
 
-            return double.TryParse(priceValue, NumberStyles.Any, CultureInfo.InvariantCulture, out price);
+            if (!double.TryParse(priceValue, NumberStyles.Any, CultureInfo.InvariantCulture, out price))
+                return false;
+            price /= 100;
+            return true;
         }
     }
 }

@@ -81,7 +81,8 @@ namespace NorriRia.Utilities.OptionSymbols.Parsers
             string spacedOption = SplitCharsAndNumbers(optionSymbol);
             var splitOption = spacedOption.Split(' ');
 
-            symbol = splitOption[0];
+            // thinkorswim writes a '.' before the ticker: ".ROKU240913P300" gives "ROKU".
+            symbol = splitOption[0].TrimStart('.');
 
             return !string.IsNullOrEmpty(symbol);
         }
