@@ -17,14 +17,44 @@ Public Module Feeds
         Return New Reply(o.ToString(Newtonsoft.Json.Formatting.None), "application/json", status)
     End Function
 
-    ''' <summary>GET .../stream?symbols=A,B: one line a symbol, "SYMBOL,last,timestampISO,size,volume,vwap"; unknown symbols are left out.</summary>
+    ''' <summary>GET .../stream?symbols=A,B: one line a symbol, "SYMBOL,Name=value,...", each name a property of the stream's
+    ''' PriceData (times in ISO 8601), from the price rule up to now; an option symbol's prices are its contract's, with its
+    ''' greeks. The pre-market fields come from 4:00 on, the post-market ones from 16:00; unknown symbols are left out.</summary>
     Public Function Ticks(r As Req) As Reply
-        Dim now = NowEastern(), stamp = Date.UtcNow.ToString("yyyy-MM-dd'T'HH:mm:ss.fff'Z'", Inv)
-        Dim session = Math.Min(390, Math.Max(0, CInt(now.TimeOfDay.TotalMinutes) - 570))
+        Dim now = NowEastern(), minute = now.TimeOfDay.TotalMinutes, before = LastTradingDay(now.Date.AddDays(-1))
+        Dim session = Math.Min(390, Math.Max(0, CInt(minute) - 570))
+        Dim stamp = Function(t As Date) t.ToString("yyyy-MM-dd'T'HH:mm:ss.fff", Inv) & EasternOffset(t)
         Dim lines = Symbols(r).Where(AddressOf IsSymbol).Select(Function(s)
-            Dim day = Bar(s, now.Date)
-            Dim prices = Enumerable.Range(0, session + 1).Select(Function(m) PriceAt(s, now.Date.AddMinutes(570 + m))).ToArray()
-            Return String.Join(",", s, Num(PriceAt(s, now)), stamp, 100 * (1 + now.Second Mod 9), Num(Math.Round(day(4) * session / 390)), Num(prices.Average()))
+            Dim under = "", expiry As Date, isCall As Boolean, strike As Double, isOption = ParseOption(s, under, expiry, isCall, strike)
+            Dim contract = Function(t As Date) OptionValues(under, expiry, isCall, strike, t)
+            Dim price As Func(Of Date, Double) = Function(t) If(isOption, contract(t)("last"), PriceAt(s, t))
+            Dim times = Enumerable.Range(0, session + 1).Select(Function(m) now.Date.AddMinutes(570 + m)).ToArray()
+            Dim prices = times.Select(price).ToArray(), weights = times.Select(Function(t) MinuteBar(s, t, 1)(4)).ToArray()
+            Dim last = price(now), prev = price(before.AddHours(16)), open = prices(0), close = price(now.Date.AddHours(16))
+            Dim volume = If(isOption, contract(now)("volume"), Math.Round(Bar(s, now.Date)(4) * session / 390))
+            Dim vwap = Enumerable.Range(0, prices.Length).Sum(Function(i) prices(i) * weights(i)) / weights.Sum()
+            Dim year = Enumerable.Range(1, 52).Select(Function(w) price(now.Date.AddDays(-7 * w).AddHours(16))).ToArray()
+            Dim f As New Dictionary(Of String, Object) From {{"Last", last}, {"Timestamp", stamp(now)}, {"LastTradeTime", stamp(now)},
+                {"LastTradeSize", 100 * (1 + now.Second Mod 9)}, {"BidPrice", If(isOption, contract(now)("bid"), last - 0.01)},
+                {"AskPrice", If(isOption, contract(now)("ask"), last + 0.01)}, {"BidSize", 100 * (1 + Math.Floor(Frac(s & now.ToString("HHmmss", Inv)) * 9))},
+                {"AskSize", 100 * (1 + Math.Floor(Frac(now.ToString("HHmmss", Inv) & s) * 9))}, {"Open", open}, {"High", Math.Max(prices.Max(), last)},
+                {"Low", Math.Min(prices.Min(), last)}, {"Close", last}, {"PreviousClose", prev}, {"Change", last - prev}, {"PercentageChange", (last / prev - 1) * 100},
+                {"AccumulatedVolume", volume}, {"TradeCount", Math.Ceiling(volume / 100)}, {"AccumulatedPrice", prices.Sum()},
+                {"AccumulatedTradeValue", Math.Round(volume * vwap, 2)}, {"Vwap", vwap}, {"Twap", prices.Average()}, {"IsAnnualHigh", last >= year.Max()}, {"IsAnnualLow", last <= year.Min()}}
+            If minute >= 240 Then
+                f("PreMarketLast") = open : f("PreMarketChange") = open - prev : f("PreMarketPercentChange") = (open / prev - 1) * 100
+                f("PreMarketVolume") = Math.Round(volume * 0.02) : f("PreMarketTradeTime") = stamp(If(minute < 570, now, now.Date.AddMinutes(569)))
+            End If
+            If minute >= 960 Then
+                f("PostMarketLast") = last : f("PostMarketChange") = last - close : f("PostMarketPercentChange") = (last / close - 1) * 100
+                f("PostMarketVolume") = Math.Round(volume * 0.03) : f("PostMarketLastTradeTime") = stamp(now)
+            End If
+            If isOption Then
+                Dim o = contract(now)
+                For Each k In {"Delta", "Gamma", "Theta", "Vega", "Rho"} : f(k) = o(k.ToLowerInvariant()) : Next
+                f("ImpliedVolatility") = o("impvol") : f("ImpliedVolatilityChange") = o("impvol") - contract(before)("impvol") : f("OpenInterest") = o("openinterest")
+            End If
+            Return s & "," & String.Join(",", f.Select(Function(kv) kv.Key & "=" & If(TypeOf kv.Value Is Double, Num(CDbl(kv.Value)), Convert.ToString(kv.Value, Inv))))
         End Function)
         Return New Reply(String.Join(vbLf, lines))
     End Function

@@ -1,8 +1,8 @@
 // Stand-in for the QuoteMedia streaming client (QuoteMedia.Streamer.Client), which is not served. A plain
 // stand-in fed by the local data stand-in (stubs/DataServer): Open(url, credentials) turns the stream URL
 // into plain HTTP polls of that server, GET {url}?sid=SID&symbols=A,B, answered with one text line per
-// symbol, "SYMBOL,last,timestamp,size,volume,vwap" (timestamp in Unix milliseconds or ISO 8601, UTC unless
-// it says otherwise; an empty field is no value). Open probes it once with no symbols (CONNECTING, then STREAMING, or ERROR and OnError when the
+// symbol, "SYMBOL,Name=value,..." where each name is a PriceData property (a time in Unix milliseconds or
+// ISO 8601, UTC unless it says otherwise; a property left out or empty is no value). Open probes it once with no symbols (CONNECTING, then STREAMING, or ERROR and OnError when the
 // server can't be reached or refuses); while streaming, the subscribed symbols are polled on a background
 // timer and each line arrives through OnMessage as a PriceData.
 using System;
@@ -11,6 +11,7 @@ using System.Globalization;
 using System.IO;
 using System.Linq;
 using System.Net;
+using System.Reflection;
 using System.Threading;
 using QuoteMedia.Streamer.Client.Auth;
 using QuoteMedia.Streamer.Message.Control;
@@ -31,6 +32,41 @@ namespace QuoteMedia.Streamer.Message.Marketdata
         public long? LastTradeSize { get; set; }
         public long? AccumulatedVolume { get; set; }
         public double? Vwap { get; set; }
+        public double? AskPrice { get; set; }
+        public double? BidPrice { get; set; }
+        public long? AskSize { get; set; }
+        public long? BidSize { get; set; }
+        public double? Open { get; set; }
+        public double? High { get; set; }
+        public double? Low { get; set; }
+        public double? Close { get; set; }
+        public double? PreviousClose { get; set; }
+        public double? Change { get; set; }
+        public double? PercentageChange { get; set; }
+        public double? AccumulatedPrice { get; set; }
+        public double? AccumulatedTradeValue { get; set; }
+        public long? TradeCount { get; set; }
+        public double? Twap { get; set; }
+        public bool? IsAnnualHigh { get; set; }
+        public bool? IsAnnualLow { get; set; }
+        public double? PreMarketLast { get; set; }
+        public double? PreMarketChange { get; set; }
+        public double? PreMarketPercentChange { get; set; }
+        public long? PreMarketVolume { get; set; }
+        public long? PreMarketTradeTime { get; set; }
+        public double? PostMarketLast { get; set; }
+        public double? PostMarketChange { get; set; }
+        public double? PostMarketPercentChange { get; set; }
+        public long? PostMarketVolume { get; set; }
+        public long? PostMarketLastTradeTime { get; set; }
+        public double? Delta { get; set; }
+        public double? Gamma { get; set; }
+        public double? Theta { get; set; }
+        public double? Vega { get; set; }
+        public double? Rho { get; set; }
+        public double? ImpliedVolatility { get; set; }
+        public double? ImpliedVolatilityChange { get; set; }
+        public long? OpenInterest { get; set; }
     }
 }
 
@@ -183,7 +219,7 @@ namespace QuoteMedia.Streamer.Client
             lock (_lock) _timer?.Change(PollIntervalMs, Timeout.Infinite);
         }
 
-        /// <summary>One GET {url}?sid=..&amp;symbols=..; each answer line "SYMBOL,last,timestamp,size,volume,vwap".</summary>
+        /// <summary>One GET {url}?sid=..&amp;symbols=..; each answer line "SYMBOL,Name=value,...", a PriceData.</summary>
         private List<PriceData> Poll(string[] symbols, int timeoutMs)
         {
             var query = "?sid=" + Uri.EscapeDataString(_sid) + "&symbols=" + string.Join(",", symbols.Select(Uri.EscapeDataString));
@@ -206,17 +242,18 @@ namespace QuoteMedia.Streamer.Client
             foreach (var line in text.Split(new[] { '\r', '\n' }, StringSplitOptions.RemoveEmptyEntries))
             {
                 var f = line.Split(',');
-                if (f.Length < 6 || !asked.Contains(f[0].Trim())) continue;
-                messages.Add(new PriceData
+                if (!asked.Contains(f[0].Trim())) continue;
+                var data = new PriceData { Symbol = f[0].Trim() };
+                foreach (var pair in f.Skip(1).Select(x => x.Split(new[] { '=' }, 2)).Where(x => x.Length == 2))
                 {
-                    Symbol = f[0].Trim(),
-                    Last = ToDouble(f[1]),
-                    Timestamp = ToUnixMs(f[2]),
-                    LastTradeTime = ToUnixMs(f[2]),
-                    LastTradeSize = ToLong(f[3]),
-                    AccumulatedVolume = ToLong(f[4]),
-                    Vwap = ToDouble(f[5]),
-                });
+                    var property = typeof(PriceData).GetProperty(pair[0].Trim(), BindingFlags.Public | BindingFlags.Instance | BindingFlags.IgnoreCase);
+                    var type = property == null ? null : Nullable.GetUnderlyingType(property.PropertyType);
+                    bool flag;
+                    if (type == typeof(double)) property.SetValue(data, ToDouble(pair[1]));
+                    else if (type == typeof(long)) property.SetValue(data, ToUnixMs(pair[1]));
+                    else if (type == typeof(bool) && bool.TryParse(pair[1].Trim(), out flag)) property.SetValue(data, flag);
+                }
+                messages.Add(data);
             }
             return messages;
         }
@@ -235,7 +272,7 @@ namespace QuoteMedia.Streamer.Client
             return d.HasValue ? (long)d.Value : (long?)null;
         }
 
-        /// <summary>Unix milliseconds, given as such or as an ISO date and time (UTC unless it says otherwise).</summary>
+        /// <summary>A whole number, or Unix milliseconds given as an ISO date and time (UTC unless it says otherwise).</summary>
         private static long? ToUnixMs(string s)
         {
             var ms = ToLong(s);

@@ -145,6 +145,8 @@ Public Class FormsAndRtdTests
             Dim cell = _excel.Host.Rtd(RtdServer, "", {"RealTime", "MSFT", "LAST", "1"})
             Assert.IsType(Of Double)(cell)
             Assert.Equal(CDbl(quoteMedia.RTDCacheGet("MSFT", "LAST")), CDbl(cell))
+            ' QM_Stream_Bid's metric, behind its licence check, comes from the same stream.
+            Assert.IsType(Of Double)(_excel.Host.Rtd(RtdServer, "", {"RealTime", "MSFT", "BIDPRICE", "1"}))
             ' The indicator topic reaches the RTI engine, whose series the stream feeds.
             Dim status = WaitFor(Function() _excel.Host.Rtd(RtdServer, "", {"RealTimeIndicator", RtiEngine.BuildTopic("status", "MSFT", 3, 1, "", "", "")}),
                                  Function(v) CStr(v).Contains("streaming, last trade"), 10)
