@@ -151,16 +151,17 @@ Public Module Feeds
     End Function
 
     ''' <summary>stream/quotes.jsx?symbols=A,B: &lt;data&gt;&lt;QUOTE symbol=..&gt;&lt;SESSION id="combined" .../&gt;&lt;SESSION id="previous" .../&gt;&lt;/QUOTE&gt;&lt;/data&gt;:
-    ''' the current session (the last trading day, up to now) first, then the trading day before it.</summary>
+    ''' the current session (the last trading day, up to now) first, then the trading day before it. Prices come in hundredths
+    ''' (29330 for 293.30), the unit that the add-in's snapshot reading divides back.</summary>
     Public Function DdfQuotes(r As Req) As Reply
-        Dim now = NowEastern(), today = LastTradingDay(now), before = LastTradingDay(today.AddDays(-1)), moment = If(now.Date = today, now, today.AddHours(16))
-        Dim session = Function(id As String, b As Double(), last As Double, prev As Double, stamp As Date) New XElement("SESSION", New XAttribute("id", id), New XAttribute("last", Num(last)),
-            New XAttribute("lastsize", 100), New XAttribute("open", Num(b(0))), New XAttribute("high", Num(b(1))), New XAttribute("low", Num(b(2))), New XAttribute("close", Num(last)), New XAttribute("previous", Num(prev)),
-            New XAttribute("change", Num(last - prev)), New XAttribute("volume", Num(b(4))), New XAttribute("openinterest", 0), New XAttribute("timestamp", stamp.ToString("yyyyMMddHHmmss", Inv)))
+        Dim cents = Function(v As Double) Num(v * 100), now = NowEastern(), today = LastTradingDay(now), before = LastTradingDay(today.AddDays(-1)), moment = If(now.Date = today, now, today.AddHours(16))
+        Dim session = Function(id As String, b As Double(), last As Double, prev As Double, stamp As Date) New XElement("SESSION", New XAttribute("id", id), New XAttribute("last", cents(last)),
+            New XAttribute("lastsize", 100), New XAttribute("open", cents(b(0))), New XAttribute("high", cents(b(1))), New XAttribute("low", cents(b(2))), New XAttribute("close", cents(last)), New XAttribute("previous", cents(prev)),
+            New XAttribute("change", cents(last - prev)), New XAttribute("volume", Num(b(4))), New XAttribute("openinterest", 0), New XAttribute("timestamp", stamp.ToString("yyyyMMddHHmmss", Inv)))
         Return New Reply(New XElement("data", Symbols(r).Where(AddressOf IsSymbol).Select(Function(s)
             Dim last = PriceAt(s, moment), prev = Close(s, before)
             Return New XElement("QUOTE", New XAttribute("symbol", s), New XAttribute("name", CompanyName(s)), New XAttribute("exchange", Exchange(s)),
-                New XAttribute("ask", Num(last + 0.01)), New XAttribute("asksize", 4), New XAttribute("bid", Num(last - 0.01)), New XAttribute("bidsize", 3),
+                New XAttribute("ask", cents(last + 0.01)), New XAttribute("asksize", 4), New XAttribute("bid", cents(last - 0.01)), New XAttribute("bidsize", 3),
                 session("combined", Bar(s, today), last, prev, moment), session("previous", Bar(s, before), prev, Close(s, LastTradingDay(before.AddDays(-1))), before.AddHours(16)))
         End Function)).ToString(), "application/xml")
     End Function

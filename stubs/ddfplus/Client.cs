@@ -8,7 +8,9 @@
 //       openinterest=".." change=".." timestamp=".."/>
 //     <SESSION id="previous" (the same attributes, of the previous trading day)/></QUOTE>...</data>
 // The SESSION with id "previous" is Sessions.Previous, the other one Sessions.Current; a quote's change and
-// timestamp are read from the current session when the QUOTE lacks them. Timestamps: yyyyMMddHHmmss or ISO.
+// timestamp are read from the current session when the QUOTE lacks them. Prices (ask, bid, change, last, open,
+// high, low, close) come in hundredths, as the add-in's own snapshot reading takes them. Timestamps:
+// yyyyMMddHHmmss or ISO.
 using System;
 using System.Collections.Generic;
 using System.Globalization;
@@ -75,11 +77,11 @@ namespace ddfplus
             {
                 Symbol = e.GetAttribute("symbol"),
                 Timestamp = Date(e.HasAttribute("timestamp") || current == null ? e : current, "timestamp"),
-                Ask = Number(e, "ask"),
+                Ask = Price(e, "ask"),
                 AskSize = (long)Number(e, "asksize"),
-                Bid = Number(e, "bid"),
+                Bid = Price(e, "bid"),
                 BidSize = (long)Number(e, "bidsize"),
-                Change = Number(e.HasAttribute("change") || current == null ? e : current, "change"),
+                Change = Price(e.HasAttribute("change") || current == null ? e : current, "change"),
                 ExchangeName = e.GetAttribute("exchange"),
                 Permission = e.GetAttribute("permission"),
             };
@@ -88,12 +90,12 @@ namespace ddfplus
                 if (s != current && s.GetAttribute("id") != "previous") continue;
                 q.Sessions[s == current ? 0 : 1] = new Session
                 {
-                    Last = Number(s, "last"),
+                    Last = Price(s, "last"),
                     LastSize = (long)Number(s, "lastsize"),
-                    Open1 = Number(s, "open"),
-                    High = Number(s, "high"),
-                    Low = Number(s, "low"),
-                    Close1 = Number(s, "close"),
+                    Open1 = Price(s, "open"),
+                    High = Price(s, "high"),
+                    Low = Price(s, "low"),
+                    Close1 = Price(s, "close"),
                     Volume = (long)Number(s, "volume"),
                     OpenInterest = (long)Number(s, "openinterest"),
                     Timestamp = Date(s, "timestamp"),
@@ -107,6 +109,8 @@ namespace ddfplus
             double v;
             return double.TryParse(e.GetAttribute(name), NumberStyles.Float, CultureInfo.InvariantCulture, out v) ? v : 0;
         }
+
+        private static double Price(XmlElement e, string name) => Number(e, name) / 100;
 
         private static DateTime Date(XmlElement e, string name)
         {

@@ -167,6 +167,31 @@ Public Class FormsAndRtdTests
     End Sub
 
     <Fact>
+    Public Sub BarchartSnapshotReadAsRtLastReadsItGivesTheStreamedLast()
+        Dim realTime As Boolean = Barchart.RTDIsActive
+        Dim options = New ApplicationOptions()
+        options.BarChartUser = "user"
+        options.BarChartPassword = "secret"
+        Try
+            options.BarChartUseRealTime = True
+            Barchart.ConnectBarchart()
+            Barchart.LoadBarChartSymbol("AAPL")
+            Barchart.RefreshBarchartSymbols()
+            Dim streamed = WaitFor(Function() _excel.Host.Rtd(RtdServer, "", {"RealTime", "AAPL", "LAST", ""}), Function(v) TypeOf v Is Double, 10)
+            options.BarChartUseRealTime = False
+            Barchart.BarchartNormalLoadDataFromUrl("AAPL")
+            ' rt_Last, behind its licence check, divides the snapshot's value by 100.
+            Assert.Equal(1.0, CDbl(Barchart.returnbarchartvalue("AAPL", "LAST")) / 100 / CDbl(streamed), 2)
+        Finally
+            If Barchart.ddfClient IsNot Nothing Then Barchart.ddfClient.Symbols = ""
+            Barchart.DisconnectBarchart()
+            options.BarChartUseRealTime = realTime
+            options.BarChartUser = ""
+            options.BarChartPassword = ""
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub QuoteMediaRefusesEmptyCredentials()
         Dim options = New ApplicationOptions()
         options.Load()
