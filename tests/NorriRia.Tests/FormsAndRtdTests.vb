@@ -6,9 +6,9 @@ Imports NorriRia.Common.NorriRia.Common.CloudStorage
 Imports Xunit
 Imports Excel = Microsoft.Office.Interop.Excel
 
-' Test helper: Excel's part for the add-in's panes and RTD server: the Excel stand-in's Application
-' with a workbook, the add-in loaded into it by the framework stand-in's host as Excel loads it
-' (its start creates publicvars.QuoteMedia), and the add-in's release after the tests.
+' Test helper: Excel's part for the add-in's panes and RTD server: the Excel stand-in's Application,
+' the add-in loaded into it by the framework stand-in's host as Excel loads it (its start creates
+' publicvars.QuoteMedia), then a workbook, and the add-in's release after the tests.
 Public Class ExcelWithAddinFixture
     Implements IDisposable
 
@@ -16,9 +16,9 @@ Public Class ExcelWithAddinFixture
     Public ReadOnly Host As ADXHost
 
     Public Sub New()
-        Application.Workbooks.Add()
         Host = New ADXHost(Application)
         Host.LoadAddin(GetType(AddinModule))
+        Application.Workbooks.Add()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

@@ -21,4 +21,18 @@ Public Class HostTests
         End Sub)
     End Sub
 
+    <Fact>
+    Public Sub TheBarchartFeedIsConnectedOnceTheWorkbookOpens()
+        Dim realTime As Boolean = Barchart.RTDIsActive
+        Dim options = New ApplicationOptions() With {.BarChartUseRealTime = True}
+        Barchart.DisconnectBarchart()
+        Try
+            RibbonTests.WithAddin(Sub(app, host, addin)
+                Assert.NotEqual("Data feed not connected.", host.Rtd("norriria.norririartd", "", {"RealTime", "AAPL", "LAST", ""}))
+            End Sub)
+        Finally
+            options.BarChartUseRealTime = realTime
+        End Try
+    End Sub
+
 End Class

@@ -10,14 +10,15 @@ Public Class RibbonTests
 
     Private Shared ReadOnly Settings As Global.NorriRia.My.MySettings = Global.NorriRia.My.MySettings.Default
 
-    ''' <summary>Starts Excel with one workbook, loads the add-in as the host does, runs the test
-    ''' and closes Excel.</summary>
+    ''' <summary>Starts Excel, loads the add-in and then adds one workbook as the host does, runs
+    ''' the test and closes Excel.</summary>
     Friend Shared Sub WithAddin(test As Action(Of Excel.Application, ADXHost, AddinModule))
         Dim app As New Excel.Application()
-        app.Workbooks.Add()
         Dim host As New ADXHost(app)
         Try
-            test(app, host, CType(host.LoadAddin(GetType(AddinModule)), AddinModule))
+            Dim addin = CType(host.LoadAddin(GetType(AddinModule)), AddinModule)
+            app.Workbooks.Add()
+            test(app, host, addin)
         Finally
             host.Shutdown()
         End Try
