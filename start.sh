@@ -6,6 +6,12 @@
 set -eu
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
+# The add-in asks for the time zone "Eastern Standard Time", a name that Mono doesn't know. Mono reads
+# its zones from TZDIR: here a new folder that links every zone of the system's and, under that name,
+# America/New_York.
+zones=${TZDIR:-/usr/share/zoneinfo}
+export TZDIR=$(mktemp -d)
+ln -s "$zones"/* "$TZDIR/" && ln -s "$zones/America/New_York" "$TZDIR/Eastern Standard Time" || true
 port=${PORT:-8765}
 host=host/bin/Debug/net48/NorriRia.Host.exe
 server=stubs/DataServer/bin/Debug/net48/DataServer.exe

@@ -8,6 +8,12 @@ export MONO_IOMAP=all
 # The add-in keeps its options, cache, log and user settings under the user's folders: new ones
 # for each run, as on a new machine.
 export XDG_CONFIG_HOME=$(mktemp -d) XDG_DATA_HOME=$(mktemp -d)
+# The add-in asks for the time zone "Eastern Standard Time", a name that Mono doesn't know. Mono reads
+# its zones from TZDIR: here a new folder that links every zone of the system's and, under that name,
+# America/New_York.
+zones=${TZDIR:-/usr/share/zoneinfo}
+export TZDIR=$(mktemp -d)
+ln -s "$zones"/* "$TZDIR/" && ln -s "$zones/America/New_York" "$TZDIR/Eastern Standard Time" || true
 
 dotnet build NorriRia.sln -c Debug -nologo -v q -clp:ErrorsOnly || { echo "build failed"; echo "0 passed, 1 failed"; exit 1; }
 

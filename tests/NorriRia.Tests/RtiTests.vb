@@ -51,4 +51,21 @@ Public Class RtiTests
         Assert.StartsWith("#ERR:", CStr(RtiEngine.Resolve(topic("nosuch", "CLOSE", ""))))
         Assert.Equal(RtiEngine.NotAvailable, RtiEngine.Resolve(symbol & "#3#1"))
     End Sub
+
+    <Fact>
+    Public Sub AStreamTradeAtTheNewYorkOpenFallsInTheBarOf0930()
+        Dim symbol = "RT" & String.Concat(Guid.NewGuid().ToString("N").Where(AddressOf Char.IsLetter).Take(4)).ToUpperInvariant()
+        Dim day = Date.Today.AddDays(7)
+        While day.DayOfWeek = DayOfWeek.Saturday OrElse day.DayOfWeek = DayOfWeek.Sunday
+            day = day.AddDays(1)
+        End While
+        RtiEngine.Resolve(RtiEngine.BuildTopic("field", symbol, 1, 1, "CLOSE", "", ""))
+        ' The stream stamps its trades in Unix time: this one at 09:30:10 in New York.
+        Dim utc = TimeZoneInfo.ConvertTimeToUtc(Date.SpecifyKind(day.AddHours(9.5).AddSeconds(10), DateTimeKind.Unspecified), TimeZoneInfo.FindSystemTimeZoneById("America/New_York"))
+        Dim unixMs = CLng((utc - New Date(1970, 1, 1)).TotalMilliseconds)
+        RtiBarStore.OnPriceData(symbol, unixMs, unixMs, 10.0, 100L, Nothing, Nothing)
+        Dim series As RtiSymbolSeries = Nothing
+        RtiBarStore.TryGet(symbol, series)
+        Assert.Equal(day.AddHours(9.5), series.GetBars(1, True, True).Last().Start)
+    End Sub
 End Class
