@@ -6,9 +6,9 @@ Imports NorriRia.Common.NorriRia.Common.CloudStorage
 Imports Xunit
 Imports Excel = Microsoft.Office.Interop.Excel
 
-' Test helper: Excel's part for the add-in's panes and RTD server: the Excel stand-in's Application
-' with a workbook, the add-in loaded into it by the framework stand-in's host as Excel loads it
-' (its start creates publicvars.QuoteMedia), and the add-in's release after the tests.
+' Test helper: Excel's part for the add-in's panes and RTD server: the Excel stand-in's Application,
+' the add-in loaded into it by the framework stand-in's host as Excel loads it (its start creates
+' publicvars.QuoteMedia), then a workbook, and the add-in's release after the tests.
 Public Class ExcelWithAddinFixture
     Implements IDisposable
 
@@ -16,9 +16,9 @@ Public Class ExcelWithAddinFixture
     Public ReadOnly Host As ADXHost
 
     Public Sub New()
-        Application.Workbooks.Add()
         Host = New ADXHost(Application)
         Host.LoadAddin(GetType(AddinModule))
+        Application.Workbooks.Add()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -145,6 +145,8 @@ Public Class FormsAndRtdTests
             Dim cell = _excel.Host.Rtd(RtdServer, "", {"RealTime", "MSFT", "LAST", "1"})
             Assert.IsType(Of Double)(cell)
             Assert.Equal(CDbl(quoteMedia.RTDCacheGet("MSFT", "LAST")), CDbl(cell))
+            ' QM_Stream_Bid's metric, behind its licence check, comes from the same stream.
+            Assert.IsType(Of Double)(_excel.Host.Rtd(RtdServer, "", {"RealTime", "MSFT", "BIDPRICE", "1"}))
             ' The indicator topic reaches the RTI engine, whose series the stream feeds.
             Dim status = WaitFor(Function() _excel.Host.Rtd(RtdServer, "", {"RealTimeIndicator", RtiEngine.BuildTopic("status", "MSFT", 3, 1, "", "", "")}),
                                  Function(v) CStr(v).Contains("streaming, last trade"), 10)
@@ -161,6 +163,31 @@ Public Class FormsAndRtdTests
             options.QuoteMediaIsActive = False
             options.QuoteMediaUser = ""
             options.QuoteMediaPassword = ""
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub BarchartSnapshotReadAsRtLastReadsItGivesTheStreamedLast()
+        Dim realTime As Boolean = Barchart.RTDIsActive
+        Dim options = New ApplicationOptions()
+        options.BarChartUser = "user"
+        options.BarChartPassword = "secret"
+        Try
+            options.BarChartUseRealTime = True
+            Barchart.ConnectBarchart()
+            Barchart.LoadBarChartSymbol("AAPL")
+            Barchart.RefreshBarchartSymbols()
+            Dim streamed = WaitFor(Function() _excel.Host.Rtd(RtdServer, "", {"RealTime", "AAPL", "LAST", ""}), Function(v) TypeOf v Is Double, 10)
+            options.BarChartUseRealTime = False
+            Barchart.BarchartNormalLoadDataFromUrl("AAPL")
+            ' rt_Last, behind its licence check, divides the snapshot's value by 100.
+            Assert.Equal(1.0, CDbl(Barchart.returnbarchartvalue("AAPL", "LAST")) / 100 / CDbl(streamed), 2)
+        Finally
+            If Barchart.ddfClient IsNot Nothing Then Barchart.ddfClient.Symbols = ""
+            Barchart.DisconnectBarchart()
+            options.BarChartUseRealTime = realTime
+            options.BarChartUser = ""
+            options.BarChartPassword = ""
         End Try
     End Sub
 
