@@ -23,6 +23,20 @@ Public Class RibbonTests
         End Try
     End Sub
 
+    ''' <summary>Runs action, pressing the default button of each modal dialog (a message or an
+    ''' input box) that it opens, or closing one that has none.</summary>
+    Friend Shared Sub AcceptingDialogs(action As Action)
+        Using timer As New Windows.Forms.Timer With {.Interval = 200}
+            AddHandler timer.Tick, Sub()
+                                       For Each dialog In Windows.Forms.Application.OpenForms.OfType(Of Windows.Forms.Form)().Where(Function(f) f.Modal).ToList()
+                                           If dialog.AcceptButton IsNot Nothing Then dialog.AcceptButton.PerformClick() Else dialog.Close()
+                                       Next
+                                   End Sub
+            timer.Start()
+            action()
+        End Using
+    End Sub
+
     <Fact>
     Public Sub AddinStartsWithItsRibbonAndDataSellers()
         WithAddin(Sub(app, host, addin)
@@ -35,6 +49,16 @@ Public Class RibbonTests
                       Assert.Equal(New DataSeller() {publicvars.QuoteMedia, publicvars.Intrinio}, publicvars.DataSellers.ToArray())
                       Assert.True(publicvars.AsyncCacheFileLoaded)
                       Assert.False(Settings.guser)
+                  End Sub)
+    End Sub
+
+    ' Under Mono a Save writes each setting never assigned as empty: start-up keeps the defaults.
+    <Fact>
+    Public Sub SettingsKeepTheirDefaultsAfterStartUpAndASave()
+        WithAddin(Sub(app, host, addin)
+                      Settings.Save()
+                      Settings.Reload()
+                      Assert.Equal("1", Settings.result_location)
                   End Sub)
     End Sub
 
