@@ -135,9 +135,9 @@ Partial Public Class AddinModule
         Try
             Dim deltariscript As String
             For Each deltari In ExcelApp.Selection
-                ' Confirms the ID belongs to a portfolio of the configured user before deleting
-                ' it.
-                deltariscript = "SELECT transaction_id FROM [p_transaction_detail] where transaction_id = '" & Replace(CStr(deltari.value), "'", "''") & "' and user_portfolio_id in ( select user_portfolio_id from p_user_portfolio_detail where user_id='" & My.Settings.UserID & "') LIMIT 1;"
+                ' Confirms the ID belongs to a portfolio of the local database's user, 1, as List
+                ' Transactions reads, before deleting it.
+                deltariscript = "SELECT transaction_id FROM [p_transaction_detail] where transaction_id = '" & Replace(CStr(deltari.value), "'", "''") & "' and user_portfolio_id in ( select user_portfolio_id from p_user_portfolio_detail where user_id=1) LIMIT 1;"
 
                 If RunDBScalarInt_local(deltariscript, "") >= 1 Then
                     deltariscript = "delete from p_transaction_detail where transaction_id='" & Replace(CStr(deltari.Value), "'", "''") & "'"

@@ -12,7 +12,7 @@ Public Class frm_add_transaction
         ' Doubling single quotes keeps the user name inside the SQL string literal.
         Dim sql As String = "select p.portfolio_name from p_user_portfolio_detail as p , user_detail  as ud  where ud.user_id=p.user_id and ud.user_name='" & Replace(My.Settings.UserName, "'", "''") & "';"
 
-        dts = AddinModule.CurrentInstance.ReturnDBDataTable(sql, False, Nothing, "")
+        dts = AddinModule.CurrentInstance.ReturnDBDataTable_local(sql, False, Nothing, "")
         PortfolioTextEdit.Properties.DataSource = dts
     End Sub
 
@@ -78,23 +78,23 @@ Public Class frm_add_transaction
                 Dim sql As Object
                 sql = "select currency_id from currency_detail where base_currency='" & ComboBoxEdit2.EditValue & "'"
                 ' The ids go into the INSERT unquoted, so each lookup must yield a numeric value.
-                currency_id = AddinModule.CurrentInstance.RunDBReturnValue(sql, "")
+                currency_id = AddinModule.CurrentInstance.RunDBReturnValue_local(sql, "")
 
                 Dim transaction_type_id As String = ""
                 Dim sql1 As String = "select transaction_type_id from p_transaction_type_detail where transaction_type='" + ComboBoxEdit3.EditValue & "'"
-                transaction_type_id = AddinModule.CurrentInstance.RunDBReturnValue(sql1, "")
+                transaction_type_id = AddinModule.CurrentInstance.RunDBReturnValue_local(sql1, "")
 
                 Dim user_portfolio_id As String = ""
                 ' Only the first row with this portfolio name is used.
                 Dim sql2 As String = "Select user_portfolio_id from p_user_portfolio_detail where portfolio_name='" & Replace(PortfolioTextEdit.EditValue & "", "'", "''") & "' Limit 1;"
-                user_portfolio_id = AddinModule.CurrentInstance.RunDBReturnValue(sql2, "")
+                user_portfolio_id = AddinModule.CurrentInstance.RunDBReturnValue_local(sql2, "")
 
                 ' The transaction date is stored as a Unix timestamp, so the editor must hold a
                 ' date.
                 Dim snappedtime As Integer = XLLModule1.XLLContainer.DateTimeToUnixTimestamp(DateDateEdit.EditValue)
 
                 str = "INSERT INTO p_transaction_detail(user_portfolio_id, currency_id, transaction_type_id, ticker_symbol, buyorsellprice,commission, tax, amount, created_date, updated_date, quantity, transaction_date) VALUES (" & user_portfolio_id & ", " & currency_id & ", " & transaction_type_id & ",'" & Replace(SymbolTextEdit.EditValue & "", "'", "''") & "'," & PriceTextEdit.EditValue & "," & CommissionTextEdit.EditValue & "," & TaxTextEdit.EditValue & "," & AmountTextEdit.EditValue & "," & strDate & ", " & strDate & "," & QuantiyTextEdit.EditValue & "," & snappedtime & ")"
-                AddinModule.CurrentInstance.RunDB(str, "")
+                AddinModule.CurrentInstance.RunDB_local(str, "")
             Else
                 MsgBox("Check values...", MsgBoxStyle.SystemModal, "NorriRia")
                 Exit Sub

@@ -1,6 +1,7 @@
 -- The skeleton portfolio database (SQLite) that My.Settings.portfolio_database_path names:
 -- create it with `sqlite3 portfolio.db < portfolio.sql`. Its tables and columns are those the
--- portfolio jobs' queries use (AddinModule.10.vb, AddinModule.32.vb).
+-- portfolio jobs' queries use (AddinModule.10.vb, AddinModule.32.vb,
+-- frm_add_transaction.vb).
 CREATE TABLE currency_detail (
     currency_id INTEGER PRIMARY KEY,
     base_currency TEXT NOT NULL UNIQUE
@@ -8,6 +9,10 @@ CREATE TABLE currency_detail (
 CREATE TABLE p_transaction_type_detail (
     transaction_type_id INTEGER PRIMARY KEY,
     transaction_type TEXT NOT NULL UNIQUE
+);
+CREATE TABLE user_detail (
+    user_id INTEGER PRIMARY KEY,
+    user_name TEXT NOT NULL
 );
 CREATE TABLE p_user_portfolio_detail (
     user_portfolio_id INTEGER PRIMARY KEY,
@@ -32,3 +37,6 @@ CREATE TABLE p_transaction_detail (
 );
 INSERT INTO currency_detail (base_currency) VALUES ('USD'), ('CAD'), ('EUR'), ('GBP');
 INSERT INTO p_transaction_type_detail (transaction_type) VALUES ('Buy'), ('Sell'), ('Split'), ('Invest Dividend'), ('Rights Issue');
+-- The local database's one user, 1, as the portfolio jobs read it, under the user name that
+-- start-up leaves when no licence names one.
+INSERT INTO user_detail (user_id, user_name) VALUES (1, '');

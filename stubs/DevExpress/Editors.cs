@@ -424,11 +424,7 @@ namespace DevExpress.XtraEditors
     {
         public SearchLookUpEdit() { Properties = new RepositoryItemSearchLookUpEdit { Owner = this }; }
         public RepositoryItemSearchLookUpEdit Properties { get; }
-        protected override void OnCreateControl()
-        {
-            base.OnCreateControl();
-            if (Properties.DataSource != null && DataSource == null) { DisplayMember = Properties.DisplayMember; ValueMember = Properties.ValueMember; DataSource = Properties.DataSource; }
-        }
+        internal void Bind() { DisplayMember = Properties.DisplayMember; ValueMember = Properties.ValueMember; DataSource = Properties.DataSource; }
         public object EditValue { get { return SelectedValue; } set { SelectedValue = value; } }
         public string ToolTip { get; set; }
         public event EventHandler EditValueChanged;

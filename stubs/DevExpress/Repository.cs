@@ -280,7 +280,9 @@ namespace DevExpress.XtraEditors.Repository
 
     public class RepositoryItemSearchLookUpEdit : RepositoryItemPopupBase
     {
-        public object DataSource { get; set; }
+        object dataSource;
+        /// <summary>The rows to choose from; the owning editor lists them once they are set.</summary>
+        public object DataSource { get { return dataSource; } set { dataSource = value; (Owner as DevExpress.XtraEditors.SearchLookUpEdit)?.Bind(); } }
         public string DisplayMember { get; set; } = "";
         public string ValueMember { get; set; } = "";
         public DevExpress.XtraGrid.Views.Grid.GridView PopupView { get; set; }

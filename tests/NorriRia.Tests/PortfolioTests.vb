@@ -56,6 +56,33 @@ Public Class PortfolioTests
                       End Sub)
     End Sub
 
+    ' Add Transaction's form offers the user's portfolios and stores the transaction, which List
+    ' Transactions' joins list and Delete Transactions' query finds (in a portfolio of user 1).
+    <Fact>
+    Public Sub AddTransactionStoresATransactionToListAndDelete()
+        WithPortfolio(Sub(app, addin)
+                          Using form As New frm_add_transaction()
+                              form.Show()
+                              form.PortfolioTextEdit.EditValue = "O'Neil Growth"
+                              Assert.Equal("O'Neil Growth", form.PortfolioTextEdit.EditValue)
+                              ' Typed, as the user types them.
+                              form.SymbolTextEdit.Text = "MSFT"
+                              form.ComboBoxEdit2.EditValue = "USD"
+                              form.ComboBoxEdit3.EditValue = "Buy"
+                              form.QuantiyTextEdit.Text = "10"
+                              form.PriceTextEdit.Text = "5"
+                              form.CommissionTextEdit.Text = "2"
+                              form.TaxTextEdit.Text = "1"
+                              form.DateDateEdit.EditValue = New Date(2024, 3, 15)
+                              RibbonTests.AcceptingDialogs(Sub() form.SimpleButton2.PerformClick())
+                          End Using
+                          Dim listed = addin.ReturnDBDataTable_local("Select t.transaction_id, ticker_symbol, transaction_type, base_currency, amount from [p_transaction_detail] t, p_user_portfolio_detail up, p_transaction_type_detail ttd, currency_detail c where up.portfolio_name='O''Neil Growth' and up.user_portfolio_id=t.user_portfolio_id and up.user_id=1 and c.currency_id=t.currency_id and t.transaction_type_id=ttd.transaction_type_id;")
+                          Assert.Equal({"MSFT", "Buy", "USD", "53"}, {listed.Rows(0)(1), listed.Rows(0)(2), listed.Rows(0)(3), CStr(listed.Rows(0)(4))})
+                          Dim id = listed.Rows(0)(0)
+                          Assert.Equal(CInt(id), addin.RunDBScalarInt_local("SELECT transaction_id FROM [p_transaction_detail] where transaction_id = '" & id & "' and user_portfolio_id in ( select user_portfolio_id from p_user_portfolio_detail where user_id=1) LIMIT 1;"))
+                      End Sub)
+    End Sub
+
     ' List Transactions puts the table beside the selected cell, Unix times as dates.
     <Fact>
     Public Sub ListedTransactionsGoBesideTheSelectionWithTimesAsDates()
