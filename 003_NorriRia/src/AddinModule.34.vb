@@ -44,6 +44,7 @@ Partial Public Class AddinModule
                 Dim image1 As Image
                 image1 = objData.GetData(DataFormats.Bitmap, True)
                 image1.Save(img, Imaging.ImageFormat.Gif)
+                twt_image_path = img
             End If
         Catch ex As Exception
             MsgBox(ex.Message, vbSystemModal, "NorriRia")

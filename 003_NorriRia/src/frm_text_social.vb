@@ -15,9 +15,8 @@ Public Class frm_text_social
             If Len(msg) = 0 Then
                 Exit Sub
             Else
-                ' Drops exactly one leading character, meant to be the joiner in front of the
-                ' first cell: " AAPL up" becomes "AAPL up".
-                msg = Strings.Right(msg, Len(msg) - 1)
+                ' Drops the joiner in front of the first cell: " AAPL up" becomes "AAPL up".
+                msg = Strings.Right(msg, Len(msg) - Len(My.Settings.twtr_txt_jnr))
             End If
 
             ' The 140-character check applies only when no image is sent; in media mode longer

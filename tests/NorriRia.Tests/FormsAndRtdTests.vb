@@ -164,6 +164,19 @@ Public Class FormsAndRtdTests
         End Try
     End Sub
 
+    ' The post's text (Send Tweet, StockTwits) joins the cells chosen in its input box.
+    <Fact>
+    Public Sub PostTextJoinsTheChosenCells()
+        Dim sheet As Excel.Worksheet = _excel.Application.ActiveSheet
+        sheet.Range("E2").Value2 = "Breakout watch:"
+        sheet.Range("F2").Value2 = "AAPL"
+        sheet.Range("E2:F2").Select()
+        Using form As New frm_text_social()
+            RibbonTests.AcceptingDialogs(Sub() form.Show())
+            Assert.Equal("Breakout watch:AAPL", form.test_to_post.Text)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub QuoteMediaRefusesEmptyCredentials()
         Dim options = New ApplicationOptions()
