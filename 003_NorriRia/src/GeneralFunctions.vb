@@ -47,7 +47,7 @@ Module GeneralFunctions
 
             If Left(myresult, 3) = "N/A" Then Return ("N/A")
 
-            If Left(myresult, 2) = "NA" Then Return ("NA")
+            If myresult.trim = "NA" Then Return ("NA")
 
             If Right(myresult.Trim, 1) = "B" Then Return CStr(CDbl(Mid(myresult.trim, 1, Len(myresult.trim) - 1)) * 1000000000.0)
 

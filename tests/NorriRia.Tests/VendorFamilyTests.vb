@@ -74,6 +74,12 @@ Public Class VendorFamilyTests
     End Sub
 
     <Fact>
+    Public Sub ExchangeThatBeginsWithNAIsGivenAsTheBackendAnswersIt()
+        ' Behind Exchange's check: its request and parsing.
+        Assert.Equal("NASDAQ", Fetched(Backend("Exchange/MSFT")))
+    End Sub
+
+    <Fact>
     Public Sub FundamentalValueIsAskedForTheFunctionsPeriodAndAYearWithoutDataGivesNA()
         Assert.StartsWith("Invalid License", CStr(Container.hf_Revenue("MSFT", "2023")))
         Assert.Equal("MSFT_REVENUE_MRQ", Container.ToFindString("REVENUE", "MSFT", "2", ""))
