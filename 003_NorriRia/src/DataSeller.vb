@@ -1135,10 +1135,9 @@ Public MustInherit Class DataSeller
                 Return "NA"
             End If
 
-            ' During a refresh the symbol is queued under the default metric "none"; the requested
-            ' metric itself is not recorded.
+            ' During a refresh the symbol is queued under the requested metric.
             If RefreshingData Then
-                APICallWaitListAdd(symbol)
+                APICallWaitListAdd(symbol, metric)
                 Return "Refreshing"
             End If
 
