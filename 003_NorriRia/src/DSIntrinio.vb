@@ -246,9 +246,11 @@ Public Class DSIntrinio
 			' Get response  
 			Dim response As HttpWebResponse = DirectCast(request.GetResponse(), HttpWebResponse)
 			If response.StatusCode = HttpStatusCode.OK Then
+				response.Close()
 				Return True
 			Else
 				Logging.LogMessageToFile("Unable to authenticate to Intrinio (" & CInt(response.StatusCode) & ": " & response.StatusDescription & ")")
+				response.Close()
 				Return False
 			End If
 		Catch ex As Exception

@@ -184,6 +184,13 @@ Public Class VendorFamilyTests
     End Sub
 
     <Fact>
+    Public Sub IntrinioSignInLeavesNoConnectionToItsHostHeld()
+        ' More sign-ins than the connections a host is allowed.
+        Dim intrinio = New DSIntrinio()
+        Assert.True(Enumerable.Range(0, ServicePointManager.DefaultConnectionLimit + 1).All(Function(i) intrinio.Authenticate("tests", "secret")))
+    End Sub
+
+    <Fact>
     Public Sub PortfolioMeasureIsPostedWithTheRangesWeightsAndAnInvalidPortfolioIsRefused()
         Dim range = New Object(,) {{"AAPL", 0.6}, {"MSFT", 0.4}}
         Assert.StartsWith("Invalid License", CStr(XLLAnalyticsAdditionalModule.XLLContainer.SharpeRatio(range)))
