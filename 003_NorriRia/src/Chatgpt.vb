@@ -38,7 +38,7 @@ Public Module Chatgpt
 
             Try
                 ' Send the POST request to the OpenAI API
-                Dim response As HttpResponseMessage = Await httpClient.PostAsync(apiUrl, content)
+                Dim response As HttpResponseMessage = Await httpClient.PostAsync(apiUrl, content).ConfigureAwait(False)
 
                 ' Check if the response is successful
                 If response.IsSuccessStatusCode Then
@@ -46,7 +46,7 @@ Public Module Chatgpt
                     MsgBox("Successfully connected to OpenAI.")
                 Else
                     ' Error: Extract the error message from the response
-                    Dim responseBody As String = Await response.Content.ReadAsStringAsync()
+                    Dim responseBody As String = Await response.Content.ReadAsStringAsync().ConfigureAwait(False)
                     ' A body that is not JSON, or has no "error" field, throws here and is
                     ' reported by the general catch below.
                     Dim json As JObject = JObject.Parse(responseBody)

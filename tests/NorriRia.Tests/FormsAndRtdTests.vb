@@ -121,6 +121,33 @@ Public Class FormsAndRtdTests
     End Sub
 
     <Fact>
+    Public Sub OpenAiTestConnectionReturnsAfterTheChatEndpointAnswers()
+        Dim options = New ApplicationOptions()
+        options.Load()
+        Dim savedKey = options.ChatGPTApiKey
+        options.ChatGPTApiKey = "sk-test-123"
+        ' Settings > OpenAI > Test Connection on a window thread of its own, as in Excel; the test
+        ' closes the message box that tells the outcome.
+        Dim ui = New Threading.Thread(Sub()
+                                          Using dialog = New frm_app_settings(options, New QuoteMediaPasswordStorage(options))
+                                              dialog.Show()
+                                              dialog.OpenAITabControl.SelectedTabPage = dialog.XtraTabPage3
+                                              dialog.Chatgpt_TestConnection_Btn.PerformClick()
+                                          End Using
+                                      End Sub) With {.IsBackground = True}
+        Try
+            ui.SetApartmentState(Threading.ApartmentState.STA)
+            ui.Start()
+            Dim box = CType(WaitFor(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm"), Function(f) f IsNot Nothing, 30), Form)
+            box?.Invoke(Sub() box.Close())
+            Assert.True(ui.Join(30000))
+        Finally
+            options.ChatGPTApiKey = savedKey
+            options.Save()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub QuoteMediaStreamFillsTheCacheThatTheRtdServerAnswersFrom()
         Dim options = New ApplicationOptions()
         options.Load()
