@@ -41,7 +41,7 @@ Public Class RunOptionScreenerAction
                     ' is skipped without a message.
                     If vOptionChain.Columns.Count > 1 Then
 
-                        Dim lastSymbolPrice = XLLModule1.XLLContainer.Last(symbol)
+                        Dim lastSymbolPrice = GeneralFunctions.FormatResult(XLLModule1.XLLContainer.WebClientAlternative_string(publicvars.mainurlforapisetting & "get_LastPrice/" & symbol, True, False))
                         ' Add throws on a duplicate key. The symbols are distinct after
                         ' upper-casing and trimming, so each ticker is added once.
                         dictLastSymbolPrice.Add(symbol, lastSymbolPrice)
