@@ -74,6 +74,12 @@ Public Class VendorFamilyTests
     End Sub
 
     <Fact>
+    Public Sub ExchangeThatBeginsWithNAIsGivenAsTheBackendAnswersIt()
+        ' Behind Exchange's check: its request and parsing.
+        Assert.Equal("NASDAQ", Fetched(Backend("Exchange/MSFT")))
+    End Sub
+
+    <Fact>
     Public Sub FundamentalValueIsAskedForTheFunctionsPeriodAndAYearWithoutDataGivesNA()
         Assert.StartsWith("Invalid License", CStr(Container.hf_Revenue("MSFT", "2023")))
         Assert.Equal("MSFT_REVENUE_MRQ", Container.ToFindString("REVENUE", "MSFT", "2", ""))
@@ -194,6 +200,13 @@ Public Class VendorFamilyTests
             settings.intrinio_username = user
             settings.intrinio_password = password
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub IntrinioSignInLeavesNoConnectionToItsHostHeld()
+        ' More sign-ins than the connections a host is allowed.
+        Dim intrinio = New DSIntrinio()
+        Assert.True(Enumerable.Range(0, ServicePointManager.DefaultConnectionLimit + 1).All(Function(i) intrinio.Authenticate("tests", "secret")))
     End Sub
 
     <Fact>
