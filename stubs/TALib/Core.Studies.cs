@@ -137,11 +137,14 @@ namespace TicTacTec.TA.Library
             }, out outBegIdx, out outNBElement, outFastK, outFastD);
 
         // MACD line = fast average - slow average (the longer period is the slow one); signal = an
-        // average of the MACD line; histogram = MACD - signal.
-        static RetCode MacdRun(int s, int e, double[] x, int lb, Func<int, double[]> fast, Func<int, double[]> slow, int from, MAType sigType, int sig, out int beg, out int nb, double[] outMacd, double[] outSignal, double[] outHist)
+        // average of the MACD line; histogram = MACD - signal. As in TA-Lib, the line starts at the
+        // first output less the signal's lookback, and each average is seeded its own lookback
+        // before that (fast and slow take that start and n).
+        static RetCode MacdRun(int s, int e, double[] x, int lb, Func<int, int, double[]> fast, Func<int, int, double[]> slow, MAType sigType, int sig, out int beg, out int nb, double[] outMacd, double[] outSignal, double[] outHist)
             => Run(s, e, lb, In(x), n =>
             {
-                double[] fa = fast(n), sa = slow(n), m = Map(n, from, t => fa[t] - sa[t]), g = Ma(sigType, m, from, n, sig);
+                int from = Math.Max(s, lb) - MaLb(sigType, sig);
+                double[] fa = fast(from, n), sa = slow(from, n), m = Map(n, from, t => fa[t] - sa[t]), g = Ma(sigType, m, from, n, sig);
                 return A(m, g, Map(n, 0, t => m[t] - g[t]));
             }, out beg, out nb, outMacd, outSignal, outHist);
 
@@ -158,16 +161,16 @@ namespace TicTacTec.TA.Library
         public static RetCode MacdExt(int startIdx, int endIdx, double[] inReal, int optInFastPeriod, MAType optInFastMAType, int optInSlowPeriod, MAType optInSlowMAType, int optInSignalPeriod, MAType optInSignalMAType, out int outBegIdx, out int outNBElement, double[] outMACD, double[] outMACDSignal, double[] outMACDHist)
         {
             if (optInSlowPeriod < optInFastPeriod) return MacdExt(startIdx, endIdx, inReal, optInSlowPeriod, optInSlowMAType, optInFastPeriod, optInFastMAType, optInSignalPeriod, optInSignalMAType, out outBegIdx, out outNBElement, outMACD, outMACDSignal, outMACDHist);
-            int from = Math.Max(MaLb(optInFastMAType, optInFastPeriod), MaLb(optInSlowMAType, optInSlowPeriod));
             return MacdRun(startIdx, endIdx, inReal, MacdExtLookback(optInFastPeriod, optInFastMAType, optInSlowPeriod, optInSlowMAType, optInSignalPeriod, optInSignalMAType),
-                n => Ma(optInFastMAType, inReal, 0, n, optInFastPeriod), n => Ma(optInSlowMAType, inReal, 0, n, optInSlowPeriod), from, optInSignalMAType, optInSignalPeriod,
+                (from, n) => Ma(optInFastMAType, inReal, from - MaLb(optInFastMAType, optInFastPeriod), n, optInFastPeriod),
+                (from, n) => Ma(optInSlowMAType, inReal, from - MaLb(optInSlowMAType, optInSlowPeriod), n, optInSlowPeriod), optInSignalMAType, optInSignalPeriod,
                 out outBegIdx, out outNBElement, outMACD, outMACDSignal, outMACDHist);
         }
 
         // MACD with the fixed 12 and 26 bar averages and Appel's fixed factors 0.15 and 0.075.
         public static int MacdFixLookback(int optInSignalPeriod) => MaLb(MAType.Ema, optInSignalPeriod) < 0 ? -1 : 25 + MaLb(MAType.Ema, optInSignalPeriod);
         public static RetCode MacdFix(int startIdx, int endIdx, double[] inReal, int optInSignalPeriod, out int outBegIdx, out int outNBElement, double[] outMACD, double[] outMACDSignal, double[] outMACDHist)
-            => MacdRun(startIdx, endIdx, inReal, MacdFixLookback(optInSignalPeriod), n => EmaS(inReal, 0, n, 12, 0.15), n => EmaS(inReal, 0, n, 26, 0.075), 25, MAType.Ema, optInSignalPeriod,
+            => MacdRun(startIdx, endIdx, inReal, MacdFixLookback(optInSignalPeriod), (from, n) => EmaS(inReal, from - 11, n, 12, 0.15), (from, n) => EmaS(inReal, from - 25, n, 26, 0.075), MAType.Ema, optInSignalPeriod,
                 out outBegIdx, out outNBElement, outMACD, outMACDSignal, outMACDHist);
 
         static RetCode PriceOsc(int s, int e, double[] x, int fast, int slow, MAType type, bool percent, out int beg, out int nb, double[] o)

@@ -69,12 +69,14 @@ Public Class IndicatorFunctionTests
         Assert.Equal(10, rsi.Length)
         Assert.Equal(83.333333, rsi(9), 5)
         Assert.Equal(80.626177, rsi(0), 5)
-        ' MACD(3, 5, 2): EMA(3) - EMA(5), its EMA(2) signal and their difference, newest row first.
-        Dim macd As Double(,) = TechnicalIndicatorFunctions.MACD(closes, 3, 5, 2)
-        Assert.Equal(10, macd.GetLength(0))
-        Assert.Equal(0.788013, macd(0, 0), 5)
-        Assert.Equal(0.742992, macd(0, 1), 5)
-        Assert.Equal(0.045021, macd(0, 2), 5)
+        ' MACD(4, 6, 2): EMA(4) - EMA(6), its EMA(2) signal and their difference, newest row first.
+        ' As TA-Lib defines it, the line starts at bar 5, so EMA(6) is seeded with the mean of bars
+        ' 0-5 and EMA(4) with the mean of bars 2-5 (12.5), not of bars 0-3.
+        Dim macd As Double(,) = TechnicalIndicatorFunctions.MACD(closes, 4, 6, 2)
+        Assert.Equal(9, macd.GetLength(0))
+        Assert.Equal(0.747393, macd(0, 0), 5)
+        Assert.Equal(0.716591, macd(0, 1), 5)
+        Assert.Equal(0.030802, macd(0, 2), 5)
         ' Bollinger(5, 2, 2, SMA): 18.2 +/- 2 population deviations of the last five closes, sqrt(1.36).
         Dim bands As Double(,) = TechnicalIndicatorFunctions.BBANDS1(closes, 5, 2, 2, 0)
         Assert.Equal(20.532381, bands(0, 0), 5)
