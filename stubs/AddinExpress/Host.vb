@@ -2,6 +2,7 @@
 ' framework stand-in): ADXHost loads the add-in's modules for an Excel Application, raises their
 ' start-up and shutdown events, lists and clicks the ribbon's controls, calls the registered
 ' worksheet functions and answers Excel's RTD(...) from the RTD server module with that ProgId.
+Imports System.Linq.Expressions
 Imports System.Reflection
 Imports System.Runtime.ExceptionServices
 Imports System.Runtime.InteropServices
@@ -130,7 +131,7 @@ Namespace AddinExpress.MSO
             Dim previous = ADXXLLModule.CallerRef
             ADXXLLModule.CallerRef = CallerReference(If(caller, Application?.ActiveCell))
             Try
-                Return method.Invoke(Nothing, values)
+                Return If(values.Any(Function(v) TypeOf v Is Missing), InvokePassingMissing(method, values), method.Invoke(Nothing, values))
             Catch ex As TargetInvocationException
                 fn.Owner.RaiseError(ex.InnerException)
                 Return ADXExcelError.xlErrorValue
@@ -271,6 +272,21 @@ Namespace AddinExpress.MSO
             If type Is GetType(Object) Then Return Missing.Value
             If type Is GetType(String) Then Return ""
             Return If(type.IsValueType, Activator.CreateInstance(type), Nothing)
+        End Function
+
+        ''' <summary>Calls the method with Missing itself where an argument is omitted, as Excel
+        ''' does: MethodInfo.Invoke takes Missing as "use the default" and refuses it for a
+        ''' parameter that has none. An exception comes wrapped as from Invoke.</summary>
+        Private Shared Function InvokePassingMissing(method As MethodInfo, values As Object()) As Object
+            Dim args = Expression.Parameter(GetType(Object()))
+            Dim arguments = method.GetParameters().Select(Function(p, i) Expression.Convert(Expression.ArrayIndex(args, Expression.Constant(i)), p.ParameterType))
+            Dim body = Expression.Convert(Expression.Call(method, arguments), GetType(Object))
+            Dim callMethod = Expression.Lambda(Of Func(Of Object(), Object))(body, args).Compile()
+            Try
+                Return callMethod(values)
+            Catch ex As Exception
+                Throw New TargetInvocationException(ex)
+            End Try
         End Function
 
         ''' <summary>Converts an argument as Excel does for a typed parameter: a block gives its

@@ -109,6 +109,12 @@ Public Class WorksheetFunctionTests
         Assert.Equal("Please check your inputs", _host.CallFunction("MultiLegValidation", {"credit", 1.0, Nothing, 1.5, "day"}))
     End Sub
 
+    <Fact>
+    Public Sub AnOmittedObjectArgumentReachesTheFunctionAsMissing()
+        ' MonteCarloSimulation(portfolio, period) takes an omitted period as Missing (12 periods).
+        Assert.StartsWith("Invalid License", CStr(_host.CallFunction("MonteCarloSimulation", {New Object(,) {{"AAPL", 0.6}, {"MSFT", 0.4}}})))
+    End Sub
+
 End Class
 
 ' The families that ask the vendors' services, against the local data stand-in: the functions with
