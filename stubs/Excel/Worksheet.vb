@@ -284,8 +284,16 @@ Namespace Microsoft.Office.Interop.Excel
                    Date.TryParse(text, CultureInfo.CurrentCulture, DateTimeStyles.None, d) Then Return d
                 Return text
             End If
+            ' Any other IConvertible (a JSON value, say) is stored by its type code, as COM marshals it.
             If TypeOf value Is IConvertible AndAlso TypeOf value IsNot Char Then
-                Return Convert.ToDouble(value, CultureInfo.InvariantCulture)
+                Dim convertible = CType(value, IConvertible)
+                Select Case convertible.GetTypeCode()
+                    Case TypeCode.Empty, TypeCode.DBNull : Return Nothing
+                    Case TypeCode.String, TypeCode.Char : Return Normalize(convertible.ToString(CultureInfo.InvariantCulture))
+                    Case TypeCode.Boolean : Return convertible.ToBoolean(CultureInfo.InvariantCulture)
+                    Case TypeCode.DateTime : Return convertible.ToDateTime(CultureInfo.InvariantCulture)
+                End Select
+                Return convertible.ToDouble(CultureInfo.InvariantCulture)
             End If
             Return value.ToString()
         End Function

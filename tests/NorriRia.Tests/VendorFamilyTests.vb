@@ -178,6 +178,27 @@ Public Class VendorFamilyTests
     End Sub
 
     <Fact>
+    Public Sub BarchartOptionHistoryWritesEachRecordAsARowOfItsValues()
+        Assert.StartsWith("Invalid License", CStr(Container.Barchart_Option_History("AAPL")))
+
+        ' Behind the check: its request, and a record's JSON values written below the active cell
+        ' as it writes them; text, numbers and dates land as such.
+        Dim url = System.Configuration.ConfigurationManager.AppSettings("NorriRia.BarchartOnDemandUrl") & "getEquityOptionsHistory.json?apikey=key&symbol=AAPL"
+        Dim record = CType(JArray.Parse(JObject.Parse(Direct(url)).SelectToken("results").ToString)(0), JObject)
+        Dim excelApp = New Microsoft.Office.Interop.Excel.Application()
+        excelApp.Workbooks.Add()
+        Dim col = 1
+        For Each rowcolname As KeyValuePair(Of String, JToken) In record
+            excelApp.ActiveCell.Offset(2, col - 1).Value = rowcolname.Value
+            col = col + 1
+        Next
+        Dim row = excelApp.ActiveCell.Offset(2, 0)
+        Assert.Equal({CStr(record("symbol")), "AAPL", "Call"}, {row.Value, row.Offset(0, 1).Value, row.Offset(0, 2).Value})
+        Assert.Equal(CDbl(record("strike")), row.Offset(0, 3).Value)
+        Assert.Equal(CDate(record("date")), row.Offset(0, 5).Value)
+    End Sub
+
+    <Fact>
     Public Sub PortfolioMeasureIsPostedWithTheRangesWeightsAndAnInvalidPortfolioIsRefused()
         Dim range = New Object(,) {{"AAPL", 0.6}, {"MSFT", 0.4}}
         Assert.StartsWith("Invalid License", CStr(XLLAnalyticsAdditionalModule.XLLContainer.SharpeRatio(range)))
