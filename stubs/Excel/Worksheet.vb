@@ -240,10 +240,25 @@ Namespace Microsoft.Office.Interop.Excel
                 Return
             End If
             Dim cell = CellAt(row, col)
-            cell.Formula = formula
+            cell.Formula = FromR1C1(formula, row, col)
             cell.Value = Nothing
             If Application.Calculation <> XlCalculation.xlCalculationManual Then EvaluateCell(row, col)
         End Sub
+
+        ''' <summary>The formula with its R1C1 references (R2C1, R[-1]C, RC[2]) in A1 notation, as
+        ''' Excel reads one that is not an A1 reference: a number is absolute, a number in brackets
+        ''' or none is relative to the cell at (row, col). Quoted text and A1 references stay.</summary>
+        Private Shared Function FromR1C1(formula As String, row As Integer, col As Integer) As String
+            Dim absolute = Function(part As String) part <> "" AndAlso Not part.StartsWith("[")
+            Dim index = Function(part As String, here As Integer) If(absolute(part), Integer.Parse(part), here + If(part = "", 0, Integer.Parse(part.Trim("["c, "]"c))))
+            Return System.Text.RegularExpressions.Regex.Replace(formula, """[^""]*""|(?<![\w.$])R(\[-?\d+\]|\d*)C(\[-?\d+\]|\d*)(?![\w.(!])",
+                Function(m As System.Text.RegularExpressions.Match) As String
+                    Dim r = m.Groups(1).Value, c = m.Groups(2).Value
+                    ' Quoted text, and RC1 (an A1 reference: column RC, row 1), stay.
+                    If m.Value.StartsWith("""") OrElse r = "" AndAlso absolute(c) Then Return m.Value
+                    Return If(absolute(c), "$", "") & Global.Microsoft.Office.Interop.Excel.Range.ColumnLetters(index(c, col)) & If(absolute(r), "$", "") & index(r, row)
+                End Function, System.Text.RegularExpressions.RegexOptions.IgnoreCase)
+        End Function
 
         Private Sub EvaluateCell(row As Integer, col As Integer)
             Dim cell = GetCell(row, col)

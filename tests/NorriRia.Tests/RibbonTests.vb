@@ -64,6 +64,7 @@ Public Class RibbonTests
     <Fact>
     Public Sub CreateExampleAddsAStockDataSheetUnderAFreeName()
         WithAddin(Sub(app, host, addin)
+                      host.LoadXll(GetType(XLLModule1))
                       Assert.True(host.Click("AdxRibbonBtnCreateExample"))
                       Assert.True(host.Click("AdxRibbonBtnCreateExample"))
                       Dim names = app.ActiveWorkbook.Worksheets.Cast(Of Excel.Worksheet)().Select(Function(s) CStr(s.Name)).ToList()
@@ -75,6 +76,9 @@ Public Class RibbonTests
                       Assert.Equal("MSFT", sheet.Range("A2").Value)
                       Assert.Equal("JNJ", sheet.Range("A20").Value)
                       Assert.StartsWith("=LAST(", CStr(sheet.Range("C2").Formula))
+                      ' =NAME(R2C1), written in R1C1 notation, reads A2's symbol: the licence check answers.
+                      Assert.Equal("=NAME($A$2)", sheet.Range("B2").Formula)
+                      Assert.StartsWith("Invalid License", CStr(sheet.Range("B2").Value))
                   End Sub)
     End Sub
 
