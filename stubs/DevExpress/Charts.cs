@@ -236,8 +236,15 @@ namespace DevExpress.XtraCharts
             var all = series.SelectMany(x => x.pts.Select((p, i) => new { x = xOf(p, i), p })).ToList();
             if (all.Count == 0) return;
             double xmin = all.Min(a => a.x), xmax = all.Max(a => a.x), ymin = all.Min(a => a.p.Values.Min()), ymax = all.Max(a => a.p.Values.Max());
-            if (xmax == xmin) xmax = xmin + 1; if (ymax == ymin) ymax = ymin + 1;
-            Func<double, double, PointF> at = (x, y) => new PointF(area.Left + (float)((x - xmin) / (xmax - xmin) * area.Width), area.Bottom - (float)((y - ymin) / (ymax - ymin) * area.Height));
+            if ((Diagram as XYDiagram)?.AxisY.WholeRange.AlwaysShowZeroLevel == true) { ymin = Math.Min(ymin, 0); ymax = Math.Max(ymax, 0); }
+            // Bars stand side by side in a slot around each argument: the x axis gains half a slot at each end.
+            var bars = series.Where(x => x.s.ViewType == ViewType.Bar).ToList();
+            int slots = bars.Count == 0 ? 0 : bars.Max(b => b.pts.Count);
+            double pad = slots == 0 ? 0 : slots == 1 ? 0.5 : (xmax - xmin) / (slots - 1) / 2;
+            double lo = xmin - pad, hi = Math.Max(xmax + pad, lo + 1);
+            if (ymax == ymin) ymax = ymin + 1;
+            Func<double, double, PointF> at = (x, y) => new PointF(area.Left + (float)((x - lo) / (hi - lo) * area.Width), area.Bottom - (float)((y - ymin) / (ymax - ymin) * area.Height));
+            float zero = at(lo, Math.Min(Math.Max(0, ymin), ymax)).Y, barWidth = slots == 0 ? 0 : area.Width * 0.8f / slots / bars.Count;
             bool dates = all.All(a => a.p.Argument is DateTime);
             g.DrawString(ymax.ToString("G5"), Font, Brushes.Black, 2, area.Top); g.DrawString(ymin.ToString("G5"), Font, Brushes.Black, 2, area.Bottom - 12);
             g.DrawString(dates ? DateTime.FromOADate(xmin).ToShortDateString() : xmin.ToString("G5"), Font, Brushes.Black, area.Left, area.Bottom + 4);
@@ -251,7 +258,10 @@ namespace DevExpress.XtraCharts
                 using (var pen = new Pen(s.s.Color.IsEmpty ? palette[k % palette.Length] : s.s.Color, 1.5f))
                 {
                     var line = s.pts.Select((p, i) => at(xOf(p, i), p.Values[0])).ToArray();
-                    if (s.pts.Any(p => p.Values.Length > 1)) for (int i = 0; i < s.pts.Count; i++) g.DrawLine(pen, at(xOf(s.pts[i], i), s.pts[i].Values.Min()), at(xOf(s.pts[i], i), s.pts[i].Values.Max()));
+                    if (s.s.ViewType == ViewType.Bar)
+                        using (var brush = new SolidBrush(pen.Color))
+                            foreach (var p in line) g.FillRectangle(brush, p.X + (bars.IndexOf(s) - bars.Count / 2f) * barWidth, Math.Min(p.Y, zero), barWidth, Math.Abs(p.Y - zero));
+                    else if (s.pts.Any(p => p.Values.Length > 1)) for (int i = 0; i < s.pts.Count; i++) g.DrawLine(pen, at(xOf(s.pts[i], i), s.pts[i].Values.Min()), at(xOf(s.pts[i], i), s.pts[i].Values.Max()));
                     else if (line.Length > 1) g.DrawLines(pen, line);
                     else if (line.Length == 1) g.DrawEllipse(pen, line[0].X - 2, line[0].Y - 2, 4, 4);
                     if (Legend.Visibility != DefaultBoolean.False) { g.DrawLine(pen, lx, y0 + 8, lx + 16, y0 + 8); g.DrawString(s.s.Name, Font, Brushes.Black, lx + 20, y0); lx += 40 + g.MeasureString(s.s.Name ?? "", Font).Width; }
