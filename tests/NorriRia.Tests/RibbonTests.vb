@@ -25,18 +25,21 @@ Public Class RibbonTests
     End Sub
 
     ''' <summary>Runs action, pressing the default button of each modal dialog (a message or an
-    ''' input box) that it opens, or closing one that has none.</summary>
-    Friend Shared Sub AcceptingDialogs(action As Action)
+    ''' input box) that it opens, or closing one that has none; gives the message boxes' texts.</summary>
+    Friend Shared Function AcceptingDialogs(action As Action) As List(Of String)
+        Dim texts As New List(Of String)
         Using timer As New Windows.Forms.Timer With {.Interval = 200}
             AddHandler timer.Tick, Sub()
                                        For Each dialog In Windows.Forms.Application.OpenForms.OfType(Of Windows.Forms.Form)().Where(Function(f) f.Modal).ToList()
+                                           If dialog.GetType().Name = "MessageBoxForm" Then texts.Add(CStr(dialog.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(dialog)))
                                            If dialog.AcceptButton IsNot Nothing Then dialog.AcceptButton.PerformClick() Else dialog.Close()
                                        Next
                                    End Sub
             timer.Start()
             action()
         End Using
-    End Sub
+        Return texts
+    End Function
 
     <Fact>
     Public Sub AddinStartsWithItsRibbonAndDataSellers()
@@ -85,28 +88,12 @@ Public Class RibbonTests
                       Dim form = Windows.Forms.Application.OpenForms.OfType(Of ApplyLicense)().Single()
                       Try
                           form.TextEdit1.Text = "MADE-UP-CODE"
-                          Assert.Contains("This licence code is not valid.", MessagesWhile(AddressOf form.SimpleButton1.PerformClick))
+                          Assert.Contains("This licence code is not valid.", AcceptingDialogs(AddressOf form.SimpleButton1.PerformClick))
                       Finally
                           If Not form.IsDisposed Then form.Close()
                       End Try
                   End Sub)
     End Sub
-
-    ''' <summary>The texts of the message boxes shown while the action runs, each closed as it opens.</summary>
-    Friend Shared Function MessagesWhile(action As Action) As List(Of String)
-        Dim texts As New List(Of String)
-        Using timer As New Windows.Forms.Timer With {.Interval = 100}
-            AddHandler timer.Tick, Sub()
-                                       For Each box In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
-                                           texts.Add(CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)))
-                                           box.Close()
-                                       Next
-                                   End Sub
-            timer.Start()
-            action()
-        End Using
-        Return texts
-    End Function
 
     <Fact>
     Public Sub PopularFunctionButtonWritesItsSampleFormula()
