@@ -27,16 +27,17 @@ Public Module Feeds
         Dim lines = Symbols(r).Where(AddressOf IsSymbol).Select(Function(s)
             Dim under = "", expiry As Date, isCall As Boolean, strike As Double, isOption = ParseOption(s, under, expiry, isCall, strike)
             Dim contract = Function(t As Date) OptionValues(under, expiry, isCall, strike, t)
+            Dim o = If(isOption, contract(now), Nothing)
             Dim price As Func(Of Date, Double) = Function(t) If(isOption, contract(t)("last"), PriceAt(s, t))
             Dim times = Enumerable.Range(0, session + 1).Select(Function(m) now.Date.AddMinutes(570 + m)).ToArray()
             Dim prices = times.Select(price).ToArray(), weights = times.Select(Function(t) MinuteBar(s, t, 1)(4)).ToArray()
             Dim last = price(now), prev = price(before.AddHours(16)), open = prices(0), close = price(now.Date.AddHours(16))
-            Dim volume = If(isOption, contract(now)("volume"), Math.Round(Bar(s, now.Date)(4) * session / 390))
+            Dim volume = If(isOption, o("volume"), Math.Round(Bar(s, now.Date)(4) * session / 390))
             Dim vwap = Enumerable.Range(0, prices.Length).Sum(Function(i) prices(i) * weights(i)) / weights.Sum()
             Dim year = Enumerable.Range(1, 52).Select(Function(w) price(now.Date.AddDays(-7 * w).AddHours(16))).ToArray()
             Dim f As New Dictionary(Of String, Object) From {{"Last", last}, {"Timestamp", stamp(now)}, {"LastTradeTime", stamp(now)},
-                {"LastTradeSize", 100 * (1 + now.Second Mod 9)}, {"BidPrice", If(isOption, contract(now)("bid"), last - 0.01)},
-                {"AskPrice", If(isOption, contract(now)("ask"), last + 0.01)}, {"BidSize", 100 * (1 + Math.Floor(Frac(s & now.ToString("HHmmss", Inv)) * 9))},
+                {"LastTradeSize", 100 * (1 + now.Second Mod 9)}, {"BidPrice", If(isOption, o("bid"), last - 0.01)},
+                {"AskPrice", If(isOption, o("ask"), last + 0.01)}, {"BidSize", 100 * (1 + Math.Floor(Frac(s & now.ToString("HHmmss", Inv)) * 9))},
                 {"AskSize", 100 * (1 + Math.Floor(Frac(now.ToString("HHmmss", Inv) & s) * 9))}, {"Open", open}, {"High", Math.Max(prices.Max(), last)},
                 {"Low", Math.Min(prices.Min(), last)}, {"Close", last}, {"PreviousClose", prev}, {"Change", last - prev}, {"PercentageChange", (last / prev - 1) * 100},
                 {"AccumulatedVolume", volume}, {"TradeCount", Math.Ceiling(volume / 100)}, {"AccumulatedPrice", prices.Sum()},
@@ -50,7 +51,6 @@ Public Module Feeds
                 f("PostMarketVolume") = Math.Round(volume * 0.03) : f("PostMarketLastTradeTime") = stamp(now)
             End If
             If isOption Then
-                Dim o = contract(now)
                 For Each k In {"Delta", "Gamma", "Theta", "Vega", "Rho"} : f(k) = o(k.ToLowerInvariant()) : Next
                 f("ImpliedVolatility") = o("impvol") : f("ImpliedVolatilityChange") = o("impvol") - contract(before)("impvol") : f("OpenInterest") = o("openinterest")
             End If
