@@ -245,7 +245,7 @@ Public Module Backend
             f(name) = AddressOf PriceTable
         Next
         f("dayPrice_d_mult") = Function(r, s)
-                                   Dim syms = SymbolList(If(s.Length > 1, s(1), "")), now = NowEastern(), day = LastTradingDay(now)
+                                   Dim syms = SymbolList(If(s.Length > 1, s(1), "")), now = NowEastern(), day = LastSessionDay(now)
                                    Dim times = Enumerable.Range(0, 79).Select(Function(i) day.AddMinutes(570 + 5 * i)).Where(Function(t) t <= now OrElse day < now.Date).ToList()
                                    Return CsvReply({"Date"}.Concat(syms), times.Select(Function(t) Row({CObj(t.ToString("yyyy-MM-dd HH:mm", Inv))}.Concat(syms.Select(Function(x) CObj(PriceAt(x, t)))).ToArray())))
                                End Function

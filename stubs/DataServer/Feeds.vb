@@ -111,7 +111,7 @@ Public Module Feeds
         If Not Date.TryParse(r.Q("end"), Inv, Globalization.DateTimeStyles.None, last) Then last = now Else If last.TimeOfDay = TimeSpan.Zero Then last = last.AddDays(1).AddSeconds(-1)
         If last > now Then last = now
         Dim hasStart = Date.TryParse(r.Q("start"), Inv, Globalization.DateTimeStyles.None, first)
-        If Not hasStart Then first = If(kind.StartsWith("minute") OrElse kind.StartsWith("tick"), LastTradingDay(last), If(kind.StartsWith("event"), last.AddYears(-1),
+        If Not hasStart Then first = If(kind.StartsWith("minute") OrElse kind.StartsWith("tick"), LastSessionDay(last), If(kind.StartsWith("event"), last.AddYears(-1),
             last.Date.AddDays(-If(max > 0, max, 100) * If(kind.StartsWith("week"), 7, If(kind.StartsWith("month"), 31, 1.5)) - 7)))
         Dim lines As New List(Of String)
         For Each s In r.Q("symbol").Split("+"c).Select(Function(x) x.Trim()).Where(AddressOf IsSymbol)

@@ -73,6 +73,11 @@ Public Module Market
         Return d
     End Function
 
+    ''' <summary>The latest session that has opened by t: t's trading day from 9:30 on, else the trading day before.</summary>
+    Public Function LastSessionDay(t As Date) As Date
+        Return LastTradingDay(If(t.TimeOfDay.TotalMinutes < 570, t.Date.AddDays(-1), t.Date))
+    End Function
+
     Public Function TradingDays(first As Date, last As Date) As List(Of Date)
         Dim days As New List(Of Date)
         Dim d = first.Date

@@ -143,7 +143,7 @@ Public Module QuoteMedia
     Private Function Intraday(s As String, r As Req, now As Date) As XElement
         Dim minutes = Math.Max(1, CInt(Val(If(r.Q("interval") = "", "1", r.Q("interval")))))
         Dim first, last As Date
-        If Not Date.TryParse(r.Q("start"), Inv, Globalization.DateTimeStyles.None, first) Then first = LastTradingDay(If(now.TimeOfDay.TotalMinutes < 570, now.Date.AddDays(-1), now.Date))
+        If Not Date.TryParse(r.Q("start"), Inv, Globalization.DateTimeStyles.None, first) Then first = LastSessionDay(now)
         If Not Date.TryParse(r.Q("end"), Inv, Globalization.DateTimeStyles.None, last) Then last = now.Date
         Dim bars As New List(Of XElement)
         For Each d In TradingDays(first, last).Skip(Math.Max(0, TradingDays(first, last).Count - 10))
