@@ -5,14 +5,20 @@ Imports DevExpress.XtraEditors
 
 Public Class frm_user_help
 
-    Private Const s3_bucked_url = "https://storage.example/"
-    Private Const UrlNorriRiaFunctions = s3_bucked_url & "functions.csv"
-    Private Const UrlNorriRiaFaqs = s3_bucked_url & "faqs.csv"
-    Private Const UrlNorriRiaServerStatus = s3_bucked_url & "server_status.csv"
+    Private Shared ReadOnly s3_bucked_url As String = If(System.Configuration.ConfigurationManager.AppSettings("NorriRia.HelpFilesUrl"), "https://storage.example/")
+    Private Shared ReadOnly UrlNorriRiaFunctions As String = s3_bucked_url & "functions.csv"
+    Private Shared ReadOnly UrlNorriRiaFaqs As String = s3_bucked_url & "faqs.csv"
+    Private Shared ReadOnly UrlNorriRiaServerStatus As String = s3_bucked_url & "server_status.csv"
     Public Sub OnLoad() Handles MyBase.Load
         Try
             DevExpress.XtraRichEdit.RichEditControlCompatibility.LoadHyperlinkAsField = True
+            ' faqs.csv holds Question, Category and Answer; server_status.csv a Service and its Status ("OK" when up) a row.
+            GridControl2.DataSource = WebRequestHelper.GetData(UrlNorriRiaFaqs, DefaultSerializers.CsvSerializer)
+            Dim status = WebRequestHelper.GetData(UrlNorriRiaServerStatus, DefaultSerializers.CsvSerializer).AsEnumerable()
+            ServerStatusPicture.EditValue = If(status.All(Function(row) CStr(row("Status")) = "OK"), My.Resources.apply_32x32, My.Resources.error_32x32)
+            ServerStatusWebBrowser.DocumentText = String.Join(Environment.NewLine, status.Select(Function(row) $"{row("Service")}: {row("Status")}")).ToHtml()
         Catch ex As Exception
+            ServerStatusPicture.EditValue = My.Resources.error_32x32
             ' The tile's index in the group selects the page with the same index:
             ' ServerStatusTileBarItem is item 2, which shows the third page, the one holding the
             ' server status controls.
@@ -22,6 +28,7 @@ Public Class frm_user_help
     End Sub
 #Region "Tile Bar"
     Private Sub tileBar_SelectedItemChanged(sender As Object, e As DevExpress.XtraEditors.TileItemEventArgs) Handles tileBar.SelectedItemChanged
+        navigationFrame.SelectedPageIndex = tileBarGroupTables.Items.IndexOf(e.Item)
     End Sub
 
 #End Region

@@ -563,4 +563,11 @@ Public Module Backend
                        Close(x, today) / Close(x, LastTradingDay(today.AddMonths(-1))) - 1, year.Last() / year.First() - 1, StdDev(Returns(year)) * Math.Sqrt(252))
         End Function))
     End Function
+
+    ''' <summary>The help hub's files: faqs.csv (Question, Category, Answer) from the data file beside this program, and
+    ''' server_status.csv (Service, Status): each service that this server stands in for, "OK" while it answers.</summary>
+    Public Function HelpFile(r As Req) As Reply
+        If r.Path.EndsWith("faqs.csv", StringComparison.OrdinalIgnoreCase) Then Return New Reply(IO.File.ReadAllText(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "faqs.csv")), "text/csv")
+        Return CsvReply({"Service", "Status"}, {"NorriRia backend", "QuoteMedia data, sign-in and stream", "Barchart ddfplus and OnDemand", "Intrinio", "StockTwits", "AI chat"}.Select(Function(x) Row(x, "OK")))
+    End Function
 End Module

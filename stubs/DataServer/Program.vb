@@ -2,7 +2,8 @@
 ' config file whose text is the backend's base address), QuoteMedia (data/ XML methods, auth/, the
 ' stream), Barchart (ondemand; ddfplus getdataserver, queryeod, quotes), Intrinio and the AI chat
 ' endpoint (and StockTwits' message post). One HttpListener on 127.0.0.1, port from the first argument: `mono DataServer.exe 8765`.
-' Each answer is computed from the request by the rules in Market.vb, never read from answer files.
+' Each answer is computed from the request by the rules in Market.vb, never read from answer files; only the help
+' hub's common questions are data, faqs.csv beside this program.
 ' Sign-in accepts any user; every licence and subscription check answers "not licensed".
 Imports System.Net
 Imports System.Text
@@ -68,6 +69,7 @@ Public Module Program
         Route("chat/completions$", AddressOf Feeds.Chat)
         Route("ChatgptModel\.txt$", Function(r) New Reply(String.Join(Environment.NewLine, Feeds.ChatModels)))
         Route("_screener_data\.csv$", AddressOf Backend.ScreenerData)
+        Route("/(faqs|server_status)\.csv$", AddressOf Backend.HelpFile)
         Route("plot\.png$", Function(r) New Reply(ChartPng("SPY", Closes("SPY", TradingDays(MarketDay().AddMonths(-6), MarketDay()))), "image/png"))
         Route("messages/create\.json$", AddressOf Feeds.StockTwitsPost)
         ' Last: StockTwits' path above also starts with /api/.
