@@ -40,6 +40,7 @@ namespace NorriRia.Utilities.Tests
             Assert.False("abc".TryParseToInteger(out var number));
             Assert.Equal(0, number);
             Assert.False("not a date".TryParseToDateTime(out _));
+            Assert.False("20240913".TryParseToDateTime(out _));
         }
 
         [Fact]

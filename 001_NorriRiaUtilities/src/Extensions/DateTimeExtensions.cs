@@ -14,8 +14,14 @@ namespace NorriRia.Utilities.Extensions
             var isDouble = double.TryParse(dateString, out double dateValue);
             if (isDouble)
             {
-                date = DateTime.FromOADate(dateValue);
-                return true;
+                try
+                {
+                    date = DateTime.FromOADate(dateValue);
+                    return true;
+                }
+                catch (ArgumentException)
+                {
+                }
             }
 
             var isDate = DateTime.TryParse(dateString, out DateTime dateFromString);
