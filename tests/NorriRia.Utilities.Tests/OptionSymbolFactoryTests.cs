@@ -43,7 +43,7 @@ namespace NorriRia.Utilities.Tests
         [InlineData("AAPL Jan 15 '21 $150 Call", "AAPL", 2021, 1, 15, OptionSymbolType.Call, 150.0)]
         [InlineData("AAPL  210115C00150000", "AAPL", 2021, 1, 15, OptionSymbolType.Call, 150.0)]
         [InlineData("ROKU 240913P300.0", "ROKU", 2024, 9, 13, OptionSymbolType.Put, 300.0)]
-        [InlineData("ROKU_091324P300.5", "ROKU", 2013, 9, 24, OptionSymbolType.Put, 300.5)]
+        [InlineData("ROKU_091324P300.5", "ROKU", 2024, 9, 13, OptionSymbolType.Put, 300.5)]
         [InlineData("A|20210115|1.00C", "A", 2021, 1, 15, OptionSymbolType.Call, 1.0)]
         public void EachBrokersFormatIsRead(string text, string ticker, int year, int month, int day, OptionSymbolType type, double strike)
         {

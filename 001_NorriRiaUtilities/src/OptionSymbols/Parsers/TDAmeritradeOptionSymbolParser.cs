@@ -7,7 +7,7 @@ using System.Linq;
 namespace NorriRia.Utilities.OptionSymbols.Parsers
 {
     /// <summary>
-    /// The expected form is "&lt;ticker&gt;_&lt;MMyydd&gt;&lt;C|P&gt;&lt;strike&gt;", for example
+    /// The expected form is "&lt;ticker&gt;_&lt;MMddyy&gt;&lt;C|P&gt;&lt;strike&gt;", for example
     /// "ABC_091324P300".
     /// </summary>
     internal class TDAmeritradeOptionSymbolParser : IOptionSymbolParser
@@ -44,9 +44,9 @@ namespace NorriRia.Utilities.OptionSymbols.Parsers
 
         private bool OptionSymbolIsValid(string optionSymbol)
         {
-            // There must be exactly one underscore.
+            // There must be exactly one underscore, with at least a date and a type letter after it.
             var optionSplit = optionSymbol.Split('_');
-            if (optionSplit.Length != 2)
+            if (optionSplit.Length != 2 || optionSplit[1].Length < 7)
                 return false;
             return true;
         }
@@ -64,8 +64,8 @@ namespace NorriRia.Utilities.OptionSymbols.Parsers
         {
             var optionSplit = optionSymbol.Split('_');
 
-            // The date order here is month, year, day: "091324" is 13 September 2024.
-            return DateTime.TryParseExact(optionSplit[1].Substring(0, 6), "MMyydd", CultureInfo.InvariantCulture, DateTimeStyles.None, out date);
+            // The date order here is month, day, year: "091324" is 13 September 2024.
+            return DateTime.TryParseExact(optionSplit[1].Substring(0, 6), "MMddyy", CultureInfo.InvariantCulture, DateTimeStyles.None, out date);
         }
 
         private bool TryGetType(string optionSymbol, out OptionSymbolType type)
