@@ -93,6 +93,12 @@ namespace NorriRia.Utilities.OptionSymbols.Parsers
             var splitOption = spacedOption.Split(' ');
             // Parts of "240913" are cut out and rejoined in the same yyMMdd order, giving 13
             // September 2024.
+            if (splitOption[1].Length < 6)
+            {
+                date = default(DateTime);
+                return false;
+            }
+
             var day = splitOption[1].Substring(4, 2);
             var month = splitOption[1].Substring(2, 2);
             var year = splitOption[1].Substring(0, 2);
