@@ -66,6 +66,11 @@ namespace NorriRia.Utilities.OptionSymbols.Parsers
             var spaceSplitOption = optionSymbol.Split(' ');
             var dateAndPriceString = spaceSplitOption[1];
             // "170505" is 5 May 2017.
+            if (dateAndPriceString.Length < 6)
+            {
+                date = default(DateTime);
+                return false;
+            }
             var dateString = dateAndPriceString.Substring(0, 6);
             return DateTime.TryParseExact(dateString, "yyMMdd", CultureInfo.InvariantCulture, DateTimeStyles.None, out date);
         }
@@ -74,6 +79,11 @@ namespace NorriRia.Utilities.OptionSymbols.Parsers
         {
             var spaceSplitOption = optionSymbol.Split(' ');
             var dateAndPriceString = spaceSplitOption[1];
+            if (dateAndPriceString.Length < 7)
+            {
+                type = OptionSymbolType.Call;
+                return false;
+            }
             var typeString = dateAndPriceString.Substring(6, 1);
 
             switch (typeString)
