@@ -9,7 +9,7 @@ namespace NorriRia.Utilities.OptionSymbols.Presenters
         {
             var symbol = optionSymbol.Symbol.ToUpper();
             var type = (optionSymbol.Type == OptionSymbolType.Call) ? "C" : "P";
-            var strikePrice = optionSymbol.StrikePrice.ToString("N2", CultureInfo.InvariantCulture);
+            var strikePrice = optionSymbol.StrikePrice.ToString("F2", CultureInfo.InvariantCulture);
             // Example: AAPL, 2021-01-15, call, 150 gives "AAPL 210115C150.00".
             return $"{symbol} {optionSymbol.ExpiryDate:yyMMdd}{type}{strikePrice}";
         }
