@@ -94,7 +94,7 @@ namespace NorriRia.Utilities.Tests
         [InlineData("BC", "AAPL|20210115|150.50P")]
         [InlineData("ET", "AAPL Jan 15 '21 $150.5 Put")]
         [InlineData("IB", "AAPL  210115P00150500")]
-        [InlineData("TD", "AAPL_012115P150.5")]
+        [InlineData("TD", "AAPL_011521P150.5")]
         [InlineData("ON", "AAPL 210115P150.50")]
         public void EachBrokersFormatIsWritten(string brokerCode, string expected)
         {

@@ -10,9 +10,9 @@ namespace NorriRia.Utilities.OptionSymbols.Presenters
             var symbol = optionSymbol.Symbol.ToUpper() + "_";
             var type = optionSymbol.Type == OptionSymbolType.Call ? "C" : "P";
             var strikePrice = optionSymbol.StrikePrice.ToString(CultureInfo.InvariantCulture);
-            // The date order is month, year, day: 2021-01-15 gives "011215", so AAPL call 150
+            // The date order is month, day, year: 2021-01-15 gives "011521", so AAPL call 150
             // gives "AAPL_011521C150".
-            return $"{symbol}{optionSymbol.ExpiryDate:MMyydd}{type}{strikePrice}";
+            return $"{symbol}{optionSymbol.ExpiryDate:MMddyy}{type}{strikePrice}";
         }
     }
 }
