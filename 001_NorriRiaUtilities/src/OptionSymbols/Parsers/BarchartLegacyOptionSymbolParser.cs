@@ -22,7 +22,7 @@ namespace NorriRia.Utilities.OptionSymbols.Parsers
         /// The fixed tail is 15 characters (6 date, 1 type, 8 strike), so 16–20 leaves a ticker of
         /// 1–5 characters.
         /// </summary>
-        bool OptionSymbolLengthIsValid(string optiomSymbol) => optiomSymbol.Length > 15 && optiomSymbol.Length < 21;
+        bool OptionSymbolLengthIsValid(string optionSymbol) => optionSymbol.Length > 15 && optionSymbol.Length < 21;
 
         bool OptionSymbolIsValid(string optionSymbol)
         {

@@ -20,7 +20,7 @@ namespace NorriRia.Utilities.OptionSymbols.Parsers
         /// Allows for layouts such as "A|20210115|1.00C" (16) up to a five-letter ticker with a
         /// long strike.
         /// </summary>
-        bool OptionSymbolLengthIsValid(string optiomSymbol) => optiomSymbol.Length > 14 && optiomSymbol.Length < 25;
+        bool OptionSymbolLengthIsValid(string optionSymbol) => optionSymbol.Length > 14 && optionSymbol.Length < 25;
 
         bool OptionSymbolIsValid(string optionSymbol)
         {

@@ -19,7 +19,7 @@ namespace NorriRia.Utilities.OptionSymbols.Parsers
         /// <summary>
         /// Fits "AAPL 01/15/21 150 P" style text; the strike may have any number of decimals.
         /// </summary>
-        bool OptionSymbolLengthIsValid(string optiomSymbol) => optiomSymbol.Length > 14 && optiomSymbol.Length < 24;
+        bool OptionSymbolLengthIsValid(string optionSymbol) => optionSymbol.Length > 14 && optionSymbol.Length < 24;
 
         bool OptionSymbolIsValid(string optionSymbol)
         {

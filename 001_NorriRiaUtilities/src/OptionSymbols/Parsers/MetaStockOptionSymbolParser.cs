@@ -100,10 +100,10 @@ namespace NorriRia.Utilities.OptionSymbols.Parsers
             // The digit run starts with the day and then the two-digit year: "150124500.U" gives
             // day 15 and year 01.
             var day = splitOpt[1].Substring(0, 2);
-            var ionth = GetMonth(splitOpt[0].Substring(splitOpt[0].Length - 1));
+            var month = GetMonth(splitOpt[0].Substring(splitOpt[0].Length - 1));
             var year = splitOpt[1].Substring(2, 2);
 
-            var dateString = day + "/" + ionth + "/" + year;
+            var dateString = day + "/" + month + "/" + year;
 
             // An unknown month code comes back as "0", which fails the two-digit "MM" pattern, so
             // the date is rejected.

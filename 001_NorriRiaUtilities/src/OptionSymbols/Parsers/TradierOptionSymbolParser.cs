@@ -38,7 +38,7 @@ namespace NorriRia.Utilities.OptionSymbols.Parsers
         }
 
         //CSCO170120C00024000 
-        private bool OptionSymbolLengthIsValid(string optiomSymbol) => optiomSymbol.Length > 15 && optiomSymbol.Length < 21;
+        private bool OptionSymbolLengthIsValid(string optionSymbol) => optionSymbol.Length > 15 && optionSymbol.Length < 21;
 
         private bool OptionSymbolIsValid(string optionSymbol)
         {
