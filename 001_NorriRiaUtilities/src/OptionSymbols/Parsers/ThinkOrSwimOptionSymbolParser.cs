@@ -42,11 +42,12 @@ namespace NorriRia.Utilities.OptionSymbols.Parsers
         private bool OptionSymbolIsValid(string optionSymbol)
         {
             // The example becomes "ROKU 240913 P 300.0": the existing space plus the two inserted
-            // at the letter/digit boundaries. Exactly four parts are required.
+            // at the letter/digit boundaries. Exactly four parts are required, the second a
+            // six-digit date at least.
             var spacedOption = SplitCharsAndNumbers(optionSymbol);
             var splitOption = spacedOption.Split(' ');
 
-            if (splitOption.Length != 4)
+            if (splitOption.Length != 4 || splitOption[1].Length < 6)
                 return false;
 
             return true;
@@ -93,12 +94,6 @@ namespace NorriRia.Utilities.OptionSymbols.Parsers
             var splitOption = spacedOption.Split(' ');
             // Parts of "240913" are cut out and rejoined in the same yyMMdd order, giving 13
             // September 2024.
-            if (splitOption[1].Length < 6)
-            {
-                date = default(DateTime);
-                return false;
-            }
-
             var day = splitOption[1].Substring(4, 2);
             var month = splitOption[1].Substring(2, 2);
             var year = splitOption[1].Substring(0, 2);

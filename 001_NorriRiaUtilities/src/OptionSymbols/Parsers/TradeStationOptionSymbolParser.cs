@@ -44,8 +44,9 @@ namespace NorriRia.Utilities.OptionSymbols.Parsers
         private bool OptionSymbolIsValid(string optionSymbol)
         {
             var spaceSplitOption = optionSymbol.Split(' ');
-            // There must be exactly one space between the ticker and the rest.
-            if (spaceSplitOption.Length != 2)
+            // There must be exactly one space between the ticker and the rest, which holds at least
+            // a date and a type letter.
+            if (spaceSplitOption.Length != 2 || spaceSplitOption[1].Length < 7)
                 return false;
 
             return true;
@@ -66,11 +67,6 @@ namespace NorriRia.Utilities.OptionSymbols.Parsers
             var spaceSplitOption = optionSymbol.Split(' ');
             var dateAndPriceString = spaceSplitOption[1];
             // "170505" is 5 May 2017.
-            if (dateAndPriceString.Length < 6)
-            {
-                date = default(DateTime);
-                return false;
-            }
             var dateString = dateAndPriceString.Substring(0, 6);
             return DateTime.TryParseExact(dateString, "yyMMdd", CultureInfo.InvariantCulture, DateTimeStyles.None, out date);
         }
@@ -79,11 +75,6 @@ namespace NorriRia.Utilities.OptionSymbols.Parsers
         {
             var spaceSplitOption = optionSymbol.Split(' ');
             var dateAndPriceString = spaceSplitOption[1];
-            if (dateAndPriceString.Length < 7)
-            {
-                type = OptionSymbolType.Call;
-                return false;
-            }
             var typeString = dateAndPriceString.Substring(6, 1);
 
             switch (typeString)
