@@ -28,6 +28,8 @@ Public Class NewsForm
 
     Private Sub UpdateButton_Click(sender As Object, e As EventArgs) Handles UpdateButton.Click
 
+        _currentPage = 0
+        CurrentPageLabel.Text = _currentPage.ToString()
         GetNews()
 
     End Sub
@@ -86,6 +88,7 @@ Public Class NewsForm
             Dim news As NewsModel() = _newsProvider.GetNews(symbolList, page, 20, Nothing, Nothing)
             NewsGridControl.DataSource = news
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
