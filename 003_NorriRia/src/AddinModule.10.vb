@@ -174,7 +174,7 @@ Partial Public Class AddinModule
                 Next
             Next
         Catch ex As Exception
-
+            Logging.LogMessageToFile(ex, Nothing)
         End Try
 
     End Sub
@@ -224,7 +224,7 @@ Partial Public Class AddinModule
                 Next
             Next
         Catch ex As Exception
-
+            Logging.LogMessageToFile(ex, Nothing)
         End Try
 
     End Sub
@@ -278,7 +278,7 @@ Partial Public Class AddinModule
 
         ' Stops at the first non-blank cell. Selection size is checked separately below.
         For Each cell In ExcelApp.Selection
-            If cell.value <> "" Then
+            If CStr(cell.value) <> "" Then
                 result = False
                 Exit For
             End If
@@ -325,7 +325,8 @@ Partial Public Class AddinModule
                     ExcelApp.Selection.Value
                     )
         Catch ex As Exception
-
+            Logging.LogMessageToFile(ex, Nothing)
+            MsgBox("Could not delete portfolio. " & ex.Message, vbSystemModal, "NorriRia")
         End Try
     End Sub
 
@@ -353,9 +354,8 @@ Partial Public Class AddinModule
 
                 Dim newname As String
                 newname = InputBox("Please give new name.", "NorriRia")
-                ' Cancel returns "" and is rejected here. Only a single-digit name counts as
-                ' numeric, so a name like "12" is still accepted.
-                If newname = "" Or ((Len(newname) = 1) And IsNumeric(newname)) Then
+                ' Cancel returns "" and is rejected here, as is any name that is entirely numeric.
+                If newname = "" Or IsNumeric(newname) Then
                     MsgBox("Can not rename portfolio to a blank or a only numeric value.")
                     Return
                 End If
@@ -372,7 +372,8 @@ Partial Public Class AddinModule
                 MsgBox("Renamed portfolio " & ExcelApp.Selection.Value & " to " & newname)
 
             Catch ex As Exception
-
+                Logging.LogMessageToFile(ex, Nothing)
+                MsgBox("Could not rename portfolio. " & ex.Message, vbSystemModal, "NorriRia")
             End Try
 
         Catch ex As Exception

@@ -103,6 +103,16 @@ Public Class PortfolioTests
         RibbonTests.WithAddin(Sub(app, host, addin) Assert.True(addin.Symbol_Exists_for_portfolios("AAPL")))
     End Sub
 
+    ' List My Portfolios asks for one blank cell: a cell that holds a number is refused.
+    <Fact>
+    Public Sub ACellWithANumberIsNoPlaceForThePortfolioList()
+        RibbonTests.WithAddin(Sub(app, host, addin)
+                                  app.ActiveSheet.Range("A1").Value = 12
+                                  app.ActiveSheet.Range("A1").Select()
+                                  Assert.False(addin.OnlyOneSelectedBlank())
+                              End Sub)
+    End Sub
+
     ' The checks of a row of the Add Multiple template that show no message box.
     <Fact>
     Public Sub TransactionRowCheckMarksTheFirstBadCell()
