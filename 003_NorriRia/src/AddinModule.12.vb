@@ -88,7 +88,9 @@ Partial Public Class AddinModule
     End Function
 
     Public Sub PlaceTechResults(ByVal result As Array, Optional ByVal numberOfCols As Integer = 1, Optional ByVal Header As String = "", Optional ByVal Header1 As String = "", Optional ByVal Header2 As String = "")
-        Dim PlaceHere As Excel.Range = ExcelApp.InputBox("Select only one cell for results.", "NorriRia", Type:=8)
+        Dim placeSelection As Object = ExcelApp.InputBox("Select only one cell for results.", "NorriRia", Type:=8)
+        If Not TypeOf placeSelection Is Excel.Range Then Exit Sub
+        Dim PlaceHere As Excel.Range = CType(placeSelection, Excel.Range)
 
         If numberOfCols = 1 Then
             ' The target spans UBound + 1 rows. For example, a 0..9 result fills 10 rows starting
@@ -199,7 +201,7 @@ Partial Public Class AddinModule
         Exit Function
 EH:
         Debug.Print(Err.Description)
-        Resume
+        Array2DTranspose = Nothing
 
     End Function
 
