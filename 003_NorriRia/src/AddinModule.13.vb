@@ -352,9 +352,11 @@ Partial Public Class AddinModule
         If My.Settings.UseDefaultValuesforTech = True Then
             inputPenetration = 0.03
         Else
-            ' The Excel input box returns False on Cancel, which CDbl turns into 0, so Cancel runs
-            ' the test with zero penetration.
-            inputPenetration = CDbl(ExcelApp.InputBox("What penetration level", "NorriRia", 0.03))
+            ' The Excel input box returns False on Cancel, which ends the job as a cancelled range
+            ' prompt does.
+            Dim penetrationInput As Object = ExcelApp.InputBox("What penetration level", "NorriRia", 0.03)
+            If TypeOf penetrationInput Is Boolean Then Throw New Exception("Incorrect inputs, try again.")
+            inputPenetration = CDbl(penetrationInput)
         End If
         Array.Reverse(lowArr)
         Array.Reverse(closeArr)
