@@ -71,6 +71,7 @@ Partial Public Class AddinModule
         ' those through temporaries, so the returned values are dropped, and the sizing above
         ' already matches the element count.
         RetCode = TicTacTec.TA.Library.Core.Bbands(0, UBound(inData), closePrices, timePeriod, CDbl(nbDevUp), CDbl(nbDevDown), CType(maType, TicTacTec.TA.Library.Core.MAType), -10, -10, outRealUpperBand, outRealMiddleBand, outRealLowerBand)
+        If RetCode <> TicTacTec.TA.Library.Core.RetCode.Success Then Throw New ArgumentException("Bollinger bands could not be calculated: " & RetCode.ToString())
         ' Reversing back restores newest-first order, so element 0 is the newest bar with a full
         ' window.
         Array.Reverse(outRealUpperBand)
