@@ -83,6 +83,9 @@ Partial Public Class AddinModule
         ' Start 0 and end UBound cover every row. Output index 0 lines up with input index
         ' lookback in oldest-first order.
         ret = TicTacTec.TA.Library.Core.Dx(0, UBound(DateArray), lowval, closeval, openval, ans, val, val, FinalArr)
+        If ret <> TicTacTec.TA.Library.Core.RetCode.Success Then
+            Throw New ArgumentException("Time Period: " & ret.ToString())
+        End If
         ' This puts the newest value first again, matching the selection. The rows lost to the
         ' lookback now sit at the end, so the result is shorter than the block.
         Array.Reverse(FinalArr)
