@@ -270,8 +270,10 @@ Partial Public Class AddinModule
             penetr = 0.3
         Else
             ' Excel's InputBox result is converted to Double on assignment, so an answer that is
-            ' not numeric throws here.
-            penetr = ExcelApp.InputBox("What penetration level", "NorriRia", 0.3)
+            ' not numeric throws here, and Cancel, which returns False, ends the job.
+            Dim answer As Object = ExcelApp.InputBox("What penetration level", "NorriRia", 0.3)
+            If TypeOf answer Is Boolean Then Throw New Exception("Incorrect inputs, try again.")
+            penetr = answer
         End If
 
         ' The lookback is taken from the same penetr value that is passed to the call below. This
