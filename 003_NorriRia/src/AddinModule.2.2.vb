@@ -19,20 +19,26 @@ Partial Public Class AddinModule
                 Dim url = If(System.Configuration.ConfigurationManager.AppSettings("NorriRia.StockTwitsUrl"), "https://api.stocktwits.com/") & "api/2/messages/create.json?" &
                            "access_token=" & access_token & "&body=" & Web.HttpUtility.UrlEncode(message_to_post)
                 'Tweet with an image
-                Dim bytes = System.IO.File.ReadAllBytes(img_file_name)
-                Dim content As HttpContent = New ByteArrayContent(bytes)
-                Dim imgname As String = System.IO.Path.GetFileName(img_file_name)
-                ' Declared as image/jpg whatever the file's actual type.
-                content.Headers.ContentType = New MediaTypeHeaderValue("image/jpg")
-                ' Sent under the form field "chart" with the file name only, without its folder.
-                form.Add(content, "chart", imgname)
-                AsyncWorker.EnsureSynchronizationContextExists()
-                Dim response =
-                    Await client.PostAsync(url, form)
+                If Not String.IsNullOrEmpty(img_file_name) Then
+                    Dim bytes = System.IO.File.ReadAllBytes(img_file_name)
+                    Dim content As HttpContent = New ByteArrayContent(bytes)
+                    Dim imgname As String = System.IO.Path.GetFileName(img_file_name)
+                    ' Declared as image/jpg whatever the file's actual type.
+                    content.Headers.ContentType = New MediaTypeHeaderValue("image/jpg")
+                    ' Sent under the form field "chart" with the file name only, without its folder.
+                    form.Add(content, "chart", imgname)
+                End If
                 AsyncWorker.EnsureSynchronizationContextExists()
                 Dim text As String = Nothing
-                Dim stream As IO.Stream = Await response.Content.ReadAsStreamAsync()
-                text = New IO.StreamReader(stream).ReadToEnd()
+                Using response =
+                    Await client.PostAsync(url, form)
+                    AsyncWorker.EnsureSynchronizationContextExists()
+                    Using stream As IO.Stream = Await response.Content.ReadAsStreamAsync()
+                        Using reader As New IO.StreamReader(stream)
+                            text = reader.ReadToEnd()
+                        End Using
+                    End Using
+                End Using
                 ' Only the reply text decides what is shown. Any occurrence of "error" shows the
                 ' raw reply, otherwise "Posted"; the HTTP status is not looked at.
                 If text.Contains("error") Then
