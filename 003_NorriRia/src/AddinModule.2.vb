@@ -79,7 +79,11 @@ Partial Public Class AddinModule
         ' SpecialCells with value 23 (numbers, text, logicals and errors) selects every formula
         ' cell in the selection. Excel raises an error when none is found, and the user's
         ' selection is replaced.
-        ExcelApp.Selection.SpecialCells(XlCellType.xlCellTypeFormulas, 23).Select()
+        Try
+            ExcelApp.Selection.SpecialCells(XlCellType.xlCellTypeFormulas, 23).Select()
+        Catch ex As COMException
+            Return
+        End Try
         For Each myrange In ExcelApp.Selection
             ' Assigning a cell's formula back to itself makes Excel re-enter it, so each formula
             ' is parsed and recalculated again.
@@ -137,7 +141,7 @@ Partial Public Class AddinModule
             ' first column.
             Dim LastColumn As Integer = myrange.End(XlDirection.xlToRight).Column()
 
-            i = myrange.EntireColumn.Resize(, LastColumn)
+            i = myrange.EntireColumn.Resize(, LastColumn - myrange.Column + 1)
             i.AutoFit()
 
             ' CurrentRegion is the block around myrange bounded by empty rows and columns. All
@@ -201,7 +205,7 @@ Partial Public Class AddinModule
                 ' columns.
                 z = .Intersect(myrange.CurrentRegion, myrange.Rows(1)).Interior
 
-                z.Color = &HFFFF - mycolor2
+                z.Color = &HFFFFFF - mycolor2
             End With
 
         Catch ex As Exception
@@ -288,7 +292,7 @@ Partial Public Class AddinModule
                 ' Rows(1) is sheet row 1 here, so the header must start in row 1.
                 z = .Intersect(.Range("A1").CurrentRegion, .Rows(1)).Interior
 
-                z.Color = &HFFFF - mycolor2
+                z.Color = &HFFFFFF - mycolor2
             End With
 
             ' FreezePanes freezes at these splits, keeping row 1 and column A in view while
