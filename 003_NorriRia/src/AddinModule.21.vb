@@ -316,9 +316,11 @@ Partial Public Class AddinModule
         If My.Settings.UseDefaultValuesforTech Then
             optInPenetration = 0.3
         Else
-            ' Excel's InputBox returns False when cancelled, which converts to a penetration of 0.
-            ' Text that is not a number fails the conversion to Double here.
-            optInPenetration = ExcelApp.InputBox("What penetration level", "NorriRia", 0.3, Missing.Value, Missing.Value, Missing.Value, Missing.Value, Missing.Value)
+            ' Excel's InputBox returns False when cancelled, which ends the job. Text that is not
+            ' a number fails the conversion to Double here.
+            Dim penetrationInput As Object = ExcelApp.InputBox("What penetration level", "NorriRia", 0.3, Missing.Value, Missing.Value, Missing.Value, Missing.Value, Missing.Value)
+            If TypeOf penetrationInput Is Boolean Then Throw New Exception("Incorrect inputs, try again.")
+            optInPenetration = penetrationInput
 
         End If
 
