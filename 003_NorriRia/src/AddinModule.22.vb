@@ -571,7 +571,7 @@ Partial Public Class AddinModule
         Call Array.Reverse(inPhase)
         Call Array.Reverse(Quadrature)
 
-        DCPhasor = inPhase
+        DCPhasor = Combine2Arrays(inPhase, Quadrature)
 
     End Function
 
@@ -710,7 +710,7 @@ Partial Public Class AddinModule
         Try
             SetupEnvForSingle()
 
-            Call PlaceTechResults(DCSine(), 1, "Sine", "Lead Sine", "")
+            Call PlaceTechResults(DCSine(), 2, "Sine", "Lead Sine", "")
 
         Catch ex As Exception
             MsgBox("Possibly wrong inputs, try again.", MsgBoxStyle.SystemModal, "NorriRia")
