@@ -275,15 +275,15 @@ Partial Public Class AddinModule
             End If
             indicatorIndex = Array.IndexOf(Indicators, "Stochastic")
             If (indicatorIndex > -1) Then
-                PlaceTechResultMulti(resultCell, stoch(), 1, "Slow K", "Slow D", "")
+                PlaceTechResultMulti(resultCell, stoch(), 2, "Slow K", "Slow D", "")
             End If
             indicatorIndex = Array.IndexOf(Indicators, "Stochastic Fast")
             If (indicatorIndex > -1) Then
-                PlaceTechResultMulti(resultCell, stochfast(), 1, "Fast K", "Fast D", "")
+                PlaceTechResultMulti(resultCell, stochfast(), 2, "Fast K", "Fast D", "")
             End If
             indicatorIndex = Array.IndexOf(Indicators, "Stochastic Relative Strength Index")
             If (indicatorIndex > -1) Then
-                PlaceTechResultMulti(resultCell, stochrsi(), 1, "Stochastic Fast K", "Stochastic Fast D", "")
+                PlaceTechResultMulti(resultCell, stochrsi(), 2, "Stochastic Fast K", "Stochastic Fast D", "")
             End If
             indicatorIndex = Array.IndexOf(Indicators, "1-day Rate-Of-Change (ROC) of a Triple Smooth EMA")
             If (indicatorIndex > -1) Then

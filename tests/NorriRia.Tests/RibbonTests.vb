@@ -218,6 +218,24 @@ Public Class RibbonTests
                   End Sub)
     End Sub
 
+    ' Run Indicator Groups writes both series of a two-series indicator, each under its label.
+    <Fact>
+    Public Sub IndicatorGroupsWriteBothSeriesOfStochasticAndThePhasor()
+        WithAddin(Sub(app, host, addin)
+                      Dim sheet = CType(app.ActiveSheet, Excel.Worksheet)
+                      For i = 0 To 39
+                          sheet.Range("A" & (i + 2) & ":D" & (i + 2)).Value = New Double() {100 + i Mod 7, 103 + i Mod 7, 98 + i Mod 5, 101 + i Mod 3}
+                      Next
+                      ' Each of the three prompts (prices, volume, result cell) is answered with the selection.
+                      sheet.Range("A2:D41").Select()
+                      AcceptingDialogs(Sub() addin.RunMultipleIndicators({"Stochastic", "Hilbert Transform - Phasor Components"}))
+                      Assert.Equal({"Slow K", "Slow D", "In Phase", "Quadrature"},
+                                   {sheet.Range("E1").Value, sheet.Range("F1").Value, sheet.Range("G1").Value, sheet.Range("H1").Value})
+                      Assert.IsType(Of Double)(sheet.Range("F2").Value)
+                      Assert.IsType(Of Double)(sheet.Range("H2").Value)
+                  End Sub)
+    End Sub
+
     ' The screeners read the vendor's CSV into a typed table before frm_screener shows it.
     <Fact>
     Public Sub ScreenerDataComesTypedAndAMissingFileGivesAnEmptyTable()
