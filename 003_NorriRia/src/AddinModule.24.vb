@@ -132,11 +132,11 @@ Partial Public Class AddinModule
             Exit Function
         End Try
 
-        ' Range arrays are 1-based, so this makes a 0-based array of the same size. For example,
-        ' 20 rows by 4 columns gives output5(19, 3).
-        ReDim output5(input.GetUpperBound(0) - 1, input.GetUpperBound(1) - 1)
-
         Try
+            ' Range arrays are 1-based, so this makes a 0-based array of the same size. For example,
+            ' 20 rows by 4 columns gives output5(19, 3).
+            ReDim output5(input.GetUpperBound(0) - 1, input.GetUpperBound(1) - 1)
+
             ' A cell whose value cannot be unboxed to Double, such as text, makes the copy throw,
             ' and the range is rejected.
             Array.Copy(input, output5, input.Length)
@@ -226,9 +226,8 @@ Partial Public Class AddinModule
             Exit Function
         End Try
 
-        ReDim output5(input.GetUpperBound(0) - 1, input.GetUpperBound(1) - 1)
-
         Try
+            ReDim output5(input.GetUpperBound(0) - 1, input.GetUpperBound(1) - 1)
             Array.Copy(input, output5, input.Length)
         Catch ex As Exception
             InputCheckDoubleData = False
@@ -268,9 +267,8 @@ Partial Public Class AddinModule
             Exit Function
         End Try
 
-        ReDim output5(input.GetUpperBound(0) - 1, input.GetUpperBound(1) - 1)
-
         Try
+            ReDim output5(input.GetUpperBound(0) - 1, input.GetUpperBound(1) - 1)
             Array.Copy(input, output5, input.Length)
         Catch ex As Exception
             MsgBox("Wrong inputs. Try again.", vbExclamation, "NorriRia")
@@ -296,9 +294,9 @@ Partial Public Class AddinModule
         input = MyRange.Value
         Try
             ' A multi-cell range yields an array whose Length is the cell count, so any block but
-            ' one cell is rejected. A single cell yields a scalar or Nothing with no Length
-            ' member, so it falls into the Catch, which accepts it.
-            If input.Length <> 1 Then
+            ' one cell is rejected. A single cell yields a scalar or Nothing, which is not an
+            ' array, so it is accepted.
+            If TypeOf input Is Array AndAlso input.Length <> 1 Then
 
                 MsgBox("Wrong selection.", MsgBoxStyle.Exclamation, "NorriRia")
 
