@@ -18,7 +18,7 @@ Partial Public Class AddinModule
             With CurrentInstance.ExcelApp
 
                 ' Alerts stay off while Workbooks.Open loads the url. Finally turns them back on
-                ' even after an error, which the empty Catch otherwise hides.
+                ' even after an error, which the Catch reports.
                 .DisplayAlerts = False
                 .ScreenUpdating = True
                 CType(.Application, Microsoft.Office.Interop.Excel._Application).DisplayAlerts = False
@@ -34,6 +34,7 @@ Partial Public Class AddinModule
             End With
 
         Catch ex As Exception
+            MsgBox(ex.Message)
         Finally
             ExcelApp.DisplayAlerts = True
         End Try
@@ -49,8 +50,8 @@ Partial Public Class AddinModule
 
                 Dim ColumnsCount As Integer
                 ' InlineAssignHelper stores the column count inside the condition, and OrElse
-                ' skips it when dt is Nothing. The exception for an empty table is swallowed by
-                ' the Catch below, so nothing is written.
+                ' skips it when dt is Nothing. The exception for an empty table is reported by
+                ' the Catch below, and nothing is written.
                 If dt Is Nothing OrElse InlineAssignHelper(ColumnsCount, dt.Columns.Count) = 0 Then
                     Throw New Exception("ExportToExcel: Null or empty input table!" & vbLf)
                 End If
@@ -86,6 +87,7 @@ Partial Public Class AddinModule
 
             End With
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
     End Sub
@@ -142,12 +144,11 @@ Partial Public Class AddinModule
                     Dim startRow As Integer = HighestRowInSelection() + 1
                     WriteDataToSheet(xlApp.ActiveSheet, Header, Cells_main, ColumnsCount, dataRow, startRow, startCol)
                 Case "Ask"
-                    Dim r As Excel.Range
+                    Dim r As Object
                     ' Type 8 makes Excel return a cell reference. If the user cancels, Excel
-                    ' returns False instead of a Range, the assignment fails and the empty Catch
-                    ' ends the call with nothing written.
+                    ' returns False instead of a Range, and nothing is written.
                     r = xlApp.InputBox("Select only one cell for results.", "NorriRia",,,,,, 8)
-                    If InputCheckResultCells(r) Then
+                    If TypeOf r Is Excel.Range AndAlso InputCheckResultCells(r) Then
                         WriteDataToSheet(xlApp.ActiveSheet, Header, Cells_main, ColumnsCount, dataRow, r.Row, r.Column)
                     End If
             End Select
@@ -157,6 +158,7 @@ Partial Public Class AddinModule
                 CurrentInstance.formatData()
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         Finally
             Try
                 ' A failure while restoring is swallowed, so Finally never throws.
@@ -281,7 +283,7 @@ Partial Public Class AddinModule
 
         Dim request As System.Net.HttpWebRequest = System.Net.HttpWebRequest.Create(url)
 
-        Dim response As System.Net.HttpWebResponse = request.GetResponse()
+        Using response As System.Net.HttpWebResponse = request.GetResponse()
 
         Dim columnTypeDict As New Generic.Dictionary(Of String, Type)
         If response.StatusCode = Net.HttpStatusCode.OK Then
@@ -311,6 +313,7 @@ Partial Public Class AddinModule
                     columnTypes_inferred = sr.ReadLine.Trim()
                 End If
                 Dim nextline As String = sr.ReadLine()
+                If currentLine = 1 AndAlso nextline IsNot Nothing Then columnTypes_inferred = nextline.Trim()
                 If Not String.IsNullOrEmpty(nextline) AndAlso CountCharacter(nextline.Trim(), ",") = 0 Then
                     columnTypes = sr.ReadLine.Trim()
                 End If
@@ -320,6 +323,7 @@ Partial Public Class AddinModule
                 columnTypes = columnTypes_inferred
             End If
 
+            If Left(columnNames, 1) = "," Then columnNames = "Item" & columnNames
             Dim namesArr() As String = columnNames.Split(",")
             Dim typesArr() As String = columnTypes.Split(",")
             Dim columnNumber As Integer = 0
@@ -327,13 +331,15 @@ Partial Public Class AddinModule
                 ' Each column is typed from its sample value. A numeric value gives Double; a
                 ' 10-character value split by two dashes into 4, 2 and 2 characters gives
                 ' DateTime; anything else gives String. A 10-character value with two dashes in
-                ' any other split adds no entry for that column.
+                ' any other split also gives String.
                 If IsNumeric(typesArr(columnNumber)) Then
                     columnTypeDict.Add(colName, GetType(Double))
                 ElseIf typesArr(columnNumber).Contains("-") And Len(typesArr(columnNumber)) = 10 And CountCharacter(typesArr(columnNumber), "-") = 2 Then
                     If Len(typesArr(columnNumber).Split("-")(0)) = 4 And Len(typesArr(columnNumber).Split("-")(1)) = 2 And Len(typesArr(columnNumber).Split("-")(2)) = 2 Then
 
                         columnTypeDict.Add(colName, GetType(DateTime))
+                    Else
+                        columnTypeDict.Add(colName, GetType(String))
                     End If
                 ElseIf typesArr(columnNumber) = "" Or Not IsNumeric(typesArr(columnNumber)) Then
 
@@ -353,13 +359,14 @@ Partial Public Class AddinModule
 
         End If
         Return columnTypeDict
+        End Using
     End Function
     Shared Function GetCSVWithProperDataTypes(url As String) As DataTable
 
         Try
             Dim request As System.Net.HttpWebRequest = System.Net.HttpWebRequest.Create(url)
 
-            Dim response As System.Net.HttpWebResponse = request.GetResponse()
+            Using response As System.Net.HttpWebResponse = request.GetResponse()
             ' Column types come from a second, separate request to the same url. The dictionary is
             ' also kept in publicvars.columnTypeDict.
             Dim columnTypeDict As Generic.Dictionary(Of String, Type) = getCSVDataTypeDict(url)
@@ -381,9 +388,9 @@ Partial Public Class AddinModule
                         Dim strLine As String = sr.ReadLine.Trim()
                         If strLine.Length > 0 Then
 
-                            ' A line that starts with a comma has an empty first field. Prefixing
+                            ' A header line that starts with a comma has an empty first field. Prefixing
                             ' "Item" names it, so ",Price" becomes "Item,Price".
-                            If Left(strLine, 1) = "," Then
+                            If linecount = 0 AndAlso Left(strLine, 1) = "," Then
                                 strLine = "Item" & strLine
                             End If
 
@@ -431,6 +438,8 @@ Partial Public Class AddinModule
                                         If datatypeArr(i).Contains("-") AndAlso Len(datatypeArr(i)) = 10 AndAlso CountCharacter(datatypeArr(i), "-") = 2 Then
                                             If Len(datatypeArr(i).Split("-")(0)) = 4 AndAlso Len(datatypeArr(i).Split("-")(1)) = 2 AndAlso Len(datatypeArr(i).Split("-")(2)) = 2 Then
                                                 val = DateTime.ParseExact(datatypeArr(i), "yyyy-MM-dd", DateTimeFormatInfo.InvariantInfo)
+                                            Else
+                                                val = datatypeArr(i)
                                             End If
                                         Else
                                             val = datatypeArr(i)
@@ -449,6 +458,7 @@ Partial Public Class AddinModule
                 Catch ex As Exception
                     ' An error while reading ends the loop, and the rows added so far are still
                     ' returned below.
+                    MsgBox(ex.Message)
                     response.Close()
                     sr.Close()
                     sr.Dispose()
@@ -463,6 +473,7 @@ Partial Public Class AddinModule
             request = Nothing
 
             response.Close()
+            End Using
         Catch
         End Try
         Return New DataTable()

@@ -249,6 +249,9 @@ Public Class RibbonTests
 
                       Dim missing = addin.get_url_value_data_table_withProperDataType(url & ".none")
                       Assert.Equal(0, missing.Columns.Count)
+                      ' A file of one row: that row is also the sample the columns are typed from.
+                      Dim one = addin.get_url_value_data_table_withProperDataType(publicvars.mainurlforapisetting & "OptionPricing/AAPL")
+                      Assert.Equal("AAPL", one.Rows.Cast(Of DataRow)().Single()("Symbol"))
                   End Sub)
     End Sub
 
