@@ -142,6 +142,8 @@ Partial Public Class AddinModule
                 ' list, not the one counted above.
                 Call get_url_value1(mainurlforapisetting & "div_history/" & genericitems.CleanListOfStocks(), True, "")
             Catch ex As Exception
+                Logging.LogMessageToFile(ex, "Dividend history button")
+                MsgBox("Could not retrieve dividend history.", vbOKOnly + vbExclamation, "NorriRia")
             End Try
         Finally
             Try
@@ -356,6 +358,7 @@ Partial Public Class AddinModule
             Logging.LogMessageToFile(ex, Nothing)
         Finally
             RefreshingData = False
+            publicvars.NeedUpdateCacheData = False
             RefreshNow.Enabled = True
         End Try
     End Sub
