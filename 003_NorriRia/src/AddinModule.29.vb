@@ -41,8 +41,9 @@ Partial Public Class AddinModule
         Finally
             'be sure to cleanup
             Try
-                ' eApp is still Nothing if CreateObject failed, and releasing Nothing throws, so
-                ' the release is wrapped in its own Try.
+                ' eApp is still Nothing if CreateObject failed, and quitting or releasing Nothing
+                ' throws, so these calls are wrapped in their own Try.
+                eApp.Quit()
                 Marshal.ReleaseComObject(eApp)
             Catch
             End Try
@@ -86,7 +87,7 @@ Partial Public Class AddinModule
             Try
                 get_url_value1(mainurlforapisetting & "OptionPricing/" + genericitems.CleanListOfStocks, True, "")
             Catch ex As Exception
-
+                MsgBox(ex.Message)
             End Try
         Else
             Try
@@ -147,7 +148,7 @@ Partial Public Class AddinModule
             Dim form = New Forms.NewsForm(newsProvider, ExcelHelper.GetStockSymbols())
             form.Show()
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -238,6 +239,7 @@ Partial Public Class AddinModule
 
             If no_of_symbols > 10 Then
                 MsgBox("Maximum of 10 Stocks allowed per call")
+                Exit Sub
                 Try
                     Throw New Exception("An exception has occurred.")
                 Catch ex As Exception
@@ -261,7 +263,7 @@ Partial Public Class AddinModule
             ' Exit Sub inside the Try still runs this Finally, so screen updating is turned back
             ' on even when no symbol was selected.
             If Not (xlapp_o Is Nothing) Then
-                xlapp_o.Application.DisplayAlerts = False
+                xlapp_o.Application.DisplayAlerts = True
 
                 xlapp_o.ScreenUpdating = True
 
@@ -294,6 +296,7 @@ Partial Public Class AddinModule
 
         If no_of_symbols = 0 Then
             MsgBox("Please select a cell with a ticker symbol first.", 64, "NorriRia")
+            xlapp_o.ScreenUpdating = True
             Exit Sub
         End If
 
