@@ -21,7 +21,7 @@ Partial Public Class AddinModule
 
             With range
                 .HorizontalAlignment = Excel.Constants.xlCenter
-                .HorizontalAlignment = Excel.Constants.xlCenter
+                .VerticalAlignment = Excel.Constants.xlCenter
             End With
 
             With range.Font
@@ -57,7 +57,9 @@ Partial Public Class AddinModule
         Dim m As List(Of String)
         ' Headers are read as "SYMBOL-FIELD", and the part before the first hyphen is the symbol.
         For Each a In (ExcelApp.ActiveSheet.range(ExcelApp.ActiveSheet.cells(StartRowCR, FirstColinCR), ExcelApp.ActiveSheet.cells(StartRowCR, LastColinCR)))
-            L.Add(Split(a.value, "-")(0))
+            If InStr(a.value, "-") Then
+                L.Add(Split(a.value, "-")(0))
+            End If
 
         Next
 
