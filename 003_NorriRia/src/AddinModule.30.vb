@@ -274,14 +274,20 @@ Partial Public Class AddinModule
             Exit Sub
         End If
 
+        Dim displaystatus As Object = ExcelApp.DisplayAlerts
         ExcelApp.DisplayAlerts = False
         ExcelApp.CutCopyMode = False
 
         Try
-            ' DisplayAlerts is switched off here and not restored by this handler.
+            ' DisplayAlerts is switched off here and restored in Finally.
             get_url_value1(publicvars.mainurlforapisetting & "1YearPrice_d_mult/" & CleanListOfStocks() & "/30", True, "Daily Prices")
         Catch ex As System.Exception
             MsgBox("Please check  Symbol you have in the cell. The symbol must be a valid stock symbol", 4096, "NorriRia")
+        Finally
+            Try
+                ExcelApp.DisplayAlerts = displaystatus
+            Catch
+            End Try
         End Try
 
     End Sub
@@ -310,6 +316,7 @@ Partial Public Class AddinModule
             Exit Sub
         End If
 
+        Dim displaystatus As Object = ExcelApp.DisplayAlerts
         ExcelApp.DisplayAlerts = False
         ExcelApp.CutCopyMode = False
 
@@ -317,6 +324,11 @@ Partial Public Class AddinModule
             get_url_value1(publicvars.mainurlforapisetting & "1YearPrice_d_mult/" & CleanListOfStocks() & "/60", True, "Daily Prices")
         Catch ex As System.Exception
             MsgBox("Please check  Symbol you have in the cell. The symbol must be a valid stock symbol", 4096, "NorriRia")
+        Finally
+            Try
+                ExcelApp.DisplayAlerts = displaystatus
+            Catch
+            End Try
         End Try
 
     End Sub
@@ -345,6 +357,7 @@ Partial Public Class AddinModule
             Exit Sub
         End If
 
+        Dim displaystatus As Object = ExcelApp.DisplayAlerts
         ExcelApp.DisplayAlerts = False
         ExcelApp.CutCopyMode = False
 
@@ -352,6 +365,11 @@ Partial Public Class AddinModule
             get_url_value1(publicvars.mainurlforapisetting & "1YearPrice_d_mult/" & CleanListOfStocks() & "/100", True, "Daily Prices")
         Catch ex As System.Exception
             MsgBox("Please check  Symbol you have in the cell. The symbol must be a valid stock symbol", 4096, "NorriRia")
+        Finally
+            Try
+                ExcelApp.DisplayAlerts = displaystatus
+            Catch
+            End Try
         End Try
 
     End Sub
@@ -389,6 +407,7 @@ Partial Public Class AddinModule
             Exit Sub
         End If
 
+        Dim displaystatus As Object = ExcelApp.DisplayAlerts
         ExcelApp.DisplayAlerts = False
         ExcelApp.CutCopyMode = False
 
@@ -398,6 +417,11 @@ Partial Public Class AddinModule
             get_url_value1(publicvars.mainurlforapisetting & "1YearPrice_d_mult/" & CleanListOfStocks() & "/" & UserResponse, True, "Daily Prices")
         Catch ex As System.Exception
             MsgBox("Please check  Symbol you have in the cell. The symbol must be a valid stock symbol", 4096, "NorriRia")
+        Finally
+            Try
+                ExcelApp.DisplayAlerts = displaystatus
+            Catch
+            End Try
         End Try
 
     End Sub
@@ -421,7 +445,9 @@ Partial Public Class AddinModule
 
             Chart.ExportToImage(MS, Format)
 
-            Image = Image.FromStream(MS)
+            Using Tmp As Image = Image.FromStream(MS)
+                Image = New Bitmap(Tmp)
+            End Using
 
         End Using
 
