@@ -55,8 +55,8 @@ Partial Public Class AddinModule
             Exit Sub
         End If
 
-        ' This stops Excel prompts while the fetched data is written. Nothing in this handler
-        ' turns alerts back on, so they stay off after it returns.
+        ' This stops Excel prompts while the fetched data is written. Alerts are turned back on
+        ' once the request has finished.
         Me.ExcelApp.DisplayAlerts = False
 
         Try
@@ -67,6 +67,8 @@ Partial Public Class AddinModule
             ' Any exception thrown by get_url_value1 lands here, not only one for an unknown
             ' symbol. It always shows this same message, and the exception details are dropped.
             MsgBox("Could not get the data for this Symbol. The symbol must be a valid US stock symbol", MsgBoxStyle.SystemModal, "NorriRia")
+        Finally
+            Me.ExcelApp.DisplayAlerts = True
         End Try
 
 
@@ -106,6 +108,8 @@ Partial Public Class AddinModule
             get_url_value1(mainurlforapisetting & "CashFlow/" & Me.ExcelApp.Selection.value & "/y", True, "")
         Catch ex As Exception
             MsgBox("Could not get the data for this Symbol. The symbol must be a valid US stock symbol", MsgBoxStyle.SystemModal, "NorriRia")
+        Finally
+            Me.ExcelApp.DisplayAlerts = True
         End Try
 
 
@@ -146,6 +150,8 @@ Partial Public Class AddinModule
             get_url_value1(mainurlforapisetting & "CashFlow/" & Me.ExcelApp.Selection.value & "/q", True, "")
         Catch ex As Exception
             MsgBox("Could not get the data for this Symbol. The symbol must be a valid US stock symbol", MsgBoxStyle.SystemModal, "NorriRia")
+        Finally
+            Me.ExcelApp.DisplayAlerts = True
         End Try
 
 
@@ -184,6 +190,8 @@ Partial Public Class AddinModule
             get_url_value1(mainurlforapisetting & "IncomeStatement/" & Me.ExcelApp.Selection.value & "/y", True, "")
         Catch ex As Exception
             MsgBox("Could not get the data for this Symbol. The symbol must be a valid US stock symbol", MsgBoxStyle.SystemModal, "NorriRia")
+        Finally
+            Me.ExcelApp.DisplayAlerts = True
         End Try
 
 
@@ -223,6 +231,8 @@ Partial Public Class AddinModule
             get_url_value1(mainurlforapisetting & "IncomeStatement/" & Me.ExcelApp.Selection.value & "/q", True, "")
         Catch ex As Exception
             MsgBox("Could not get the data for this Symbol. The symbol must be a valid US stock symbol", MsgBoxStyle.SystemModal, "NorriRia")
+        Finally
+            Me.ExcelApp.DisplayAlerts = True
         End Try
 
 
@@ -262,6 +272,8 @@ Partial Public Class AddinModule
             get_url_value1(mainurlforapisetting & "KeyRatios/" & Me.ExcelApp.Selection.value & "/q", True, "")
         Catch ex As Exception
             MsgBox("Could not get the data for this Symbol. The symbol must be a valid US stock symbol", MsgBoxStyle.SystemModal, "NorriRia")
+        Finally
+            Me.ExcelApp.DisplayAlerts = True
         End Try
 
 
@@ -298,6 +310,8 @@ Partial Public Class AddinModule
             get_url_value1(mainurlforapisetting & "KeyRatios/" & Me.ExcelApp.Selection.value & "/y", True, "")
         Catch ex As Exception
             MsgBox("Could not get the data for this Symbol. The symbol must be a valid US stock symbol", MsgBoxStyle.SystemModal, "NorriRia")
+        Finally
+            Me.ExcelApp.DisplayAlerts = True
         End Try
 
 
@@ -334,6 +348,8 @@ Partial Public Class AddinModule
             get_url_value1(mainurlforapisetting & "AllFundamental/" & Me.ExcelApp.Selection.value & "/y", True, "")
         Catch ex As Exception
             MsgBox("Could not get the data for this Symbol. The symbol must be a valid US stock symbol", MsgBoxStyle.SystemModal, "NorriRia")
+        Finally
+            Me.ExcelApp.DisplayAlerts = True
         End Try
 
 
@@ -374,6 +390,8 @@ Partial Public Class AddinModule
             get_url_value1(mainurlforapisetting & "AllFundamental/" & Me.ExcelApp.Selection.value & "/q", True, "")
         Catch ex As Exception
             MsgBox("Could not get the data for this Symbol. The symbol must be a valid US stock symbol", MsgBoxStyle.SystemModal, "NorriRia")
+        Finally
+            Me.ExcelApp.DisplayAlerts = True
         End Try
 
 
