@@ -141,7 +141,7 @@ EndofCode:
             ' first or newest first.
             Dim LastDayForPricestr As Object = RangeSelection.Cells(RangeSelection.Rows.Count, 1).value
 
-            Dim LastDayForRow2 As Object = RangeSelection.Cells(RangeSelection.Rows(2).row, 1).value
+            Dim LastDayForRow2 As Object = RangeSelection.Cells(2, 1).value
 
 
             'Bring the most current date to be at the top
@@ -163,7 +163,7 @@ EndofCode:
                     uTbl.ScreenUpdating = True
                     Exit Sub
                 End If
-                RangeSelection.Sort(key1:=RangeSelection.Cells(2, 1), order1:=XlSortOrder.xlDescending, Header:=XlYesNoGuess.xlYes, Orientation:=XlSortOrientation.xlSortColumns)
+                RangeSelection.Sort(key1:=RangeSelection.Cells(2, 1), order1:=XlSortOrder.xlAscending, Header:=XlYesNoGuess.xlYes, Orientation:=XlSortOrientation.xlSortColumns)
             End If
 
 
@@ -180,7 +180,7 @@ EndofCode:
 
             ' Re-read after the sort, since rows have moved.
             LastDayForPricestr = RangeSelection.Cells(RangeSelection.Rows.Count, 1).value
-            LastDayForRow2 = RangeSelection.Cells(RangeSelection.Rows(2).row, 1).value
+            LastDayForRow2 = RangeSelection.Cells(2, 1).value
 
             Dim Todayx As Date
             Todayx = Date.Today
@@ -271,9 +271,9 @@ EndofCode:
             End Try
 
         Catch ex As Exception
-
+            MsgBox("Please check your inputs.", MsgBoxStyle.OkOnly + vbOKOnly, vbNullString)
         Finally
-            ' Runs on every exit, including the empty Catch above, so Excel is never left with
+            ' Runs on every exit, including the Catch above, so Excel is never left with
             ' screen updating off.
             If Not uTbl Is Nothing Then
                 uTbl.ScreenUpdating = True
@@ -316,7 +316,7 @@ EndofCode:
                 ' Anything other than a bitmap on the clipboard ends in the error message, and the
                 ' form is not opened.
                 If data IsNot Nothing AndAlso data.GetDataPresent(DataFormats.Bitmap) Then
-                    Dim mychart As System.Drawing.Image = DirectCast(data.GetData(DataFormats.Bitmap, True), System.Drawing.Image)
+                    Using mychart As System.Drawing.Image = DirectCast(data.GetData(DataFormats.Bitmap, True), System.Drawing.Image)
 
                     ' Save the image directly
                     If mychart IsNot Nothing Then
@@ -334,6 +334,7 @@ EndofCode:
                     Else
                         Throw New Exception("Failed to get image from clipboard.")
                     End If
+                    End Using
                 Else
                     Throw New Exception("Clipboard does not contain an image. Please select and copy content first.")
                 End If
