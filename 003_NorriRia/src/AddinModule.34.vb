@@ -44,6 +44,7 @@ Partial Public Class AddinModule
                 Dim image1 As Image
                 image1 = objData.GetData(DataFormats.Bitmap, True)
                 image1.Save(img, Imaging.ImageFormat.Gif)
+                image1.Dispose()
                 twt_image_path = img
             End If
         Catch ex As Exception
@@ -323,8 +324,8 @@ Partial Public Class AddinModule
             frm = New frm_market_stats_chooser()
             frm.Show()
 
-        Catch
-
+        Catch ex As Exception
+            MsgBox(ex.Message, vbSystemModal, "NorriRia")
         End Try
     End Sub
 
@@ -358,6 +359,7 @@ Partial Public Class AddinModule
             MsgBox("No stocks To Call")
             Exit Sub
         End If
+        Dim prevDisplayAlerts As Boolean = ExcelApp.DisplayAlerts
         ExcelApp.DisplayAlerts = False
         ' Without an active QuoteMedia account the handler exits after the message, and no formula
         ' is written.
@@ -368,6 +370,7 @@ Partial Public Class AddinModule
 
             End Try
 
+            ExcelApp.DisplayAlerts = prevDisplayAlerts
             Exit Sub
         Else
             Try
@@ -380,12 +383,13 @@ Partial Public Class AddinModule
                 ExcelApp.ActiveCell.FormulaR1C1 = "=qm_getOptionChainStructured(""" & symbol & """)"
 
             Catch ex As Exception
-
+                MsgBox(ex.Message, vbSystemModal, "NorriRia")
             End Try
 
 
 
         End If
+        ExcelApp.DisplayAlerts = prevDisplayAlerts
 
 
     End Sub
