@@ -56,9 +56,10 @@ Partial Public Class AddinModule
         If (QuoteMedia.IsActive = False) Then
             Try
                 ' When the quote service is inactive, the request goes to the web endpoint
-                ' instead. Any failure there is swallowed, so the user sees no error.
+                ' instead. Any failure there is shown to the user in a message box.
                 get_url_value1(mainurlforapisetting + "OptionPricing/" + CleanListOfStocks(), True, "")
             Catch ex As Exception
+                MsgBox(ex.Message, vbOKOnly)
 
             End Try
             Exit Sub
@@ -76,6 +77,7 @@ Partial Public Class AddinModule
                 ' as a string literal. A quote inside the cell text would end that literal early.
                 ExcelApp.ActiveCell.FormulaR1C1 = "=qm_getOptionChain(" & Chr(34) & mystring & Chr(34) & ")"
             Catch ex As Exception
+                MsgBox(ex.Message, vbOKOnly)
 
             End Try
         End If
@@ -125,6 +127,7 @@ Partial Public Class AddinModule
             Try
                 get_url_value1(mainurlforapisetting + "OptionPricing/" + CleanListOfStocks(), True, "")
             Catch ex As Exception
+                MsgBox(ex.Message, vbOKOnly)
 
             End Try
             Exit Sub
@@ -137,6 +140,7 @@ Partial Public Class AddinModule
                 ExcelApp.ActiveCell.Offset(1, 1).Select()
                 ExcelApp.ActiveCell.FormulaR1C1 = "=qm_getOptionChain(" & Chr(34) & mystring & Chr(34) & ")"
             Catch ex As Exception
+                MsgBox(ex.Message, vbOKOnly)
 
             End Try
         End If
