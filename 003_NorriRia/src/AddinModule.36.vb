@@ -85,7 +85,7 @@ Partial Public Class AddinModule
                     ExcelApp.ActiveCell.FormulaR1C1 = "=QM_GetOptionChainAtTheMoney(""" & stockSymbol & """)"
 
                 Catch ex As Exception
-
+                    Logging.LogMessageToFile(ex)
                 End Try
 
 
@@ -636,9 +636,9 @@ Partial Public Class AddinModule
                 Try
                     theObject = publicvars.dataToPutfromFunction(k)
                     Dim xr As Microsoft.Office.Interop.Excel.Range = k.Offset(2, 0)
-                    ' The sheet is found by name through the application's Sheets. If no sheet of
-                    ' that name is found, this entry throws and is logged.
-                    CurrentInstance.ExcelApp.Sheets(k.Worksheet.Name).Range(xr, xr.Offset(theObject.getLength(0) - 1, theObject.getLength(1) - 1)).Value = theObject
+                    ' The range is taken from the anchor cell's own worksheet. If the write fails,
+                    ' this entry throws and is logged.
+                    k.Worksheet.Range(xr, xr.Offset(theObject.getLength(0) - 1, theObject.getLength(1) - 1)).Value = theObject
 
                 Catch ex As Exception
                     Logging.LogMessageToFile(ex)
@@ -668,7 +668,7 @@ Partial Public Class AddinModule
             ' cell.
             ExcelApp.ActiveCell.Select()
         Catch ex As Exception
-
+            Logging.LogMessageToFile(ex)
         End Try
 
     End Sub
