@@ -201,9 +201,9 @@ Partial Public Class AddinModule
     End Sub
 
     Private Sub AddinModule_OnError(e As ADXErrorEventArgs) Handles Me.OnError
-        ' Only the inner exception is passed on. If it is Nothing, HandleExceptions returns early
-        ' and nothing is logged. The error is marked handled either way.
-        HandleExceptions(Me, e.ADXError.InnerException)
+        ' The inner exception is passed on, or the error itself when there is no inner exception.
+        ' The error is marked handled either way.
+        HandleExceptions(Me, If(e.ADXError.InnerException, e.ADXError))
         e.Handled = True
     End Sub
     Private Sub AddExceptionHandler()
@@ -438,7 +438,7 @@ Partial Public Class AddinModule
             MsgBox("Nothing selected with a stock symbol, select a cell that has the symbol and try again", MsgBoxStyle.OkOnly + MsgBoxStyle.SystemModal, "NorriRia")
             Exit Sub
         End If
-        ' Alerts stay off after this handler returns. Nothing here turns them back on.
+        ' Alerts are off while the data is fetched and are turned back on afterwards.
         ExcelApp.DisplayAlerts = False
 
         ' Get data
@@ -450,6 +450,8 @@ Partial Public Class AddinModule
         Catch ex As Exception
             MsgBox("Could not get the data for this Symbol. The symbol must be a valid US stock symbol", MsgBoxStyle.OkOnly + MsgBoxStyle.SystemModal, "NorriRia")
             Exit Sub
+        Finally
+            ExcelApp.DisplayAlerts = True
         End Try
 
     End Sub
@@ -487,6 +489,8 @@ Partial Public Class AddinModule
         Catch ex As Exception
             MsgBox("Could not get the data for this Symbol. The symbol must be a valid US stock symbol", MsgBoxStyle.OkOnly + MsgBoxStyle.SystemModal, "NorriRia")
             Exit Sub
+        Finally
+            ExcelApp.DisplayAlerts = True
         End Try
 
     End Sub
@@ -524,6 +528,8 @@ Partial Public Class AddinModule
         Catch ex As Exception
             MsgBox("Could not get the data for this Symbol. The symbol must be a valid US stock symbol", MsgBoxStyle.OkOnly + MsgBoxStyle.SystemModal, "NorriRia")
             Exit Sub
+        Finally
+            ExcelApp.DisplayAlerts = True
         End Try
 
     End Sub
@@ -561,6 +567,8 @@ Partial Public Class AddinModule
         Catch ex As Exception
             MsgBox("Could not get the data for this Symbol. The symbol must be a valid US stock symbol", MsgBoxStyle.OkOnly + MsgBoxStyle.SystemModal, "NorriRia")
             Exit Sub
+        Finally
+            ExcelApp.DisplayAlerts = True
         End Try
 
     End Sub
@@ -598,6 +606,8 @@ Partial Public Class AddinModule
         Catch ex As Exception
             MsgBox("Could not get the data for this Symbol. The symbol must be a valid US stock symbol", MsgBoxStyle.OkOnly + MsgBoxStyle.SystemModal, "NorriRia")
             Exit Sub
+        Finally
+            ExcelApp.DisplayAlerts = True
         End Try
 
     End Sub
