@@ -18,7 +18,7 @@ Partial Public Class AddinModule
         ' leaves the cell without its earlier formatting.
         cell.ClearFormats()
         Dim existingFormula = ""
-        Dim existingValue = ""
+        Dim existingValue As Object = ""
         ' The snapshot must be taken before FormulaR1C1 is assigned. Otherwise the inserted
         ' formula would be saved as the previous content, and cancelling would restore nothing.
         ' Only one of the two variables is filled: a formula cell leaves existingValue empty, and
@@ -55,7 +55,7 @@ Partial Public Class AddinModule
         ' Both parameters arrive as Object, so the saved formula is converted to String for this
         ' check.
         If String.IsNullOrEmpty(existingFormula) Then
-            cell.Value = existingValue
+            cell.Value = If(TypeOf existingValue Is String, "'" & existingValue, existingValue)
         Else
             cell.Formula = existingFormula
         End If
@@ -69,7 +69,7 @@ Partial Public Class AddinModule
         Dim cell As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         cell.ClearFormats()
         Dim existingFormula = ""
-        Dim existingValue = ""
+        Dim existingValue As Object = ""
         If cell.HasFormula Then
             existingFormula = cell.Formula
         Else
@@ -88,7 +88,7 @@ Partial Public Class AddinModule
         Dim cell As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         cell.ClearFormats()
         Dim existingFormula = ""
-        Dim existingValue = ""
+        Dim existingValue As Object = ""
         If cell.HasFormula Then
             existingFormula = cell.Formula
         Else
@@ -107,7 +107,7 @@ Partial Public Class AddinModule
         Dim cell As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         cell.ClearFormats()
         Dim existingFormula = ""
-        Dim existingValue = ""
+        Dim existingValue As Object = ""
         If cell.HasFormula Then
             existingFormula = cell.Formula
         Else
@@ -126,7 +126,7 @@ Partial Public Class AddinModule
         Dim cell As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         cell.ClearFormats()
         Dim existingFormula = ""
-        Dim existingValue = ""
+        Dim existingValue As Object = ""
         If cell.HasFormula Then
             existingFormula = cell.Formula
         Else
@@ -144,7 +144,7 @@ Partial Public Class AddinModule
         Dim cell As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         cell.ClearFormats()
         Dim existingFormula = ""
-        Dim existingValue = ""
+        Dim existingValue As Object = ""
         If cell.HasFormula Then
             existingFormula = cell.Formula
         Else
@@ -164,7 +164,7 @@ Partial Public Class AddinModule
         Dim cell As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         cell.ClearFormats()
         Dim existingFormula = ""
-        Dim existingValue = ""
+        Dim existingValue As Object = ""
         If cell.HasFormula Then
             existingFormula = cell.Formula
         Else
@@ -182,7 +182,7 @@ Partial Public Class AddinModule
         Dim cell As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         cell.ClearFormats()
         Dim existingFormula = ""
-        Dim existingValue = ""
+        Dim existingValue As Object = ""
         If cell.HasFormula Then
             existingFormula = cell.Formula
         Else
@@ -200,7 +200,7 @@ Partial Public Class AddinModule
         Dim cell As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         cell.ClearFormats()
         Dim existingFormula = ""
-        Dim existingValue = ""
+        Dim existingValue As Object = ""
         If cell.HasFormula Then
             existingFormula = cell.Formula
         Else
@@ -218,7 +218,7 @@ Partial Public Class AddinModule
         Dim cell As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         cell.ClearFormats()
         Dim existingFormula = ""
-        Dim existingValue = ""
+        Dim existingValue As Object = ""
         If cell.HasFormula Then
             existingFormula = cell.Formula
         Else
@@ -236,7 +236,7 @@ Partial Public Class AddinModule
         Dim cell As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         cell.ClearFormats()
         Dim existingFormula = ""
-        Dim existingValue = ""
+        Dim existingValue As Object = ""
         If cell.HasFormula Then
             existingFormula = cell.Formula
         Else
@@ -254,7 +254,7 @@ Partial Public Class AddinModule
         Dim cell As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         cell.ClearFormats()
         Dim existingFormula = ""
-        Dim existingValue = ""
+        Dim existingValue As Object = ""
         If cell.HasFormula Then
             existingFormula = cell.Formula
         Else
@@ -272,7 +272,7 @@ Partial Public Class AddinModule
         Dim cell As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         cell.ClearFormats()
         Dim existingFormula = ""
-        Dim existingValue = ""
+        Dim existingValue As Object = ""
         If cell.HasFormula Then
             existingFormula = cell.Formula
         Else
@@ -290,7 +290,7 @@ Partial Public Class AddinModule
         Dim cell As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         cell.ClearFormats()
         Dim existingFormula = ""
-        Dim existingValue = ""
+        Dim existingValue As Object = ""
         If cell.HasFormula Then
             existingFormula = cell.Formula
         Else
@@ -309,7 +309,7 @@ Partial Public Class AddinModule
         Dim cell As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         cell.ClearFormats()
         Dim existingFormula = ""
-        Dim existingValue = ""
+        Dim existingValue As Object = ""
         If cell.HasFormula Then
             existingFormula = cell.Formula
         Else
@@ -330,7 +330,7 @@ Partial Public Class AddinModule
         Dim cell As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         cell.ClearFormats()
         Dim existingFormula = ""
-        Dim existingValue = ""
+        Dim existingValue As Object = ""
         If cell.HasFormula Then
             existingFormula = cell.Formula
         Else
@@ -349,7 +349,7 @@ Partial Public Class AddinModule
         Dim cell As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         cell.ClearFormats()
         Dim existingFormula = ""
-        Dim existingValue = ""
+        Dim existingValue As Object = ""
         If cell.HasFormula Then
             existingFormula = cell.Formula
         Else
@@ -370,7 +370,7 @@ Partial Public Class AddinModule
         Dim cell As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         cell.ClearFormats()
         Dim existingFormula = ""
-        Dim existingValue = ""
+        Dim existingValue As Object = ""
         If cell.HasFormula Then
             existingFormula = cell.Formula
         Else
@@ -393,7 +393,7 @@ Partial Public Class AddinModule
         Dim cell As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         cell.ClearFormats()
         Dim existingFormula = ""
-        Dim existingValue = ""
+        Dim existingValue As Object = ""
         If cell.HasFormula Then
             existingFormula = cell.Formula
         Else
@@ -414,7 +414,7 @@ Partial Public Class AddinModule
         Dim cell As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         cell.ClearFormats()
         Dim existingFormula = ""
-        Dim existingValue = ""
+        Dim existingValue As Object = ""
         If cell.HasFormula Then
             existingFormula = cell.Formula
         Else
@@ -433,7 +433,7 @@ Partial Public Class AddinModule
         Dim cell As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         cell.ClearFormats()
         Dim existingFormula = ""
-        Dim existingValue = ""
+        Dim existingValue As Object = ""
         If cell.HasFormula Then
             existingFormula = cell.Formula
         Else
@@ -452,7 +452,7 @@ Partial Public Class AddinModule
         Dim cell As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         cell.ClearFormats()
         Dim existingFormula = ""
-        Dim existingValue = ""
+        Dim existingValue As Object = ""
         If cell.HasFormula Then
             existingFormula = cell.Formula
         Else
@@ -471,7 +471,7 @@ Partial Public Class AddinModule
         Dim cell As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         cell.ClearFormats()
         Dim existingFormula = ""
-        Dim existingValue = ""
+        Dim existingValue As Object = ""
         If cell.HasFormula Then
             existingFormula = cell.Formula
         Else
@@ -491,7 +491,7 @@ Partial Public Class AddinModule
         Dim cell As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         cell.ClearFormats()
         Dim existingFormula = ""
-        Dim existingValue = ""
+        Dim existingValue As Object = ""
         If cell.HasFormula Then
             existingFormula = cell.Formula
         Else
@@ -510,7 +510,7 @@ Partial Public Class AddinModule
         Dim cell As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         cell.ClearFormats()
         Dim existingFormula = ""
-        Dim existingValue = ""
+        Dim existingValue As Object = ""
         If cell.HasFormula Then
             existingFormula = cell.Formula
         Else
@@ -530,7 +530,7 @@ Partial Public Class AddinModule
         Dim cell As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         cell.ClearFormats()
         Dim existingFormula = ""
-        Dim existingValue = ""
+        Dim existingValue As Object = ""
         If cell.HasFormula Then
             existingFormula = cell.Formula
         Else
