@@ -153,7 +153,7 @@ Partial Public Class AddinModule
                 ExcelApp.ActiveCell.FormulaR1C1 = "=QM_List(""getIntervals"",""symbol"",""" & Stock & """,""interval"",1)"
 
             Catch ex As Exception
-
+                Throw
             End Try
 
 
@@ -233,6 +233,7 @@ Partial Public Class AddinModule
         End If
 
 
+        Dim old_DisplayAlerts = ExcelApp.DisplayAlerts
         Try
             ExcelApp.DisplayAlerts = False
 
@@ -278,7 +279,12 @@ Partial Public Class AddinModule
                 Dim SelectR As Range
 
                 ' Type 8 makes the InputBox return the range the user picks.
-                SelectR = ExcelApp.InputBox("Select only one cell for results.", "NorriRia", , , , , , 8)
+                Dim pickedR As Object = ExcelApp.InputBox("Select only one cell for results.", "NorriRia", , , , , , 8)
+                If Not TypeOf pickedR Is Range Then
+                    ExcelApp.CutCopyMode = False
+                    Exit Sub
+                End If
+                SelectR = CType(pickedR, Range)
 
                 If InputCheckResultCells(SelectR) = False Then
                     ' The pending copy is cleared so the downloaded block is not left marked for
@@ -306,6 +312,8 @@ Partial Public Class AddinModule
 
         Catch ex As Exception
             MsgBox("Please check the Symbol", MsgBoxStyle.SystemModal, "NorriRia")
+        Finally
+            ExcelApp.DisplayAlerts = old_DisplayAlerts
         End Try
 
     End Sub
