@@ -539,8 +539,8 @@ Partial Public Class AddinModule
 
     End Sub
     ''' <summary>
-    ''' GetResponse throws on a timeout or on an error status. Those exceptions are not caught here,
-    ''' so only a non-200 response that does not throw reaches the message box.
+    ''' GetResponse throws on a timeout or on an error status. Those exceptions are caught here and,
+    ''' like a non-200 response, lead to the message box.
     ''' </summary>
     Public Sub CheckServerDown()
 
@@ -549,9 +549,20 @@ Partial Public Class AddinModule
         ' Timeout is in milliseconds, so the server has 1.2 seconds to answer.
         request.Timeout = 1200
 
-        Dim response As HttpWebResponse = CType(request.GetResponse(), HttpWebResponse)
+        Dim response As HttpWebResponse = Nothing
+        Dim serverOk As Boolean = False
+        Try
+            response = CType(request.GetResponse(), HttpWebResponse)
+            serverOk = (response.StatusCode = HttpStatusCode.OK)
+        Catch ex As WebException
+            If ex.Response IsNot Nothing Then ex.Response.Close()
+        Catch ex As Exception
+            serverOk = False
+        Finally
+            If response IsNot Nothing Then response.Close()
+        End Try
 
-        If response.StatusCode = HttpStatusCode.OK Then
+        If serverOk Then
             'Do Nothing
         Else
             Dim args As DevExpress.XtraEditors.XtraMessageBoxArgs = New DevExpress.XtraEditors.XtraMessageBoxArgs()
