@@ -155,9 +155,9 @@ Partial Public Class AddinModule
             Dim retCodeC As RetCode
 
             ' With 20 input rows and period 10, outBeginIdxC is 9 and outNBElementC is 11.
-            ' outRealC(0) lines up with input row 9. The last 9 entries of outRealC keep their
-            ' default of 0.
+            ' outRealC(0) lines up with input row 9, and the array is cut to those 11 values.
             retCodeC = MovingAverage(0, Volume.Length - 1, Volume, lookBackPeriodC + 1, MAType.Sma, outBeginIdxC, outNBElementC, outRealC)
+            ReDim Preserve outRealC(outNBElementC - 1)
 
             Dim results As Microsoft.Office.Interop.Excel.Range
             results = ExcelApp.InputBox("Select your cell for results.", "NorriRia", Type:=8)
@@ -166,8 +166,8 @@ Partial Public Class AddinModule
             ExcelApp.ScreenUpdating = False
 
             ' Transpose turns the 1-D result array into a column so it can be assigned to a
-            ' vertical range starting at the chosen cell.
-            ExcelApp.ActiveWorkbook.ActiveSheet.Range(results, results.Offset(UBound(outRealC) + 1, 0)) = ExcelApp.WorksheetFunction.Transpose(outRealC)
+            ' vertical range starting outBeginIdxC rows below the chosen cell.
+            ExcelApp.ActiveWorkbook.ActiveSheet.Range(results.Offset(outBeginIdxC, 0), results.Offset(outBeginIdxC + UBound(outRealC), 0)) = ExcelApp.WorksheetFunction.Transpose(outRealC)
         Catch ex As Exception
             ' This handler shows no message, so a bad selection or a failed calculation simply
             ' leaves the sheet unchanged.
