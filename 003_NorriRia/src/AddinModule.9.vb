@@ -74,7 +74,7 @@ Partial Public Class AddinModule
             ret = True
 
             For Each var In ExcelApp.Selection
-                If var.value.ToString <> "" Then
+                If var.value IsNot Nothing AndAlso var.value.ToString <> "" Then
                     ret = False
                     Exit For
                 End If
@@ -157,11 +157,19 @@ Partial Public Class AddinModule
             Dim user_id As Integer
             Dim query As String
             user_id = RunDBScalarInt("select top 1 user_id from norriria.dbo.user_detail where user_name='" & Replace(My.Settings.UserName, "'", "''") & "';")
+            If user_id = 0 Then
+                MsgBox("Could not find your user details, the portfolio was not created.", MsgBoxStyle.Exclamation, "NorriRia")
+                Exit Sub
+            End If
             query = "INSERT INTO p_user_portfolio_detail(user_id, portfolio_name, description, created_date, updated_date) VALUES (" & user_id & ",'" & Replace(CStr(ExcelApp.Selection.Value), "'", "''") & "','" & Replace(CStr(ExcelApp.Selection.Offset(0, 1).value), "'", "''") & "', convert(date,'" & today1 & "',103), convert(date,'" & today1 & "',103));"
             RunDB(query)
+            If countPortfolio(ExcelApp.Selection.Value, user_id) = 0 Then
+                MsgBox("The portfolio could not be added, please try again.", MsgBoxStyle.Exclamation, "NorriRia")
+                Exit Sub
+            End If
             MsgBox("Added new portfolio " & ExcelApp.Selection.Value, vbSystemModal)
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "NorriRia")
         End Try
 
 
@@ -265,6 +273,9 @@ Partial Public Class AddinModule
             Return 1
         Catch ex As Exception
             Return 0
+        Finally
+            comm.Dispose()
+            conn.Dispose()
         End Try
     End Function
 
@@ -303,7 +314,7 @@ Partial Public Class AddinModule
             If connectionString = "" Then
                 conn.ConnectionString = DatabaseConnectionString
             Else
-                conn.ConnectionString = DatabaseConnectionString
+                conn.ConnectionString = connectionString
             End If
             conn.Open()
             comm.Connection = conn
@@ -325,7 +336,11 @@ Partial Public Class AddinModule
             conn.Close()
             Return Results
         Catch ex As Exception
+            LogMessageToFile(ex, Nothing)
             Exit Function
+        Finally
+            comm.Dispose()
+            conn.Dispose()
         End Try
     End Function
 #Region "local database"
