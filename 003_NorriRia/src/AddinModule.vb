@@ -522,6 +522,6 @@ Partial Public Class AddinModule
     ''' "user32" has no extension, and the loader appends .dll when it resolves the name. Being
     ''' Private, it can be called only from inside this class.
     ''' </summary>
-    Private Declare Function GetDlgCtrlID Lib "user32" (ByVal hwnd As Long) As Long
+    Private Declare Function GetDlgCtrlID Lib "user32" (ByVal hwnd As IntPtr) As Integer
 
 End Class
