@@ -250,7 +250,7 @@ Partial Public Class AddinModule
     End Sub
     Public Sub LoadFundamentals(ByVal symbol As String)
         Try
-            Dim client As New System.Net.WebClient
+            Using client As New System.Net.WebClient
             Dim api As String
             Dim temppath As String = ""
             temppath = GetTempFolderFundamentals() & "\" & symbol & ".txt"
@@ -262,7 +262,7 @@ Partial Public Class AddinModule
 
                 Try
                     ' Truncating first and then opening in append mode together replace the file
-                    ' with the new reply. Write failures are swallowed.
+                    ' with the new reply. Write failures are logged.
                     System.IO.File.WriteAllText(temppath, String.Empty)
                     Dim file As IO.StreamWriter
                     file = My.Computer.FileSystem.OpenTextFileWriter(temppath, True)
@@ -270,11 +270,13 @@ Partial Public Class AddinModule
                     file.Close()
                     file.Dispose()
                 Catch ex As Exception
+                    LogMessageToFile(ex, Nothing)
                 End Try
 
             Catch ex As Exception
+                LogMessageToFile(ex, Nothing)
             End Try
-            client.Dispose()
+            End Using
         Catch ex As Exception
         End Try
 
