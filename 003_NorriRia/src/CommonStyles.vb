@@ -33,7 +33,7 @@ Public Class GuruFunctionTableStyle
         ' Runs after the width and wrap settings so the row height fits the wrapped header text.
         descriptionRange.EntireRow.AutoFit()
         ' The first column is left out of this centring.
-        ws.Range(topLeft.Offset(1, 1), topLeft.Offset(range.Rows.Count, range.Columns.Count - 1)).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
+        ws.Range(topLeft.Offset(1, 1), topLeft.Offset(range.Rows.Count - 1, range.Columns.Count - 1)).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
 
         range.BorderAround()
     End Sub
