@@ -194,7 +194,7 @@ Public Class DSQuoteMedia
                                                                                                         "/results/insidersummary/holdings/prev12mons"},
                                                                                           New String() {"symbolstring"}),
                                                                    New DataSellerFunction("getProfiles",
-                                                                                          New String() {"/company/symbolinfo/",
+                                                                                          New String() {"/company/symbolinfo",
                                                                                                         "/company/profile/shortdescription",
                                                                                                         "/company/profile/longdescription",
                                                                                                         "/company/profile/info/address",
@@ -533,7 +533,7 @@ Public Class DSQuoteMedia
                 If tickersCount <= Me.MaxSymbolsPerCall Then
                     ParamList.Add(tickers)
                 Else
-                    For index As Integer = 0 To tickersCount Step Me.MaxSymbolsPerCall
+                    For index As Integer = 0 To tickersCount - 1 Step Me.MaxSymbolsPerCall
                         ' Splits the symbols into batches of MaxSymbolsPerCall. The second
                         ' GetRange argument is a count, not an end index. With 250 symbols and a
                         ' limit of 100 the batches are 0-99, 100-199 and 200-249, the last with
@@ -845,7 +845,7 @@ Public Class DSQuoteMedia
         AsyncWorker.EnsureSynchronizationContextExists()
         ' timeFrame is passed into the String ParamArray and converted to text.
         Dim dt = GetList("getIntervals", "symbol", symbol, "interval", timeFrame)
-        If dt Is Nothing Then Return Nothing
+        If dt Is Nothing OrElse dt.Columns.Contains("Error") Then Return Nothing
         Return dt.AsEnumerable().Select(Function(x) New OpenHighLowCloseModel(x)).ToArray()
     End Function
 
@@ -883,6 +883,7 @@ Public Class DSQuoteMedia
                 Next
             Next
         Catch ex As Exception
+            Logging.LogMessageToFile(ex)
         End Try
     End Sub
 
