@@ -65,7 +65,7 @@ Public MustInherit Class DataSellerWithStream
 
 		Catch ex As Exception
 			Logging.LogMessageToFile(ex)
-			Return Nothing
+			Return "ERR"
 		Finally
 			If xlF IsNot Nothing Then
 				If Runtime.InteropServices.Marshal.IsComObject(xlF) Then Runtime.InteropServices.Marshal.ReleaseComObject(xlF)
