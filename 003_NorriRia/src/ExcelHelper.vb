@@ -62,8 +62,8 @@ Module ExcelHelper
     End Sub
     ''' <summary>
     ''' Returns name if no sheet has it, otherwise the first free "name (i)" counting from 1. With
-    ''' "Quotes" and "Quotes (1)" taken, it returns "Quotes (2)". Names are compared as exact
-    ''' strings.
+    ''' "Quotes" and "Quotes (1)" taken, it returns "Quotes (2)". Names are compared ignoring
+    ''' case, as Excel does.
     ''' </summary>
     Public Function GetFreeSheetName(name As String) As String
         Dim sheetNames As List(Of String) = New List(Of String)
@@ -80,7 +80,7 @@ Module ExcelHelper
             Dim freeNameFound As Boolean
 
             Do
-                freeNameFound = Not sheetNames.Contains(wsName)
+                freeNameFound = Not sheetNames.Contains(wsName, StringComparer.OrdinalIgnoreCase)
                 If Not freeNameFound Then
                     i += 1
                     wsName = String.Format("{0} ({1})", name, i)
@@ -482,8 +482,8 @@ Module ExcelHelper
     End Sub
 
     ''' <summary>
-    ''' An empty value passes. A multi-cell range reads as a 2-D array whose Length is its cell
-    ''' count, so any count other than 1 is rejected with a message. Any exception during the check
+    ''' An empty value passes. Otherwise the range's cell count is checked, so any count other
+    ''' than 1 is rejected with a message. Any exception during the check
     ''' counts as a pass.
     ''' </summary>
     Public Function InputCheckResultCells(ByVal MyRange As Excel.Range) As Boolean
@@ -496,7 +496,7 @@ Module ExcelHelper
                 Return True
             End If
 
-            If myData.Length <> 1 Then
+            If MyRange.Cells.Count <> 1 Then
                 MsgBox("Wrong selection.", vbExclamation, "NorriRia")
                 Return False
             End If
@@ -720,8 +720,10 @@ Module ExcelHelper
                 print_header(i) = dataTable.Columns(i).ColumnName
             Next
 
-            ' Type 8 makes InputBox return a range the user picks.
-            Dim range As Excel.Range = .InputBox("Select only one cell for results.", "NorriRia", Type:=8)
+            ' Type 8 makes InputBox return a range the user picks, or False when the user cancels.
+            Dim inputResult As Object = .InputBox("Select only one cell for results.", "NorriRia", Type:=8)
+            If TypeOf inputResult Is Boolean Then Exit Sub
+            Dim range As Excel.Range = DirectCast(inputResult, Excel.Range)
 
             'EXIT CONDITION: if an array of more than one cell is selected.
             If (Not InputCheckResultCells(range)) Then Exit Sub
@@ -1143,11 +1145,11 @@ Module ExcelHelper
                             Try
                                 Dim count As Integer = sheet.UsedRange.Count
                                 Dim x As Integer = 0
-                                For Each currentCell As Excel.Range In sheet.UsedRange
-                                    ' Every used cell is reassigned, constants included. A
-                                    ' constant's Formula is its value as text, so it is re-entered
-                                    ' as if typed. Cost grows with the used range.
-                                    currentCell.Formula = currentCell.Formula
+                                For Each currentArea As Excel.Range In sheet.UsedRange.SpecialCells(Excel.XlCellType.xlCellTypeFormulas).Areas
+                                    ' Only formula cells are reassigned, one block of cells at a
+                                    ' time, so constants keep their stored values. SpecialCells
+                                    ' throws on a sheet with no formulas.
+                                    currentArea.Formula = currentArea.Formula
                                 Next
                             Catch ex As Exception
                             End Try
@@ -1179,9 +1181,9 @@ Module ExcelHelper
             If (text = "") Then
                 text = "ready"
             End If
-            ' Text is written only while StatusBar does not read back as False. Any error is
+            ' Text is written whenever an add-in instance exists. Any error is
             ' swallowed so a status update never breaks its caller.
-            If (AddinModule.CurrentInstance IsNot Nothing) And (AddinModule.CurrentInstance.ExcelApp.StatusBar <> False) Then
+            If (AddinModule.CurrentInstance IsNot Nothing) Then
                 AddinModule.CurrentInstance.ExcelApp.StatusBar = text
             Else
             End If

@@ -247,6 +247,18 @@ Public Class RibbonTests
                       Assert.Equal(GetType(Double), data.Columns("Price").DataType)
                       Assert.True(CDbl(data.Rows(0)("Price")) > 0)
 
+                      ' Send to Excel, placed at the cell that the input box gives, which holds text.
+                      publicvars.screenerData = data
+                      Settings.DownloadedDataPlacement = "Ask"
+                      app.ActiveSheet.Range("F2").Value = "Results"
+                      app.ActiveSheet.Range("F2").Select()
+                      Using form As New frm_screener()
+                          form.Show()
+                          AcceptingDialogs(AddressOf form.SendToExcelButton.PerformClick)
+                      End Using
+                      Settings.DownloadedDataPlacement = "Sheet"
+                      Assert.Equal("Symbol", app.ActiveSheet.Range("F2").Value)
+
                       Dim missing = addin.get_url_value_data_table_withProperDataType(url & ".none")
                       Assert.Equal(0, missing.Columns.Count)
                       ' A file of one row: that row is also the sample the columns are typed from.
