@@ -77,9 +77,11 @@ Module GroupCalls
             Return fresh
         Catch ex As Exception
             ' entry still holds the expired tuple read above, which is why a stale value can be
-            ' served. Its expiry is not renewed, so the next call tries the network again.
+            ' served. Its expiry is renewed for ControlPlaneFailureMemoSeconds, so the next calls
+            ' serve it without going back to the network at once.
             If entry IsNot Nothing AndAlso entry.Item2 IsNot Nothing Then
                 ' Serve the stale value.
+                _controlPlaneMemo(fullUrl) = Tuple.Create(DateTime.UtcNow.AddSeconds(ControlPlaneFailureMemoSeconds), entry.Item2)
                 Return entry.Item2
             End If
             ' Nothing in Item2 marks a negative entry; the memo-hit branch throws on it until it
@@ -314,7 +316,7 @@ Module GroupCalls
                         ''' if they just selected single column or single row of symbols and weights 
                         ''' consecutively treat them as synbol, weights
                         ' i.e. ={AAPL,0.1,GOOG, 0.5 ,FB,0.1 ,USO,0.3} is same as ={AAPL,0.1;GOOG, 0.5 ;FB,0.1 ;USO,0.3}
-                        For j = 0 To (tempArr.Length \ 2) - 1
+                        For j = 0 To If(UBound(tempArr, tempArr.Rank) > 1 AndAlso isSecondNumeric, UBound(tempArr, tempArr.Rank) - 1, (tempArr.Length \ 2) - 1)
 
                             ' A wide layout is one whose last dimension's upper bound is above 1.
                             ' It reads the symbol from row 0; otherwise symbols come from column 0
@@ -445,6 +447,7 @@ Module GroupCalls
         Try
             Dim tasks = calls.Select(Function(x) GetGroupCallData(x))
             Dim results = Await Task.WhenAll(tasks)
+            ExtendedMemoryCache.ExtraCacheSeconds = calls.Count * 1.5
             For Each result In results
                 For Each item In result
                     For Each kv In item
@@ -452,7 +455,13 @@ Module GroupCalls
                     Next
                 Next
             Next
+            ' Routes the batched endpoint does not handle are fetched one by one.
+            For Each relative In calls.SelectMany(Function(c) c).Where(Function(u) u IsNot Nothing AndAlso NotBatchable.IsMatch(u)).Select(Function(u) GetCacheUrlFromApiUrl(u)).Distinct().ToList()
+                Await Task.Run(Sub() FetchOneToCache(relative))
+            Next
         Catch ex As Exception
+        Finally
+            ExtendedMemoryCache.ExtraCacheSeconds = 0
         End Try
     End Sub
 

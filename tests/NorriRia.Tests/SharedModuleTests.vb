@@ -101,13 +101,17 @@ Public Class SharedModuleTests
     Public Sub TheGroupCallBatchesTheWaitListIntoTheCache()
         Dim main = publicvars.mainurlforapisetting
         Dim urls = Enumerable.Range(0, 150).Select(Function(i) $"{main}Historical/MSFT/{#1/2/2023#.AddDays(i):yyyy-MM-dd}/close").ToList()
-        publicvars.mycache.ClearKeys(urls.Select(Function(u) XLLModule1.XLLContainer.ShortURL(u).ToUpper()).ToArray())
+        ' A route that the batch leaves out, fetched on its own.
+        Dim annualized = $"{main}StockReturn/MSFT/2023-1-2/2023-6-30/annualized"
+        publicvars.mycache.ClearKeys(urls.Concat({annualized}).Select(Function(u) XLLModule1.XLLContainer.ShortURL(u).ToUpper()).ToArray())
         publicvars.RefreshingData = True
         Try
             For Each url In urls.Concat(urls.Take(10))
                 Assert.Equal("Refreshing", XLLModule1.XLLContainer.WebClientAlternative_string(url))
             Next
             Assert.Equal(150, GroupCalls.ApiCallWaitlistCount())
+            urls.Add(annualized)
+            Assert.Equal("Refreshing", XLLModule1.XLLContainer.WebClientAlternative_string(annualized))
 
             ' Dispatched as from Excel's ribbon, whose thread goes back to its message loop.
             Assert.True(Task.Run(Function() GroupCalls.RunGroupCall()).Result)
@@ -120,7 +124,7 @@ Public Class SharedModuleTests
             publicvars.RefreshingData = False
         End Try
 
-        For Each url In {urls(0), urls(99), urls(100), urls(149)}
+        For Each url In {urls(0), urls(99), urls(100), urls(149), annualized}
             Dim direct = New Net.WebClient().DownloadString(url)
             Assert.NotEqual("NA", direct)
             Assert.Equal(direct, XLLModule1.XLLContainer.WebClientAlternative_string(url))

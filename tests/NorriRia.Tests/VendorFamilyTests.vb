@@ -235,6 +235,8 @@ Public Class VendorFamilyTests
         Dim range = New Object(,) {{"AAPL", 0.6}, {"MSFT", 0.4}}
         Assert.StartsWith("Invalid License", CStr(XLLAnalyticsAdditionalModule.XLLContainer.SharpeRatio(range)))
         Assert.Equal(New Dictionary(Of String, Double) From {{"AAPL", 0.5}, {"MSFT", 0.5}}, GroupCalls.PortfolioDict(New Object(,) {{"AAPL", "msft"}}))
+        ' One row of symbols and weights, pair by pair.
+        Assert.Equal(New Dictionary(Of String, Double) From {{"AAPL", 0.6}, {"MSFT", 0.4}}, GroupCalls.PortfolioDict(New Object(,) {{"AAPL", 0.6, "MSFT", 0.4}}))
 
         ' Behind the check: SharpeRatio's request.
         Dim weights = GroupCalls.PortfolioDict(range)
