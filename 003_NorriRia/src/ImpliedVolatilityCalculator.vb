@@ -177,6 +177,11 @@ Friend Module ImpliedVolatilityCalculator
 
                 ' Convergence check
                 If Math.Abs(a - lastA) < 0.000001 Then
+                    ' Held at a bound with a nonzero function value means no root within the bounds.
+                    If (a = 0.01 OrElse a = 3.0) AndAlso Math.Abs(y) >= 0.000001 Then
+                        Console.WriteLine($"Newton-Raphson held at bound {a * 100:F2}%, returning NaN")
+                        Return Double.NaN
+                    End If
                     Console.WriteLine($"Newton-Raphson converged to {a * 100:F2}% after {i} iterations")
                     Return a
                 End If
