@@ -166,6 +166,7 @@ Partial Public Class AddinModule
                 RunDB(query, "")
                 Microsoft.VisualBasic.MsgBox("Added new portfolio " & ExcelApp.Selection.Value, MsgBoxStyle.SystemModal)
             Catch err As Exception
+                Microsoft.VisualBasic.MsgBox(err.Message, MsgBoxStyle.SystemModal, "NorriRia")
             End Try
         End If
 
