@@ -101,7 +101,7 @@ Public Class OpenCloseAIPaneAction
 
     ' Utility function to check if the path is a URL
     Private Function IsUrl(path As String) As Boolean
-        Return Regex.IsMatch(path, "^(http|https)://")
+        Return path IsNot Nothing AndAlso Regex.IsMatch(path, "^(http|https)://")
     End Function
 
 End Class
