@@ -247,7 +247,8 @@ Public NotInheritable Class OptionSymbolFormats
         Select Case code
             Case "QM", "OCC", "YF"
                 ' These three share the date and 8-digit strike blocks. QM needs "@" with
-                ' optional spaces, OCC needs one or more spaces, and YF allows none.
+                ' optional spaces, OCC needs one or more spaces unless the root fills all six
+                ' columns, and YF allows none.
                 m = If(code = "QM", QmRegex, If(code = "OCC", OccRegex, YfRegex)).Match(cleaned)
                 If Not m.Success Then Return False
                 If Not TryYyMmDd(m.Groups("date").Value, expiry) Then Return False
@@ -370,7 +371,7 @@ Public NotInheritable Class OptionSymbolFormats
 
     Private Shared ReadOnly Inv As Globalization.CultureInfo = Globalization.CultureInfo.InvariantCulture
     Private Shared ReadOnly QmRegex As Regex = Anchored("@" & RootPattern & " *" & Date6Pattern & CpPattern & Strike8Pattern)
-    Private Shared ReadOnly OccRegex As Regex = Anchored(RootPattern & " +" & Date6Pattern & CpPattern & Strike8Pattern)
+    Private Shared ReadOnly OccRegex As Regex = Anchored(RootPattern & "(?: +|(?<=^.{6}))" & Date6Pattern & CpPattern & Strike8Pattern)
     Private Shared ReadOnly YfRegex As Regex = Anchored(RootPattern & Date6Pattern & CpPattern & Strike8Pattern)
     Private Shared ReadOnly TsRegex As Regex = Anchored(RootPattern & " +" & Date6Pattern & CpPattern & DollarStrikePattern)
     ''' <summary>

@@ -66,6 +66,8 @@ Public Class WorksheetFunctionTests
 
         ' Behind the check: 003's formats, and 001's presenters for a broker they alone know.
         Assert.Equal("@AAPL  261218C00250000", NorriRia.OptionSymbolFormats.Convert("AAPL  261218C00250000", "tw", "qm"))
+        ' A six-letter root fills the OCC root's columns, with no space after it.
+        Assert.Equal("@ABCDEF261218C00250000", NorriRia.OptionSymbolFormats.Convert("ABCDEF261218C00250000", "occ", "qm"))
         Assert.Equal("AAPL 12/18/2026 2.50 P", NorriRia.OptionSymbolFormats.Convert("-AAPL261218P2.5", "tos", "cs"))
         Assert.Equal(".AAPL261218C250", New OptionSymbolFactory().Create("AAPL", #12/18/2026#, OptionSymbolType.Call, 250, "TOS").ToString())
         Assert.Equal(NorriRia.OptionSymbolFormats.UnrecognisedFormatMessage, NorriRia.OptionSymbolFormats.Convert("AAPL CALL", "", "qm"))
