@@ -269,7 +269,7 @@ Public Class QouteMediaAuthenticationProviderShareSidDecorator
 
     Public Function IsSessionValid(Optional sid As String = Nothing) As Boolean Implements IAuthenticationProvider.IsSessionValid
         Dim key As String = GetKey()
-        SyncLock sidCache
+        SyncLock _authenticationLock
 
             'Try validate using current SID
             Dim sidToValidate = If(sidCache Is Nothing OrElse Not sidCache.ContainsKey(key),
@@ -372,7 +372,7 @@ Public Class QouteMediaAuthenticationProviderShareSidDecorator
             If (lockTimer.ElapsedMilliseconds > MaxWaitMiliSeconds) Then
                 Try
                     lockTimer.Stop()
-                    UnlockStorageFile()
+                    IO.File.Delete(LockFilePath)
                 Catch ex As Exception
                     Logging.LogMessageToFile(ex)
                 End Try
@@ -381,19 +381,26 @@ Public Class QouteMediaAuthenticationProviderShareSidDecorator
         End While
     End Sub
 
-    Private Sub LockStorageFile()
-        If (IsStorageFileLocked()) Then
-            Return
-        End If
+    Private _ownsLockFile As Boolean
 
-        Using lockFile = IO.File.Create(LockFilePath)
-        End Using
+    Private Sub LockStorageFile()
+        While True
+            Try
+                Using lockFile As New IO.FileStream(LockFilePath, IO.FileMode.CreateNew)
+                End Using
+                _ownsLockFile = True
+                Return
+            Catch ex As IO.IOException When IO.File.Exists(LockFilePath)
+                WaitForStorageIsAvailable()
+            End Try
+        End While
     End Sub
 
     Private Sub UnlockStorageFile()
-        If (IsStorageFileLocked()) Then
+        If (_ownsLockFile AndAlso IsStorageFileLocked()) Then
             IO.File.Delete(LockFilePath)
         End If
+        _ownsLockFile = False
     End Sub
 
     ''' <summary>
