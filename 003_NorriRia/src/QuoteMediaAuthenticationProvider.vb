@@ -73,9 +73,9 @@ Public Class QuoteMediaAuthenticationProvider
             Dim validationTestSid = If(sid, GetSid())
 
             Dim wmId As String = _applicationOptions.QuoteMediaWebMasterId
-            ' Uses only the URL from WithAuthenticationUrl. If it was never set, the Uri
-            ' constructor throws and the result is False.
-            Dim baseUri = New Uri(_authUrl)
+            ' Uses the URL from WithAuthenticationUrl, or the application options when it was
+            ' never set, the same as GetSid and ForceAuthenticate.
+            Dim baseUri = New Uri(If(_authUrl, _applicationOptions.QuoteMediaAuthenticationUrl))
             ' The validation endpoint sits on the sign-in URL's scheme, host and port; that URL's path and query
             ' are discarded.
             Dim endpoint As String = $"{baseUri.GetLeftPart(UriPartial.Authority)}/auth/v0/session/{wmId}?sid={validationTestSid}"
