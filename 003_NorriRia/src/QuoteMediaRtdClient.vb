@@ -23,6 +23,7 @@ Public Class QuoteMediaRtdClient
     Dim _symbolsLock As Object
     Private _disconnectTask As System.Threading.Tasks.Task
     Dim RTDCache As Dictionary(Of String, Dictionary(Of String, Object))
+    Private ReadOnly _cacheLock As New Object()
     Dim RTDConnectionLock As Object
     Dim IsRefreshing As Boolean
     Dim authenticationProvider As IAuthenticationProvider
@@ -230,12 +231,16 @@ Public Class QuoteMediaRtdClient
                     LogMessageToFile("QM stream INVALID (symbology): " & String.Join(",", response.InvalidSymbols))
                 End If
 
-                For Each rejectedSymbol As String In response.RejectedSymbols
-                    SetSymbolStatus(rejectedSymbol, SymbolStatus.Rejected)
-                Next
-                For Each invalidSymbol As String In response.InvalidSymbols
-                    SetSymbolStatus(invalidSymbol, SymbolStatus.Invalid)
-                Next
+                If response.RejectedSymbols IsNot Nothing Then
+                    For Each rejectedSymbol As String In response.RejectedSymbols
+                        SetSymbolStatus(rejectedSymbol, SymbolStatus.Rejected)
+                    Next
+                End If
+                If response.InvalidSymbols IsNot Nothing Then
+                    For Each invalidSymbol As String In response.InvalidSymbols
+                        SetSymbolStatus(invalidSymbol, SymbolStatus.Invalid)
+                    Next
+                End If
             End If
         Catch ex As Exception
             LogMessageToFile(ex)
@@ -406,7 +411,9 @@ Public Class QuoteMediaRtdClient
         Dim Field_Temp As String = field.ToUpper()
         ' Keys are upper-cased to match AddToCache. An entry holding Nothing counts as having no
         ' value.
-        Return Me.RTDCache.ContainsKey(Symbol_Temp) AndAlso Me.RTDCache(Symbol_Temp).ContainsKey(Field_Temp) AndAlso Me.RTDCache(Symbol_Temp)(Field_Temp) IsNot Nothing
+        SyncLock Me._cacheLock
+            Return Me.RTDCache.ContainsKey(Symbol_Temp) AndAlso Me.RTDCache(Symbol_Temp).ContainsKey(Field_Temp) AndAlso Me.RTDCache(Symbol_Temp)(Field_Temp) IsNot Nothing
+        End SyncLock
     End Function
 
     ''' <summary>
@@ -616,11 +623,13 @@ Public Class QuoteMediaRtdClient
             Symbol = Symbol.ToUpper()
             Metric = Metric.ToUpper()
             ' A symbol whose entry holds Nothing gets a new dictionary instead of throwing.
-            If Not Me.RTDCache.ContainsKey(Symbol) OrElse Me.RTDCache(Symbol) Is Nothing Then
-                'Add a new cache dictionary for the symbol
-                Me.RTDCache(Symbol) = New Dictionary(Of String, Object)
-            End If
-            Me.RTDCache(Symbol)(Metric) = Value
+            SyncLock Me._cacheLock
+                If Not Me.RTDCache.ContainsKey(Symbol) OrElse Me.RTDCache(Symbol) Is Nothing Then
+                    'Add a new cache dictionary for the symbol
+                    Me.RTDCache(Symbol) = New Dictionary(Of String, Object)
+                End If
+                Me.RTDCache(Symbol)(Metric) = Value
+            End SyncLock
         Catch ex As Exception
             LogMessageToFile(ex)
         End Try
@@ -662,7 +671,7 @@ Public Class QuoteMediaRtdClient
                 End If
 
                 ' Now Check for offline symbols of the remaning symbols that need updating
-                Dim offlineSymbols = rtdCopy.Where(Function(x) x.Value.Status = SymbolStatus.Offline).Select(Function(x) x.Key).ToArray()
+                Dim offlineSymbols = rtdCopy.Where(Function(x) x.Value.Status = SymbolStatus.Offline AndAlso Me.IsQueueed(x.Key)).Select(Function(x) x.Key).ToArray()
                 ' Skipped while refreshing, because RefreshSymbols subscribes the whole list
                 ' itself.
                 If Not Me.IsRefreshing AndAlso offlineSymbols.Any() Then
@@ -735,7 +744,7 @@ Public Class QuoteMediaRtdClient
             LogMessageToFile(ex, "Exception in the QuoteMedia RTD keep alive service")
         End Try
         ' Restart the timer - but only if QuoteMedia is still the active provider
-        If _isActiveCallback IsNot Nothing AndAlso _isActiveCallback.Invoke() Then
+        If _isActiveCallback Is Nothing OrElse _isActiveCallback.Invoke() Then
             KeepAliveRtdTimer.Start()
         End If
     End Sub
@@ -758,18 +767,20 @@ Public Class QuoteMediaRtdClient
         Try
             Symbol = Symbol.ToUpper()
             Metric = Metric.ToUpper()
-            If Me.RTDCache IsNot Nothing AndAlso Me.RTDCache.ContainsKey(Symbol) AndAlso Me.RTDCache(Symbol) IsNot Nothing Then
-                If Me.RTDCache(Symbol).ContainsKey(Metric) Then
-                    Dim value = Me.RTDCache(Symbol)(Metric)
+            SyncLock Me._cacheLock
+                If Me.RTDCache IsNot Nothing AndAlso Me.RTDCache.ContainsKey(Symbol) AndAlso Me.RTDCache(Symbol) IsNot Nothing Then
+                    If Me.RTDCache(Symbol).ContainsKey(Metric) Then
+                        Dim value = Me.RTDCache(Symbol)(Metric)
 
-                    'convert price/volume value to numbers
-                    If TypeOf value Is String Then
-                        Return ConvertToAppropriateType(CType(Me.RTDCache(Symbol)(Metric), String))
-                    Else
-                        Return value
+                        'convert price/volume value to numbers
+                        If TypeOf value Is String Then
+                            Return ConvertToAppropriateType(CType(Me.RTDCache(Symbol)(Metric), String))
+                        Else
+                            Return value
+                        End If
                     End If
                 End If
-            End If
+            End SyncLock
         Catch ex As Exception
             LogMessageToFile(ex)
         End Try
