@@ -30,8 +30,8 @@ Public Module RtiIndicators
         Select Case kind
             Case "sma", "ema" : Return period
             Case "rsi" : Return period + 1
-            ' Ignores period, matching Compute's use of the fixed MACD constants: 26 + 9 = 35.
-            Case "macd" : Return MacdSlow + MacdSignal
+            ' Ignores period, matching Compute's use of the fixed MACD constants: 26 + 9 - 1 = 34.
+            Case "macd" : Return MacdSlow + MacdSignal - 1
             Case "bbands" : Return period
             Case "atr" : Return period + 1
             ' Example: period 14 gives 14 + 3 + 3 - 2 = 18 bars.
