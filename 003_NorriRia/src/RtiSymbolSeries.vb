@@ -407,15 +407,19 @@ Public Class RtiSymbolSeries
 
             ' The last folded bucket is "currently forming" only when its bucket end lies
             ' in the future.
+            Dim formingByClock As Boolean = False
             If folded.Count > 0 Then
                 Dim last = folded(folded.Count - 1)
-                ' This result is cached until the next Bump, so the forming flag reflects the time
-                ' of the build.
-                If last.Start.AddMinutes(intervalMinutes) > RtiTime.NowEastern() Then last.IsForming = True
+                ' A result whose forming flag comes from the clock is not cached, since no Bump
+                ' marks the end of the bucket.
+                If last.Start.AddMinutes(intervalMinutes) > RtiTime.NowEastern() Then
+                    last.IsForming = True
+                    formingByClock = True
+                End If
             End If
 
             Dim derivedBars = folded.ToArray()
-            _derived(cacheKey) = New DerivedSeries With {.Version = _version, .Bars = derivedBars}
+            If Not formingByClock Then _derived(cacheKey) = New DerivedSeries With {.Version = _version, .Bars = derivedBars}
             Return derivedBars
         End SyncLock
     End Function
