@@ -118,9 +118,9 @@ Public Class RunOptionScreenerAction
                 Double.TryParse(dr(OptionScreenerColumns.ask.ToString()).ToString(), ask)
             End If
 
-            ' Missing or unparsable bid or ask stay 0 after TryParse. Only the case where both are
-            ' zero is left as NA.
-            If Not (bid = 0 And ask = 0) Then
+            ' Missing or unparsable bid or ask stay 0 after TryParse. A zero ask is
+            ' left as NA.
+            If ask <> 0 Then
                 ' The spread is relative to the ask: bid 1.20 and ask 1.25 give (1.25 - 1.20) /
                 ' 1.25 = 0.04.
                 spreadTextValue = Math.Round((ask - bid) / ask, 5).ToString()
@@ -372,7 +372,7 @@ Public Class RunOptionScreenerAction
                     vResult.Add(vColName, GetType(Double))
 
                 Case "typep"
-                    vResult.Add(vColName, GetType(Double))
+                    vResult.Add(vColName, GetType(String))
 
                 Case "deltap"
                     vResult.Add(vColName, GetType(Double))
