@@ -18,8 +18,8 @@ Public Class SearchAndHelpTaskPane
 
     End Sub
     Private Sub WebView1_RequestPermissions(sender As Object, e As EO.WebBrowser.RequestPermissionEventArgs) Handles WebView1.RequestPermissions
-        'Allow all the permission requests.
-        e.Allow()
+        'Deny all the permission requests.
+        e.Deny()
     End Sub
 
     Private Sub SearchAndHelpTaskPane_Load(sender As Object, e As EventArgs) Handles Me.Load
