@@ -28,13 +28,12 @@ Public Class SymbolUserControl
         filename = GetTempFolder() & "\stk_lst" & cbSymbolList.EditValue & ".txt"
 
         Try
-            Dim sr = New IO.StreamReader(filename)
-            Do Until sr.Peek = -1
-                symbols.Add(sr.ReadLine())
-            Loop
-            txtSymbol.Text = String.Join(",", symbols)
-            sr.Dispose()
-            sr.Close()
+            Using sr = New IO.StreamReader(filename)
+                Do Until sr.Peek = -1
+                    symbols.Add(sr.ReadLine())
+                Loop
+                txtSymbol.Text = String.Join(",", symbols)
+            End Using
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
