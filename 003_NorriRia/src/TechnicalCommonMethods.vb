@@ -71,7 +71,7 @@ Public Shared Function OHLCDoubleData(ByVal data As Object) As Array
         arrData = MyArr
         Dim MyData(arrData.GetUpperBound(0), arrData.GetUpperBound(1)) As Double
         Array.Copy(arrData, MyData, arrData.Length)
-        Return MyArr
+        Return MyData
     End Function
 
     Public Shared Function InputCheckASeries(ByVal MyRange As Object) As Boolean
