@@ -455,7 +455,7 @@ Partial Public Class TechnicalIndicatorFunctions
         Array.Reverse(outInPhase)
         Array.Reverse(outQuadrature)
 
-        Return outInPhase
+        Return Combine2ArraysOutput(outInPhase, outQuadrature)
     End Function
 
     Public Shared Function DCSine(Data As Object)

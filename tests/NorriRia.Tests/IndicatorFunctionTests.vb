@@ -69,6 +69,10 @@ Public Class IndicatorFunctionTests
         Assert.Equal(10, rsi.Length)
         Assert.Equal(83.333333, rsi(9), 5)
         Assert.Equal(80.626177, rsi(0), 5)
+        ' The Hilbert phasor over 40 closes of a wave gives both its columns, in phase and quadrature.
+        Dim wave(39, 0) As Object
+        For i = 0 To 39 : wave(i, 0) = 100 + 10 * Math.Sin(i / 4) : Next
+        Assert.Equal(2, CType(TechnicalIndicatorFunctions.DCPhasor(wave), Double(,)).GetLength(1))
         ' MACD(4, 6, 2): EMA(4) - EMA(6), its EMA(2) signal and their difference, newest row first.
         ' As TA-Lib defines it, the line starts at bar 5, so EMA(6) is seeded with the mean of bars
         ' 0-5 and EMA(4) with the mean of bars 2-5 (12.5), not of bars 0-3.
