@@ -338,6 +338,7 @@ Partial Public Class TechnicalIndicatorFunctions
         Dim retCode As Core.RetCode = TA.StochF(0, UBound(headerRow_, 1), high, low, close, FastKPeriod, FastDPeriod, FastDMAType, outBegIdx, outNBElement, outFastK, outFastD)
 
         Array.Reverse(outFastK)
+        Array.Reverse(outFastD)
         Return Combine2ArraysOutput(outFastK, outFastD)
     End Function
     Public Shared Function StandardDeviation(ByVal data As Object, ByVal days As Integer, ByVal NbDev As Integer)
@@ -459,6 +460,9 @@ Partial Public Class TechnicalIndicatorFunctions
         ' come back, one for each of the newest 7 rows.
         Dim outReal(0 To UBound(headerRow_, 1) - TA.WillRLookback(timePeriod)) As Double
         Dim retCode As Core.RetCode = TA.WillR(0, UBound(headerRow_, 1), high, low, close, timePeriod, outBegIdx, outNBElement, outReal)
+        If retCode <> Core.RetCode.Success Then
+            Throw New InvalidOperationException(retCode.ToString())
+        End If
 
         Array.Reverse(outReal)
         Return outReal

@@ -99,6 +99,9 @@ Public Class IndicatorFunctionTests
         Assert.Equal(7, stoch.GetLength(0))
         Assert.Equal(76.708555, stoch(0, 0), 5)
         Assert.Equal(77.2694, stoch(0, 1), 4)
+        ' Fast stochastic(5, 3 SMA): its %D, row for row with %K, is the slow %K above.
+        Dim fast As Double(,) = TechnicalIndicatorFunctions.stochfast(Cells("B1:D15"), 5, 3, 0)
+        Assert.Equal(76.708555, fast(0, 1), 5)
         ' OBV: from 0, adds the volume of each up close and takes that of each down close.
         Dim obv As Double() = TechnicalIndicatorFunctions.OnBalanceVolume(Cells("D1:D15"), Cells("E1:E15"))
         Assert.Equal(15, obv.Length)
