@@ -133,6 +133,9 @@ Partial Public Class TechnicalIndicatorFunctions
         ' through temporaries, so those results are discarded; the output length is already fixed
         ' by outsize.
         returncode = Core.Sma(0, UBound(Data1, 1), close, intPeriods, -10, -10, outreal)
+        If returncode <> Core.RetCode.Success Then
+            Throw New ArgumentException("SMA could not be calculated: " & returncode.ToString())
+        End If
         Array.Reverse(outreal)
         Return outreal
     End Function
@@ -176,6 +179,7 @@ Partial Public Class TechnicalIndicatorFunctions
         Dim outreal(outsize - 1) As Double
         Dim returncode As Core.RetCode
         returncode = Core.RocR(0, UBound(Data1, 1), close, intDays, -10, -10, outreal)
+        Array.Reverse(outreal)
         Return outreal
     End Function
     ''' <summary>

@@ -86,6 +86,8 @@ Public Class IndicatorFunctionTests
         Assert.Equal(20.532381, bands(0, 0), 5)
         Assert.Equal(18.2, bands(0, 1), 6)
         Assert.Equal(15.867619, bands(0, 2), 5)
+        ' ROCR(5), newest row first: the newest close over the close five rows below it, 20 / 15.
+        Assert.Equal(20 / 15, CType(TechnicalIndicatorFunctions.RateOfChanger(closes, 5), Double())(0), 6)
     End Sub
 
     <Fact>
