@@ -295,22 +295,22 @@ Partial Public Class XLLAnalyticsAdditionalModule
                 End If
                 Dim dataDict As Dictionary(Of String, Double) = GroupCalls.PortfolioDict(portfolio)
                 If variation.Equals("historical", StringComparison.InvariantCultureIgnoreCase) Then
-                    ' String.Format uses the current culture, so levelOfSignificance 0.05 goes
-                    ' into the path as "0,05" where the decimal separator is a comma. The default
+                    ' String.Format uses the invariant culture, so levelOfSignificance 0.05 goes
+                    ' into the path as "0.05" whatever the decimal separator. The default
                     ' 0.0 goes in as "0".
-                    Dim portfolioUrl As String = String.Format("portfolio/valueatrisk_historical/{0}/0/{1}/dummy/dummy", period, levelOfSignificance)
+                    Dim portfolioUrl As String = String.Format(Globalization.CultureInfo.InvariantCulture, "portfolio/valueatrisk_historical/{0}/0/{1}/dummy/dummy", period, levelOfSignificance)
                     Return GroupCalls.PostAndGetValue(Of Double)(portfolioUrl, dataDict)
                 ElseIf variation.Equals("conditional", StringComparison.InvariantCultureIgnoreCase) Then
-                    Dim portfolioUrl As String = String.Format("portfolio/valueatrisk_conditional/{0}/0/{1}/dummy/dummy", period, levelOfSignificance)
+                    Dim portfolioUrl As String = String.Format(Globalization.CultureInfo.InvariantCulture, "portfolio/valueatrisk_conditional/{0}/0/{1}/dummy/dummy", period, levelOfSignificance)
                     Return GroupCalls.PostAndGetValue(Of Double)(portfolioUrl, dataDict)
                 ElseIf variation.Equals("gaussian", StringComparison.InvariantCultureIgnoreCase) Then
-                    Dim portfolioUrl As String = String.Format("portfolio/valueatrisk_gaussian/{0}/0/{1}/dummy/dummy", period, levelOfSignificance)
+                    Dim portfolioUrl As String = String.Format(Globalization.CultureInfo.InvariantCulture, "portfolio/valueatrisk_gaussian/{0}/0/{1}/dummy/dummy", period, levelOfSignificance)
                     Return GroupCalls.PostAndGetValue(Of Double)(portfolioUrl, dataDict)
                 ElseIf variation.Equals("cf", StringComparison.InvariantCultureIgnoreCase) Then
-                    Dim portfolioUrl As String = String.Format("portfolio/valueatrisk_cf/{0}/0/{1}/dummy/dummy", period, levelOfSignificance)
+                    Dim portfolioUrl As String = String.Format(Globalization.CultureInfo.InvariantCulture, "portfolio/valueatrisk_cf/{0}/0/{1}/dummy/dummy", period, levelOfSignificance)
                     Return GroupCalls.PostAndGetValue(Of Double)(portfolioUrl, dataDict)
                 Else
-                    Dim portfolioUrl As String = String.Format("portfolio/valueatrisk_historical/{0}/0/{1}/dummy/dummy", period, levelOfSignificance)
+                    Dim portfolioUrl As String = String.Format(Globalization.CultureInfo.InvariantCulture, "portfolio/valueatrisk_historical/{0}/0/{1}/dummy/dummy", period, levelOfSignificance)
                     Return GroupCalls.PostAndGetValue(Of Double)(portfolioUrl, dataDict)
                 End If
 
@@ -481,7 +481,7 @@ Partial Public Class XLLAnalyticsAdditionalModule
                 Dim dataDict As Dictionary(Of String, Double) = GroupCalls.PortfolioDict(portfolio)
                 ' The path segment "effecient" is spelled as the service path expects and must
                 ' match it exactly.
-                Dim portfolioUrl As String = String.Format("portfolio/effecient_frontier_data/{0}/{1}/dummy/dummy/dummy", period, riskFreeRate)
+                Dim portfolioUrl As String = String.Format(Globalization.CultureInfo.InvariantCulture, "portfolio/effecient_frontier_data/{0}/{1}/dummy/dummy/dummy", period, riskFreeRate)
                 Dim dtable As DataTable = GroupCalls.PostAndGetDataTable(portfolioUrl, dataDict)
                 ExcelHelper.PrintDataTable(dtable)
                 Return "PortfolioEfficientFrontierData"
@@ -547,7 +547,7 @@ Partial Public Class XLLAnalyticsAdditionalModule
         End Function
 
         ''' <summary>
-        ''' Risk_Free_Rate is a Decimal, so it formats with the current culture when placed into the
+        ''' Risk_Free_Rate is a Decimal, and it formats with the invariant culture when placed into the
         ''' path.
         ''' </summary>
         Public Shared Function AIPortfolioOptimize(portfolio As Object, Risk_Tolerance_Level As String, period As Object, Risk_Free_Rate As Decimal) As Object
@@ -574,7 +574,7 @@ Partial Public Class XLLAnalyticsAdditionalModule
                 End If
 
                 Dim dataDict As Dictionary(Of String, Double) = GroupCalls.PortfolioDict(portfolio)
-                Dim portfolioUrl As String = String.Format("portfolio/optimize/{0}/{1}/{2}/dummy/dummy", period, Risk_Free_Rate, Risk_Tolerance_Level)
+                Dim portfolioUrl As String = String.Format(Globalization.CultureInfo.InvariantCulture, "portfolio/optimize/{0}/{1}/{2}/dummy/dummy", period, Risk_Free_Rate, Risk_Tolerance_Level)
                 Dim dtable As DataTable = GroupCalls.PostAndGetDataTable(portfolioUrl, dataDict)
                 ' The allocation table is written onto the sheet, and the cell gets the function
                 ' name as its value.
