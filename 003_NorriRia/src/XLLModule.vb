@@ -237,7 +237,7 @@ Public Module RtiTime
         ' Numeric fallback: the fractional part is read as a day fraction.
         Dim dbl As Double
         If Double.TryParse(s, Globalization.NumberStyles.Float,
-                           Globalization.CultureInfo.InvariantCulture, dbl) Then
+                           Globalization.CultureInfo.InvariantCulture, dbl) AndAlso dbl <> Math.Floor(dbl) Then
             If dbl < 0 Then Return False
             Dim frac = dbl - Math.Floor(dbl)
             If frac = 0 Then Return False
