@@ -70,8 +70,7 @@ Partial Public Class XLLModule1
 
                 ' If expiry arguments are present on an option chain call, use getOptionQuotes instead
                 If Method.ToUpper = "GETOPTIONCHAIN" AndAlso hasExpireArgs Then
-                    ' Only inputMethod changes. The Case Else branch and the Catch fallback still
-                    ' use the caller's Method.
+                    ' Only inputMethod changes. The Catch fallback still uses the caller's Method.
                     inputMethod = "getOptionQuotes"
                 End If
 
@@ -159,9 +158,8 @@ Partial Public Class XLLModule1
                 ' Use standard overloads with parameter pairs
                 Select Case arguments.Count
                     ' arguments holds name and value in turn, so its count is always even. More
-                    ' than ten pairs (22 to 30 entries) falls to Case Else. That branch sends the
-                    ' caller's raw arguments and the original Method, so Columns is not removed,
-                    ' aliases and dates are not normalised, and the method is not switched.
+                    ' than ten pairs (22 to 30 entries) falls to Case Else, which pads the list
+                    ' to 30 entries and sends it through the full overload.
                     Case 0
                         result = publicvars.QuoteMedia.RequestList(inputMethod)
                     Case 2
@@ -186,7 +184,10 @@ Partial Public Class XLLModule1
                         result = publicvars.QuoteMedia.RequestList(inputMethod, arguments(0), arguments(1), arguments(2), arguments(3), arguments(4), arguments(5), arguments(6), arguments(7), arguments(8), arguments(9), arguments(10), arguments(11), arguments(12), arguments(13), arguments(14), arguments(15), arguments(16), arguments(17), arguments(18), arguments(19))
                     Case Else
                         ' Fallback to original overload for complex cases
-                        result = publicvars.QuoteMedia.RequestList(Method, Arg1, ArgVal1, Arg2, ArgVal2, Arg3, ArgVal3, Arg4, ArgVal4, Arg5, ArgVal5, Arg6, ArgVal6, Arg7, ArgVal7, Arg8, ArgVal8, Arg9, ArgVal9, Arg10, ArgVal10, Arg11, ArgVal11, Arg12, ArgVal12, Arg13, ArgVal13, Arg14, ArgVal14, Arg15, ArgVal15)
+                        While arguments.Count < 30
+                            arguments.Add(Nothing)
+                        End While
+                        result = publicvars.QuoteMedia.RequestList(inputMethod, arguments(0), arguments(1), arguments(2), arguments(3), arguments(4), arguments(5), arguments(6), arguments(7), arguments(8), arguments(9), arguments(10), arguments(11), arguments(12), arguments(13), arguments(14), arguments(15), arguments(16), arguments(17), arguments(18), arguments(19), arguments(20), arguments(21), arguments(22), arguments(23), arguments(24), arguments(25), arguments(26), arguments(27), arguments(28), arguments(29))
                 End Select
 
                 ' Apply optimizations to the result for ANY option chain data
