@@ -142,8 +142,7 @@ Partial Public Class XLLModule1
                 ' getOptionChain ignores expiry parameters and always returns options at the earliest expiry
                 ' getOptionQuotes properly filters by expiration dates
                 If Method.ToUpper() = "GETOPTIONCHAIN" AndAlso HasExpirationParams Then
-                    ' Only RequestName changes. Method itself is still used by the Case Else
-                    ' call below.
+                    ' Only RequestName changes. Method itself is left as passed in.
                     RequestName = "getOptionQuotes"
                 End If
 
@@ -214,6 +213,11 @@ Partial Public Class XLLModule1
                                    IsNumeric(Parts(0)) AndAlso IsNumeric(Parts(1)) AndAlso IsNumeric(Parts(2)) Then
                                     ' Already in correct format, use as is
                                     NewArgVal = ArgVal
+                                Else
+                                    Dim Cs As DateTime
+                                    If DateTime.TryParse(ArgVal, Cs) Then
+                                        NewArgVal = Cs.ToString("yyyy-MM-dd")
+                                    End If
                                 End If
                             Else
                                 ' Try to parse it
@@ -278,14 +282,16 @@ Partial Public Class XLLModule1
                         QM_ListDynamic = publicvars.QuoteMedia.RequestListDataTable(RequestName, 0, ArgList(0), ArgList(1), ArgList(2), ArgList(3), ArgList(4), ArgList(5), ArgList(6), ArgList(7), ArgList(8), ArgList(9), ArgList(10), ArgList(11), ArgList(12), ArgList(13), ArgList(14), ArgList(15), ArgList(16), ArgList(17))
                     Case 20
                         QM_ListDynamic = publicvars.QuoteMedia.RequestListDataTable(RequestName, 0, ArgList(0), ArgList(1), ArgList(2), ArgList(3), ArgList(4), ArgList(5), ArgList(6), ArgList(7), ArgList(8), ArgList(9), ArgList(10), ArgList(11), ArgList(12), ArgList(13), ArgList(14), ArgList(15), ArgList(16), ArgList(17), ArgList(18), ArgList(19))
-                    ' Reached only with eleven to fifteen pairs. This call takes Method and
-                    ' every argument exactly as passed in, rather than RequestName and
-                    ' ArgList.
+                    ' Reached only with eleven to fifteen pairs. Unused slots are filled with
+                    ' Nothing so all fifteen pairs can be passed from ArgList.
                     Case Else
-                        ' Call with the original arguments (up to 15)
-                        QM_ListDynamic = publicvars.QuoteMedia.RequestListDataTable(Method, 0, Arg1, ArgVal1, Arg2, ArgVal2, Arg3, ArgVal3, Arg4, ArgVal4, Arg5, ArgVal5, Arg6, ArgVal6, Arg7, ArgVal7,
-                            Arg8, ArgVal8, Arg9, ArgVal9, Arg10, ArgVal10, Arg11, ArgVal11, Arg12, ArgVal12, Arg13, ArgVal13, Arg14, ArgVal14,
-                            Arg15, ArgVal15)
+                        ' Call with the mapped arguments (up to 15)
+                        While ArgList.Count < 30
+                            ArgList.Add(Nothing)
+                        End While
+                        QM_ListDynamic = publicvars.QuoteMedia.RequestListDataTable(RequestName, 0, ArgList(0), ArgList(1), ArgList(2), ArgList(3), ArgList(4), ArgList(5), ArgList(6), ArgList(7),
+                            ArgList(8), ArgList(9), ArgList(10), ArgList(11), ArgList(12), ArgList(13), ArgList(14), ArgList(15), ArgList(16), ArgList(17), ArgList(18), ArgList(19), ArgList(20), ArgList(21),
+                            ArgList(22), ArgList(23), ArgList(24), ArgList(25), ArgList(26), ArgList(27), ArgList(28), ArgList(29))
                 End Select
 
                 ' Post-process option chain results to standardize column names
