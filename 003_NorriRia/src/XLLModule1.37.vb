@@ -125,7 +125,7 @@ Partial Public Class XLLModule1
                 ' "00150.000", which is 150.
                 Dim StrikePriceSLast3 As String = OptionExpiry.Substring(OptionExpiry.Length - 3)
                 Dim StrikePriceSFirst As String = OptionExpiry.Substring(0, OptionExpiry.Length - 3)
-                StrikePriceS = Convert.ToDouble(StrikePriceSFirst & "." & StrikePriceSLast3)
+                StrikePriceS = Convert.ToDouble(StrikePriceSFirst & "." & StrikePriceSLast3, CultureInfo.InvariantCulture)
                 StrikePrice = StrikePriceS
 
                 Dim ExpiryDateSLast2 As String = ExpiryDateS.Substring(ExpiryDateS.Length - 2)
@@ -143,7 +143,7 @@ Partial Public Class XLLModule1
                 ' The underlying symbol is passed as sigma on purpose. It does not parse as a
                 ' number, so the calculator falls back to looking up historical volatility for
                 ' that symbol. The q argument is not read by the calculator.
-                result = BlackScholesCalculator(StockPrice, StrikePrice, OptionType, ExpiryDate, RiskFreeRate, StockPriceS, StockPriceS)
+                result = BlackScholesCalculator(StockPrice.ToString(CultureInfo.InvariantCulture), StrikePrice.ToString(CultureInfo.InvariantCulture), OptionType, ExpiryDate, RiskFreeRate, StockPriceS, StockPriceS)
 
                 Return result
 
@@ -182,7 +182,7 @@ Partial Public Class XLLModule1
                 Dim result As Object
                 ' The date is built as year-month-day without zero padding, for example
                 ' "2025-3-7". The calculator's invariant-culture parse accepts this form.
-                result = BlackScholesCalculator(StockPrice, StrikePrice, OptionType, Year(ExpiryDate) & "-" & Month(ExpiryDate) & "-" & Day(ExpiryDate), RiskFreeRate, DividendYield, Sigma)
+                result = BlackScholesCalculator(StockPrice.ToString(CultureInfo.InvariantCulture), StrikePrice.ToString(CultureInfo.InvariantCulture), OptionType, Year(ExpiryDate) & "-" & Month(ExpiryDate) & "-" & Day(ExpiryDate), RiskFreeRate.ToString(CultureInfo.InvariantCulture), DividendYield.ToString(CultureInfo.InvariantCulture), Sigma.ToString(CultureInfo.InvariantCulture))
                 Return result
             Catch ex As Exception
                 Return "NA"
