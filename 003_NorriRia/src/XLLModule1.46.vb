@@ -29,9 +29,9 @@ Partial Public Class XLLModule1
             ' Catch and the next month is tried. Find is case-sensitive, so "jan" does not match
             ' "Jan".
             Try
-                ' Or evaluates both Find calls, and an exception from either one sends control to
-                ' the Catch below.
-                If AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("Jan", result, 1)) Or AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("January", result, 1)) Then
+                ' OrElse skips the full-name Find once the short name matches, and an exception
+                ' from a Find that runs sends control to the Catch below.
+                If AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("Jan", result, 1)) OrElse AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("January", result, 1)) Then
                     IsDate = True
                     ' Skips the remaining months once one has matched. Without this jump, a later
                     ' month's Catch could reset IsDate to False.
@@ -41,7 +41,7 @@ Partial Public Class XLLModule1
                 IsDate = False
             End Try
             Try
-                If AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("Feb", result, 1)) Or AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("February", result, 1)) Then
+                If AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("Feb", result, 1)) OrElse AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("February", result, 1)) Then
                     IsDate = True
                     GoTo 8
                 End If
@@ -49,7 +49,7 @@ Partial Public Class XLLModule1
                 IsDate = False
             End Try
             Try
-                If AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("Mar", result, 1)) Or AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("March", result, 1)) Then
+                If AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("Mar", result, 1)) OrElse AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("March", result, 1)) Then
                     IsDate = True
                     GoTo 8
                 End If
@@ -57,7 +57,7 @@ Partial Public Class XLLModule1
                 IsDate = False
             End Try
             Try
-                If AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("Apr", result, 1)) Or AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("April", result, 1)) Then
+                If AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("Apr", result, 1)) OrElse AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("April", result, 1)) Then
                     IsDate = True
                     GoTo 8
                 End If
@@ -73,7 +73,7 @@ Partial Public Class XLLModule1
                 IsDate = False
             End Try
             Try
-                If AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("Jun", result, 1)) Or AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("June", result, 1)) Then
+                If AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("Jun", result, 1)) OrElse AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("June", result, 1)) Then
                     IsDate = True
                     GoTo 8
                 End If
@@ -81,7 +81,7 @@ Partial Public Class XLLModule1
                 IsDate = False
             End Try
             Try
-                If AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("Jul", result, 1)) Or AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("July", result, 1)) Then
+                If AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("Jul", result, 1)) OrElse AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("July", result, 1)) Then
                     IsDate = True
                     GoTo 8
                 End If
@@ -89,7 +89,7 @@ Partial Public Class XLLModule1
                 IsDate = False
             End Try
             Try
-                If AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("Aug", result, 1)) Or AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("August", result, 1)) Then
+                If AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("Aug", result, 1)) OrElse AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("August", result, 1)) Then
                     IsDate = True
                     GoTo 8
                 End If
@@ -97,7 +97,7 @@ Partial Public Class XLLModule1
                 IsDate = False
             End Try
             Try
-                If AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("Sep", result, 1)) Or AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("September", result, 1)) Then
+                If AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("Sep", result, 1)) OrElse AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("September", result, 1)) Then
                     IsDate = True
                     GoTo 8
                 End If
@@ -105,7 +105,7 @@ Partial Public Class XLLModule1
                 IsDate = False
             End Try
             Try
-                If AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("Oct", result, 1)) Or AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("October", result, 1)) Then
+                If AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("Oct", result, 1)) OrElse AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("October", result, 1)) Then
                     IsDate = True
                     GoTo 8
                 End If
@@ -113,7 +113,7 @@ Partial Public Class XLLModule1
                 IsDate = False
             End Try
             Try
-                If AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("Nov", result, 1)) Or AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("November", result, 1)) Then
+                If AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("Nov", result, 1)) OrElse AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("November", result, 1)) Then
                     IsDate = True
                     GoTo 8
                 End If
@@ -121,7 +121,7 @@ Partial Public Class XLLModule1
                 IsDate = False
             End Try
             Try
-                If AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("Dec", result, 1)) Or AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("December", result, 1)) Then
+                If AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("Dec", result, 1)) OrElse AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.IsNumber(AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Find("December", result, 1)) Then
                     IsDate = True
                     GoTo 8
                 End If
