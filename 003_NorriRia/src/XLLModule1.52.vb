@@ -449,7 +449,7 @@ Partial Public Class XLLModule1
                 End If
 
                 Dim row As Integer = Qaddress.Split("-")(0)
-                Dim col As Integer = Qaddress.Split("-")(1)
+                Dim col As Integer = Qaddress.Split(":")(0).Split("-")(1)
 
                 Dim formula As String = address
                 Dim fullAddress As String = formula.Split("]")(0).Replace("[", "")
