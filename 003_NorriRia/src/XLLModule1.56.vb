@@ -292,9 +292,9 @@ Partial Public Class XLLModule1
                 ' in case share one entry.
                 Dim shortened = ShortURL(myurl).ToUpper
                 Dim existingCache = publicvars.mycache.GetCacheValue(shortened)
-                ' A cache hit returns before the NeedUpdateCacheData check, so that flag only
-                ' clears a key that has just missed.
-                If Not existingCache Is Nothing Then
+                ' A cache hit is used only when Cached is set and NeedUpdateCacheData is not, so
+                ' that flag clears the key before a fresh fetch.
+                If Cached AndAlso Not publicvars.NeedUpdateCacheData AndAlso Not existingCache Is Nothing Then
                     GroupCalls.ClearAsyncAttempts(shortened)
                     Return existingCache
                 End If
@@ -321,7 +321,7 @@ Partial Public Class XLLModule1
 
                 ' Async attempts are cleared on both a cache hit and a fresh fetch, so a completed
                 ' URL is no longer counted as pending.
-                publicvars.mycache.Add(shortened, WebResponseStr, True)
+                If Cached Then publicvars.mycache.Add(shortened, WebResponseStr, True)
                 GroupCalls.ClearAsyncAttempts(shortened)
                 Return WebResponseStr
             Catch ex As Exception
@@ -362,9 +362,9 @@ Partial Public Class XLLModule1
                 ' separators. For example, "-1,234.50" becomes "1234.50".
                 Dim exp As New Regex("[^.0-9]")
                 Dim ret As String = exp.Replace(value, "")
-                ' Only one leading point is dropped, so the text after it is read as digits alone.
+                ' A leading point gets a zero in front, so the text after it is read as a fraction.
                 If Left(ret, 1) = "." Then
-                    ret = Right(ret, Len(ret) - 1)
+                    ret = "0" & ret
                 End If
 
                 Dim d As Double = Convert.ToDouble(ret)

@@ -81,6 +81,14 @@ Public Class WorksheetFunctionTests
         Assert.Equal(New DateTime(2023, 11, 14, 22, 13, 20, 500), _host.CallFunction("UnixTimestampToDateTime", {1700000000500.0}))
         Assert.Equal(#3/15/2024#, _host.CallFunction("date_text_to_date", {"15/03/2024", "DD/MM/YYYY"}))
         Assert.Equal("07", _host.CallFunction("ZeroAdded", {"7"}))
+        ' Under an English culture a number written without its leading zero keeps its fraction.
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        Try
+            Assert.Equal(0.5, _host.CallFunction("GetNumericValue", {".5"}))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
     End Sub
 
     <Fact>
