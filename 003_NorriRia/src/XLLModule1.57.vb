@@ -132,7 +132,8 @@ skip:
                 Try
                     LineValue = returnStringFromTextFind(fundamentalsPath, stringToFind, year, quarter)
                 Catch ex As Exception
-                    Return ""
+                    Logging.LogMessageToFile(ex, Nothing)
+                    Return "NA"
                 End Try
 
                 Return LineValue
@@ -296,6 +297,7 @@ skip:
                     Dim retur As String = getURLString(url, True)
                     If IsNumeric(retur) Then Return CDbl(retur) Else Return retur
                 Catch ex As Exception
+                    Return "NA"
                 End Try
             Catch ex As Exception
                 Return "NA"
