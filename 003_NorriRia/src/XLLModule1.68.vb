@@ -64,7 +64,7 @@ Partial Public Class XLLModule1
         End Function
 
         ''' <summary>
-        ''' Same steps as the first function, with cacheitem "REVPERPLANT". The cacheitem string
+        ''' Same steps as the first function, with cacheitem "REVPERCASH". The cacheitem string
         ''' alone selects which figure the service returns.
         ''' </summary>
         Public Shared Function hf_Revenue_per_Dollar_Cash(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
@@ -78,7 +78,7 @@ Partial Public Class XLLModule1
                     hf_Revenue_per_Dollar_Cash = msg
                     Exit Function
                 End If
-                Dim cacheitem As String = "REVPERPLANT"
+                Dim cacheitem As String = "REVPERCASH"
                 Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
 
                 Dim ws As String = ""
