@@ -30,7 +30,7 @@ Partial Public Class XLLModule1
                 ' The application is fetched inside the Try, so a failure here also ends as "NA"
                 ' instead of an exception reaching Excel.
                 Dim xlApp As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim currentCell As Excel.Range = xlApp.Selection
+                Dim currentCell As Excel.Range = TryCast(xlApp.Selection, Excel.Range)
                 Dim selectedCells As Excel.Range = currentCell
                 TechnicalCommonMethods.SetupEnvForSingle()
                 ' CInt accepts numeric text and rounds to the nearest integer, ties to even:
@@ -73,7 +73,7 @@ Partial Public Class XLLModule1
             Dim retrateOfChan As Object
             Try
                 Dim xlApp As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim currentCell As Excel.Range = xlApp.Selection
+                Dim currentCell As Excel.Range = TryCast(xlApp.Selection, Excel.Range)
                 Dim selectedCells As Excel.Range = currentCell
                 TechnicalCommonMethods.SetupEnvForSingle()
                 retrateOfChan = TechnicalIndicatorFunctions.RateOfChange(Series, CInt(TimePeriod))
@@ -102,7 +102,7 @@ Partial Public Class XLLModule1
             Dim retrateOfChanger As Object
             Try
                 Dim xlApp As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim currentCell As Excel.Range = xlApp.Selection
+                Dim currentCell As Excel.Range = TryCast(xlApp.Selection, Excel.Range)
                 Dim selectedCells As Excel.Range = currentCell
                 TechnicalCommonMethods.SetupEnvForSingle()
                 retrateOfChanger = TechnicalIndicatorFunctions.RateOfChanger(Series, CInt(TimePeriod))
@@ -131,7 +131,7 @@ Partial Public Class XLLModule1
             Dim retrateOfChanger100 As Object
             Try
                 Dim xlApp As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim currentCell As Excel.Range = xlApp.Selection
+                Dim currentCell As Excel.Range = TryCast(xlApp.Selection, Excel.Range)
                 Dim selectedCells As Excel.Range = currentCell
                 TechnicalCommonMethods.SetupEnvForSingle()
                 retrateOfChanger100 = TechnicalIndicatorFunctions.RateOfChanger100(Series, CInt(TimePeriod))
@@ -160,7 +160,7 @@ Partial Public Class XLLModule1
             Dim retratechanp As Object
             Try
                 Dim xlApp As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim currentCell As Excel.Range = xlApp.Selection
+                Dim currentCell As Excel.Range = TryCast(xlApp.Selection, Excel.Range)
                 Dim selectedCells As Excel.Range = currentCell
                 TechnicalCommonMethods.SetupEnvForSingle()
                 retratechanp = TechnicalIndicatorFunctions.RateOfChangep(Series, CInt(TimePeriod))
@@ -190,7 +190,7 @@ Partial Public Class XLLModule1
             Dim retrsi As Object
             Try
                 Dim xlApp As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim currentCell As Excel.Range = xlApp.Selection
+                Dim currentCell As Excel.Range = TryCast(xlApp.Selection, Excel.Range)
                 Dim selectedCells As Excel.Range = currentCell
                 TechnicalCommonMethods.SetupEnvForSingle()
                 retrsi = TechnicalIndicatorFunctions.RSI(Series, CInt(TimePeriod))
@@ -217,7 +217,7 @@ Partial Public Class XLLModule1
             Dim retrick As Object
             Try
                 Dim xlApp As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim currentCell As Excel.Range = xlApp.Selection
+                Dim currentCell As Excel.Range = TryCast(xlApp.Selection, Excel.Range)
                 Dim selectedCells As Excel.Range = currentCell
                 TechnicalCommonMethods.SetupEnvForSingle()
                 retrick = TechnicalIndicatorFunctions.Rickshaw(Data)
@@ -243,7 +243,7 @@ Partial Public Class XLLModule1
             Dim retrf3M As Object
             Try
                 Dim xlApp As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim currentCell As Excel.Range = xlApp.Selection
+                Dim currentCell As Excel.Range = TryCast(xlApp.Selection, Excel.Range)
                 Dim selectedCells As Excel.Range = currentCell
                 TechnicalCommonMethods.SetupEnvForSingle()
                 retrf3M = TechnicalIndicatorFunctions.risefall3(Data)
@@ -272,7 +272,7 @@ Partial Public Class XLLModule1
             Dim retsma As Object
             Try
                 Dim xlApp As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim currentCell As Excel.Range = xlApp.Selection
+                Dim currentCell As Excel.Range = TryCast(xlApp.Selection, Excel.Range)
                 Dim selectedCells As Excel.Range = currentCell
                 TechnicalCommonMethods.SetupEnvForSingle()
                 retsma = TechnicalIndicatorFunctions.SMA(Series, CInt(TimePeriod))
@@ -316,7 +316,7 @@ Partial Public Class XLLModule1
             Dim retstoch As Object
             Try
                 Dim xlApp As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim currentCell As Excel.Range = xlApp.Selection
+                Dim currentCell As Excel.Range = TryCast(xlApp.Selection, Excel.Range)
                 Dim selectedCells As Excel.Range = currentCell
                 TechnicalCommonMethods.SetupEnvForSingle()
                 ' The arguments go in the order FastK, SlowK, SlowK MA type, SlowD, SlowD MA type.
@@ -354,7 +354,7 @@ Partial Public Class XLLModule1
             Dim retstochfast As Object
             Try
                 Dim xlApp As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim currentCell As Excel.Range = xlApp.Selection
+                Dim currentCell As Excel.Range = TryCast(xlApp.Selection, Excel.Range)
                 Dim selectedCells As Excel.Range = currentCell
                 TechnicalCommonMethods.SetupEnvForSingle()
                 retstochfast = TechnicalIndicatorFunctions.stochfast(Data, CInt(FastKPeriod), CInt(FastDPeriod), CInt(FastDMAType))
@@ -393,7 +393,7 @@ Partial Public Class XLLModule1
             Dim retstochrsi As Object
             Try
                 Dim xlApp As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim currentCell As Excel.Range = xlApp.Selection
+                Dim currentCell As Excel.Range = TryCast(xlApp.Selection, Excel.Range)
                 Dim selectedCells As Excel.Range = currentCell
                 TechnicalCommonMethods.SetupEnvForSingle()
                 ' TimePeriod comes first and is followed by the three fast-line settings, in the
@@ -427,7 +427,7 @@ Partial Public Class XLLModule1
             Dim retstd As Object
             Try
                 Dim xlApp As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim currentCell As Excel.Range = xlApp.Selection
+                Dim currentCell As Excel.Range = TryCast(xlApp.Selection, Excel.Range)
                 Dim selectedCells As Excel.Range = currentCell
                 TechnicalCommonMethods.SetupEnvForSingle()
                 ' Nbdev goes through CInt, so a fractional multiplier is rounded before use: "1.5"
@@ -455,7 +455,7 @@ Partial Public Class XLLModule1
             Dim retSL As Object
             Try
                 Dim xlApp As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim currentCell As Excel.Range = xlApp.Selection
+                Dim currentCell As Excel.Range = TryCast(xlApp.Selection, Excel.Range)
                 Dim selectedCells As Excel.Range = currentCell
                 TechnicalCommonMethods.SetupEnvForSingle()
                 retSL = TechnicalIndicatorFunctions.SeparatingLines(Data)
@@ -481,7 +481,7 @@ Partial Public Class XLLModule1
             Dim retshstar As Object
             Try
                 Dim xlApp As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim currentCell As Excel.Range = xlApp.Selection
+                Dim currentCell As Excel.Range = TryCast(xlApp.Selection, Excel.Range)
                 Dim selectedCells As Excel.Range = currentCell
                 TechnicalCommonMethods.SetupEnvForSingle()
                 retshstar = TechnicalIndicatorFunctions.ShootingStar(Data)
@@ -507,7 +507,7 @@ Partial Public Class XLLModule1
             Dim retlc As Object
             Try
                 Dim xlApp As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim currentCell As Excel.Range = xlApp.Selection
+                Dim currentCell As Excel.Range = TryCast(xlApp.Selection, Excel.Range)
                 Dim selectedCells As Excel.Range = currentCell
                 TechnicalCommonMethods.SetupEnvForSingle()
                 retlc = TechnicalIndicatorFunctions.ShortLineCandle(Data)
@@ -533,7 +533,7 @@ Partial Public Class XLLModule1
             Dim retsp As Object
             Try
                 Dim xlApp As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim currentCell As Excel.Range = xlApp.Selection
+                Dim currentCell As Excel.Range = TryCast(xlApp.Selection, Excel.Range)
                 Dim selectedCells As Excel.Range = currentCell
                 TechnicalCommonMethods.SetupEnvForSingle()
                 retsp = TechnicalIndicatorFunctions.StalledPattern(Data)
