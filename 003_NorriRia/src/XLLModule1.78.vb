@@ -29,9 +29,9 @@ Partial Public Class XLLModule1
 
                 Dim rCaller As Microsoft.Office.Interop.Excel.Range
                 ' Selection is the user's current selection, not the cell that holds the formula.
-                ' Assigning it to a Range throws when something other than cells is selected, and
-                ' the Catch then yields "NA".
-                rCaller = xlApp.Selection
+                ' TryCast gives Nothing when something other than cells is selected, so no
+                ' exception is raised here.
+                rCaller = TryCast(xlApp.Selection, Microsoft.Office.Interop.Excel.Range)
 
                 Dim r As Microsoft.Office.Interop.Excel.Range
                 r = rCaller
@@ -92,7 +92,7 @@ Partial Public Class XLLModule1
                 xlApp = AddinModule.CurrentInstance.ExcelApp
 
                 Dim rCaller As Microsoft.Office.Interop.Excel.Range
-                rCaller = xlApp.Selection
+                rCaller = TryCast(xlApp.Selection, Microsoft.Office.Interop.Excel.Range)
 
                 Dim r As Microsoft.Office.Interop.Excel.Range
                 r = rCaller
@@ -147,7 +147,7 @@ Partial Public Class XLLModule1
                 xlApp = AddinModule.CurrentInstance.ExcelApp
 
                 Dim rCaller As Microsoft.Office.Interop.Excel.Range
-                rCaller = xlApp.Selection
+                rCaller = TryCast(xlApp.Selection, Microsoft.Office.Interop.Excel.Range)
 
                 Dim r As Microsoft.Office.Interop.Excel.Range
                 r = rCaller
@@ -193,7 +193,7 @@ Partial Public Class XLLModule1
                 xlApp = AddinModule.CurrentInstance.ExcelApp
 
                 Dim rCaller As Microsoft.Office.Interop.Excel.Range
-                rCaller = xlApp.Selection
+                rCaller = TryCast(xlApp.Selection, Microsoft.Office.Interop.Excel.Range)
 
                 Dim r As Microsoft.Office.Interop.Excel.Range
                 r = rCaller
@@ -239,7 +239,7 @@ Partial Public Class XLLModule1
                 xlApp = AddinModule.CurrentInstance.ExcelApp
 
                 Dim rCaller As Microsoft.Office.Interop.Excel.Range
-                rCaller = xlApp.Selection
+                rCaller = TryCast(xlApp.Selection, Microsoft.Office.Interop.Excel.Range)
 
                 Dim r As Microsoft.Office.Interop.Excel.Range
                 r = rCaller
@@ -280,7 +280,7 @@ Partial Public Class XLLModule1
                 xlApp = AddinModule.CurrentInstance.ExcelApp
 
                 Dim rCaller As Microsoft.Office.Interop.Excel.Range
-                rCaller = xlApp.Selection
+                rCaller = TryCast(xlApp.Selection, Microsoft.Office.Interop.Excel.Range)
 
                 Dim r As Microsoft.Office.Interop.Excel.Range
                 r = rCaller
@@ -320,7 +320,7 @@ Partial Public Class XLLModule1
                 xlApp = AddinModule.CurrentInstance.ExcelApp
 
                 Dim rCaller As Microsoft.Office.Interop.Excel.Range
-                rCaller = xlApp.Selection
+                rCaller = TryCast(xlApp.Selection, Microsoft.Office.Interop.Excel.Range)
 
                 Dim r As Microsoft.Office.Interop.Excel.Range
                 r = rCaller
@@ -361,7 +361,7 @@ Partial Public Class XLLModule1
                 xlApp = AddinModule.CurrentInstance.ExcelApp
 
                 Dim rCaller As Microsoft.Office.Interop.Excel.Range
-                rCaller = xlApp.Selection
+                rCaller = TryCast(xlApp.Selection, Microsoft.Office.Interop.Excel.Range)
 
                 Dim r As Microsoft.Office.Interop.Excel.Range
                 r = rCaller
@@ -402,7 +402,7 @@ Partial Public Class XLLModule1
                 xlApp = AddinModule.CurrentInstance.ExcelApp
 
                 Dim rCaller As Microsoft.Office.Interop.Excel.Range
-                rCaller = xlApp.Selection
+                rCaller = TryCast(xlApp.Selection, Microsoft.Office.Interop.Excel.Range)
 
                 Dim r As Microsoft.Office.Interop.Excel.Range
                 r = rCaller
@@ -443,7 +443,7 @@ Partial Public Class XLLModule1
                 xlApp = AddinModule.CurrentInstance.ExcelApp
 
                 Dim rCaller As Microsoft.Office.Interop.Excel.Range
-                rCaller = xlApp.Selection
+                rCaller = TryCast(xlApp.Selection, Microsoft.Office.Interop.Excel.Range)
 
                 Dim r As Microsoft.Office.Interop.Excel.Range
                 r = rCaller
@@ -483,7 +483,7 @@ Partial Public Class XLLModule1
                 xlApp = AddinModule.CurrentInstance.ExcelApp
 
                 Dim rCaller As Microsoft.Office.Interop.Excel.Range
-                rCaller = xlApp.Selection
+                rCaller = TryCast(xlApp.Selection, Microsoft.Office.Interop.Excel.Range)
 
                 Dim r As Microsoft.Office.Interop.Excel.Range
                 r = rCaller
@@ -524,7 +524,7 @@ Partial Public Class XLLModule1
                 xlApp = AddinModule.CurrentInstance.ExcelApp
 
                 Dim rCaller As Microsoft.Office.Interop.Excel.Range
-                rCaller = xlApp.Selection
+                rCaller = TryCast(xlApp.Selection, Microsoft.Office.Interop.Excel.Range)
 
                 Dim r As Microsoft.Office.Interop.Excel.Range
                 r = rCaller
@@ -564,7 +564,7 @@ Partial Public Class XLLModule1
                 xlApp = AddinModule.CurrentInstance.ExcelApp
 
                 Dim rCaller As Microsoft.Office.Interop.Excel.Range
-                rCaller = xlApp.Selection
+                rCaller = TryCast(xlApp.Selection, Microsoft.Office.Interop.Excel.Range)
 
                 Dim r As Microsoft.Office.Interop.Excel.Range
                 r = rCaller
@@ -605,7 +605,7 @@ Partial Public Class XLLModule1
                 xlApp = AddinModule.CurrentInstance.ExcelApp
 
                 Dim rCaller As Microsoft.Office.Interop.Excel.Range
-                rCaller = xlApp.Selection
+                rCaller = TryCast(xlApp.Selection, Microsoft.Office.Interop.Excel.Range)
 
                 Dim r As Microsoft.Office.Interop.Excel.Range
                 r = rCaller
@@ -646,7 +646,7 @@ Partial Public Class XLLModule1
                 xlApp = AddinModule.CurrentInstance.ExcelApp
 
                 Dim rCaller As Microsoft.Office.Interop.Excel.Range
-                rCaller = xlApp.Selection
+                rCaller = TryCast(xlApp.Selection, Microsoft.Office.Interop.Excel.Range)
 
                 Dim r As Microsoft.Office.Interop.Excel.Range
                 r = rCaller
@@ -687,7 +687,7 @@ Partial Public Class XLLModule1
                 xlApp = AddinModule.CurrentInstance.ExcelApp
 
                 Dim rCaller As Microsoft.Office.Interop.Excel.Range
-                rCaller = xlApp.Selection
+                rCaller = TryCast(xlApp.Selection, Microsoft.Office.Interop.Excel.Range)
 
                 Dim r As Microsoft.Office.Interop.Excel.Range
                 r = rCaller
@@ -728,7 +728,7 @@ Partial Public Class XLLModule1
                 xlApp = AddinModule.CurrentInstance.ExcelApp
 
                 Dim rCaller As Microsoft.Office.Interop.Excel.Range
-                rCaller = xlApp.Selection
+                rCaller = TryCast(xlApp.Selection, Microsoft.Office.Interop.Excel.Range)
 
                 Dim r As Microsoft.Office.Interop.Excel.Range
                 r = rCaller
@@ -769,7 +769,7 @@ Partial Public Class XLLModule1
                 xlApp = AddinModule.CurrentInstance.ExcelApp
 
                 Dim rCaller As Microsoft.Office.Interop.Excel.Range
-                rCaller = xlApp.Selection
+                rCaller = TryCast(xlApp.Selection, Microsoft.Office.Interop.Excel.Range)
 
                 Dim r As Microsoft.Office.Interop.Excel.Range
                 r = rCaller
@@ -810,7 +810,7 @@ Partial Public Class XLLModule1
                 xlApp = AddinModule.CurrentInstance.ExcelApp
 
                 Dim rCaller As Microsoft.Office.Interop.Excel.Range
-                rCaller = xlApp.Selection
+                rCaller = TryCast(xlApp.Selection, Microsoft.Office.Interop.Excel.Range)
 
                 Dim r As Microsoft.Office.Interop.Excel.Range
                 r = rCaller
