@@ -245,11 +245,11 @@ Partial Public Class XLLModule1
                     Return dt
 
                 End If
-                ' The length test counts every character of the number's text, including a
-                ' minus sign, decimal point and fraction. So 1700000000 (10 characters) is
-                ' read as seconds, while 1700000000000 (13) or 1700000000.5 (12) is read as
+                ' The length test counts every character of the whole-number part's text,
+                ' including a minus sign. So 1700000000 or 1700000000.5 (10 characters) is
+                ' read as seconds, while 1700000000000 (13) is read as
                 ' milliseconds.
-                If unixTimestamp.ToString.Length > 10 Then
+                If Math.Truncate(unixTimestamp).ToString.Length > 10 Then
                     ' 253402300799000 ms is 9999-12-31 23:59:59 UTC, the largest instant
                     ' DateTime holds. Anything above it, and any negative value, returns the
                     ' epoch rather than letting AddMilliseconds throw.

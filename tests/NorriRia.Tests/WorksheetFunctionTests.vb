@@ -79,6 +79,7 @@ Public Class WorksheetFunctionTests
         Assert.Equal(#12/31/2024#, _host.CallFunction("LastDayInQuarter", {4.0, 2024.0}))
         Assert.Equal(New DateTime(2023, 11, 14, 22, 13, 20), _host.CallFunction("UnixTimestampToDateTime", {1700000000.0}))
         Assert.Equal(New DateTime(2023, 11, 14, 22, 13, 20, 500), _host.CallFunction("UnixTimestampToDateTime", {1700000000500.0}))
+        Assert.Equal(New DateTime(2023, 11, 14, 22, 13, 20, 500), _host.CallFunction("UnixTimestampToDateTime", {1700000000.5}))
         Assert.Equal(#3/15/2024#, _host.CallFunction("date_text_to_date", {"15/03/2024", "DD/MM/YYYY"}))
         Assert.Equal("07", _host.CallFunction("ZeroAdded", {"7"}))
         ' Under an English culture a number written without its leading zero keeps its fraction.
