@@ -468,6 +468,7 @@ Partial Public Class AddinModule
         ReDim outDouble(UBound(excArray) - TicTacTec.TA.Library.Core.CmoLookback(inputPeriod))
 
         retCode = TicTacTec.TA.Library.Core.Cmo(0, UBound(excArray), arr, inputPeriod, outBeginIdx, outNBElement, outDouble)
+        If retCode <> TicTacTec.TA.Library.Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & retCode.ToString())
         Array.Reverse(outDouble)
         Return outDouble
 
@@ -501,6 +502,7 @@ Partial Public Class AddinModule
         ReDim outDouble(UBound(excArray) - TicTacTec.TA.Library.Core.RocRLookback(inputPeriod))
 
         retCode = TicTacTec.TA.Library.Core.RocR(0, UBound(excArray), arr, inputPeriod, outBeginIdx, outNBElement, outDouble)
+        If retCode <> TicTacTec.TA.Library.Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & retCode.ToString())
         Array.Reverse(outDouble)
         Return outDouble
 
@@ -535,6 +537,7 @@ Partial Public Class AddinModule
         ReDim outDouble(UBound(excArray) - TicTacTec.TA.Library.Core.EmaLookback(inputPeriod))
 
         retCode = TicTacTec.TA.Library.Core.Ema(0, UBound(excArray), arr, inputPeriod, outBeginIdx, outNBElement, outDouble)
+        If retCode <> TicTacTec.TA.Library.Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & retCode.ToString())
         Array.Reverse(outDouble)
         Return outDouble
 

@@ -130,6 +130,7 @@ Partial Public Class AddinModule
 
         ' The fast stochastic uses only high, low and close; open prices are not passed.
         RetCode = TicTacTec.TA.Library.Core.StochF(0, UBound(inData), highPrices, lowPrices, closePrices, fastKPeriod, fastDPeriod, CType(maType, TicTacTec.TA.Library.Core.MAType), -10, -10, outFastK, outFastD)
+        If RetCode <> TicTacTec.TA.Library.Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & RetCode.ToString())
         Array.Reverse(outFastK)
         Array.Reverse(outFastD)
         ' K comes first in the combined result and D second.
@@ -172,6 +173,7 @@ Partial Public Class AddinModule
 
 
         RetCode = TicTacTec.TA.Library.Core.WillR(0, UBound(inData), highPrices, lowPrices, closePrices, timePeriod, -10, -10, outReal)
+        If RetCode <> TicTacTec.TA.Library.Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & RetCode.ToString())
         Array.Reverse(outReal)
         Return outReal
     End Function
@@ -217,6 +219,7 @@ Partial Public Class AddinModule
         Dim outReal(UBound(inData) - TicTacTec.TA.Library.Core.UltOscLookback(timePeriod1, timePeriod2, timePeriod3)) As Double
 
         RetCode = TicTacTec.TA.Library.Core.UltOsc(0, UBound(inData), highPrices, lowPrices, closePrices, timePeriod1, timePeriod2, timePeriod3, -10, -10, outReal)
+        If RetCode <> TicTacTec.TA.Library.Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & RetCode.ToString())
         Array.Reverse(outReal)
         Return outReal
     End Function
@@ -244,6 +247,7 @@ Partial Public Class AddinModule
 
 
         RetCode = TicTacTec.TA.Library.Core.Trix(0, UBound(inData), closePrices, timePeriod, -10, -10, outReal)
+        If RetCode <> TicTacTec.TA.Library.Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & RetCode.ToString())
         Array.Reverse(outReal)
         Return outReal
     End Function
@@ -281,6 +285,7 @@ Partial Public Class AddinModule
         Dim outFastD(UBound(inData) - TicTacTec.TA.Library.Core.StochRsiLookback(timePeriod, fastKPeriod, fastDPeriod, CType(maType, TicTacTec.TA.Library.Core.MAType))) As Double
 
         RetCode = TicTacTec.TA.Library.Core.StochRsi(0, UBound(inData), closePrices, timePeriod, fastKPeriod, fastDPeriod, CType(maType, TicTacTec.TA.Library.Core.MAType), -10, -10, outFastK, outFastD)
+        If RetCode <> TicTacTec.TA.Library.Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & RetCode.ToString())
         Array.Reverse(outFastK)
         Array.Reverse(outFastD)
         ' K comes first in the combined result and D second.
@@ -339,6 +344,7 @@ Partial Public Class AddinModule
         Dim outSlowD(UBound(inData) - TicTacTec.TA.Library.Core.StochLookback(fastKPeriod, slowKPeriod, CType(slowKMA, TicTacTec.TA.Library.Core.MAType), slowDPeriod, CType(slowDMA, TicTacTec.TA.Library.Core.MAType))) As Double
 
         RetCode = TicTacTec.TA.Library.Core.Stoch(0, UBound(inData), highPrices, lowPrices, closePrices, fastKPeriod, slowKPeriod, CType(slowKMA, TicTacTec.TA.Library.Core.MAType), slowDPeriod, CType(slowDMA, TicTacTec.TA.Library.Core.MAType), -10, -10, outSlowK, outSlowD)
+        If RetCode <> TicTacTec.TA.Library.Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & RetCode.ToString())
         Array.Reverse(outSlowK)
         Array.Reverse(outSlowD)
         ' Slow K comes first in the combined result and slow D second.
@@ -367,6 +373,7 @@ Partial Public Class AddinModule
 
 
         RetCode = TicTacTec.TA.Library.Core.Rsi(0, UBound(inData), closePrices, timePeriod, -10, -10, outReal)
+        If RetCode <> TicTacTec.TA.Library.Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & RetCode.ToString())
         Array.Reverse(outReal)
         Return outReal
     End Function
@@ -393,6 +400,7 @@ Partial Public Class AddinModule
         Dim outReal(UBound(inData) - TicTacTec.TA.Library.Core.RocR100Lookback(timePeriod)) As Double
 
         RetCode = TicTacTec.TA.Library.Core.RocR100(0, UBound(inData), closePrices, timePeriod, -10, -10, outReal)
+        If RetCode <> TicTacTec.TA.Library.Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & RetCode.ToString())
         Array.Reverse(outReal)
         Return outReal
     End Function
@@ -418,6 +426,7 @@ Partial Public Class AddinModule
         Dim outReal(UBound(inData) - TicTacTec.TA.Library.Core.RocPLookback(timePeriod)) As Double
 
         RetCode = TicTacTec.TA.Library.Core.RocP(0, UBound(inData), closePrices, timePeriod, -10, -10, outReal)
+        If RetCode <> TicTacTec.TA.Library.Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & RetCode.ToString())
         Array.Reverse(outReal)
         Return outReal
     End Function
@@ -445,6 +454,7 @@ Partial Public Class AddinModule
         Dim outReal(UBound(inData) - TicTacTec.TA.Library.Core.RocLookback(timePeriod)) As Double
 
         RetCode = TicTacTec.TA.Library.Core.Roc(0, UBound(inData), closePrices, timePeriod, -10, -10, outReal)
+        If RetCode <> TicTacTec.TA.Library.Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & RetCode.ToString())
         Array.Reverse(outReal)
         Return outReal
     End Function

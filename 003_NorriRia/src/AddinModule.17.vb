@@ -161,6 +161,7 @@ Partial Public Class AddinModule
         ' same period that is passed to Cci, or the array size will not match the values written.
         ReDim FinalArr(UBound(DateArray) - TicTacTec.TA.Library.Core.CciLookback(ans))
         ret = TicTacTec.TA.Library.Core.Cci(0, UBound(DateArray), lowval, closeval, openval, ans, val, val, FinalArr)
+        If ret <> TicTacTec.TA.Library.Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & ret.ToString())
         Array.Reverse(FinalArr)
 
         Return FinalArr
@@ -305,6 +306,7 @@ Partial Public Class AddinModule
         ReDim outUpArr(UBound(DateArray) - TicTacTec.TA.Library.Core.AroonLookback(ans))
 
         ret = TicTacTec.TA.Library.Core.Aroon(0, UBound(DateArray), lowval, closeval, ans, vStart, vEnd, outDownArr, outUpArr)
+        If ret <> TicTacTec.TA.Library.Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & ret.ToString())
         ' Both lines are reversed the same way, so each row of the combined block still refers to
         ' one date.
         Array.Reverse(outDownArr)
@@ -380,6 +382,7 @@ Partial Public Class AddinModule
 
         ReDim outArr(UBound(DateArray) - TicTacTec.TA.Library.Core.AroonOscLookback(ans))
         ret = TicTacTec.TA.Library.Core.AroonOsc(0, UBound(DateArray), lowval, closeval, ans, vStart, vEnd, outArr)
+        If ret <> TicTacTec.TA.Library.Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & ret.ToString())
         Array.Reverse(outArr)
 
         AaroonOcillator = outArr
@@ -497,6 +500,7 @@ Partial Public Class AddinModule
         ReDim outArr(UBound(DateArray) - TicTacTec.TA.Library.Core.ApoLookback(ans, ans2, TicTacTec.TA.Library.Core.MAType.Sma))
 
         ret = TicTacTec.TA.Library.Core.Apo(0, UBound(DateArray), openval, ans, ans2, TicTacTec.TA.Library.Core.MAType.Sma, vStart, vEnd, outArr)
+        If ret <> TicTacTec.TA.Library.Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & ret.ToString())
         Array.Reverse(outArr)
         AbsolutePriceOcillator = outArr
 
@@ -568,6 +572,7 @@ Partial Public Class AddinModule
         ReDim outArr(UBound(DateArray) - TicTacTec.TA.Library.Core.AdxrLookback(ans))
 
         ret = TicTacTec.TA.Library.Core.Adxr(0, UBound(DateArray), lowval, closeval, openval, ans, vStart, vEnd, outArr)
+        If ret <> TicTacTec.TA.Library.Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & ret.ToString())
         Array.Reverse(outArr)
         AverageDirectionalMovementRating = outArr
 

@@ -88,6 +88,7 @@ Partial Public Class AddinModule
         ' values.
         Dim out(UBound(quoteArray, 1) - Core.AdxLookback(timeperiod)) As Double
         retCode = Core.Adx(0, (UBound(quoteArray, 1)), highPriceD, lowPriceD, openPriceD, timeperiod, outbegin, outnbelement, out)
+        If retCode <> Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & retCode.ToString())
         ' After this reversal, out(0) lines up with quote row 0. The last lookback rows, the
         ' oldest bars, have no value because they only seed the calculation.
         Array.Reverse(out)
@@ -146,6 +147,7 @@ Partial Public Class AddinModule
 
         Dim out(UBound(quoteArray, 1) - Core.AdOscLookback(fastperiod, slowperiod)) As Double
         retCode = Core.AdOsc(0, (UBound(quoteArray, 1)), highPriceD, lowPriceD, openPriceD, volumeD, fastperiod, slowperiod, outbegin, outnbelement, out)
+        If retCode <> Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & retCode.ToString())
         Array.Reverse(out)
         Return (out)
     End Function

@@ -68,6 +68,7 @@ Partial Public Class AddinModule
         ' is 86 slots.
         Dim result(UBound(column2DOHLCV) - Core.NatrLookback(Time_Period)) As Double
         Dim retCode As Core.RetCode = Core.Natr(0, UBound(column2DOHLCV), High, Low, Open, Time_Period, outBegIdx, outNBElement, result)
+        If retCode <> Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & retCode.ToString())
 
 
         ' After this the newest bar's value comes first, matching the input layout. The bars
@@ -127,6 +128,7 @@ Partial Public Class AddinModule
         ' periods differed, the buffer length would not match the number of values written.
         Dim result(UBound(column2DOHLCV) - Core.AtrLookback(Time_Period)) As Double
         Dim retCode As Core.RetCode = Core.Atr(0, UBound(column2DOHLCV), High, Low, Open, Time_Period, outBegIdx, outNBElement, result)
+        If retCode <> Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & retCode.ToString())
 
 
         System.Array.Reverse(result)

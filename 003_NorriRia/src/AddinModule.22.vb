@@ -110,6 +110,7 @@ Partial Public Class AddinModule
         Dim retRes As TicTacTec.TA.Library.Core.RetCode
 
         retRes = TicTacTec.TA.Library.Core.Tsf(0, UBound(mdhlc4, 1), ohlc_close, InTimePeriod, Nothing, Nothing, TsfResult)
+        If retRes <> TicTacTec.TA.Library.Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & retRes.ToString())
 
         Call Array.Reverse(TsfResult)
 
@@ -152,6 +153,7 @@ Partial Public Class AddinModule
         Dim retRes As TicTacTec.TA.Library.Core.RetCode
 
         retRes = TicTacTec.TA.Library.Core.LinearRegSlope(0, UBound(mdhlc4, 1), ohlc_close, InTimePeriod, Nothing, Nothing, SlopeResult)
+        If retRes <> TicTacTec.TA.Library.Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & retRes.ToString())
 
         Call Array.Reverse(SlopeResult)
 
@@ -190,6 +192,7 @@ Partial Public Class AddinModule
         Dim retRes As TicTacTec.TA.Library.Core.RetCode
 
         retRes = TicTacTec.TA.Library.Core.LinearRegIntercept(0, UBound(mdhlc4, 1), ohlc_close, InTimePeriod, Nothing, Nothing, InterceptResult)
+        If retRes <> TicTacTec.TA.Library.Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & retRes.ToString())
 
         Call Array.Reverse(InterceptResult)
 
@@ -228,6 +231,7 @@ Partial Public Class AddinModule
         Dim retRes As TicTacTec.TA.Library.Core.RetCode
 
         retRes = TicTacTec.TA.Library.Core.LinearRegAngle(0, UBound(mdhlc4, 1), ohlc_close, InTimePeriod, Nothing, Nothing, AngleResult)
+        If retRes <> TicTacTec.TA.Library.Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & retRes.ToString())
 
         Call Array.Reverse(AngleResult)
 
@@ -265,6 +269,7 @@ Partial Public Class AddinModule
         Dim retRes As TicTacTec.TA.Library.Core.RetCode
 
         retRes = TicTacTec.TA.Library.Core.LinearReg(0, UBound(mdhlc4, 1), ohlc_close, InTimePeriod, Nothing, Nothing, RegResult)
+        If retRes <> TicTacTec.TA.Library.Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & retRes.ToString())
 
         Call Array.Reverse(RegResult)
 
@@ -318,6 +323,7 @@ Partial Public Class AddinModule
         Dim retRes As TicTacTec.TA.Library.Core.RetCode
 
         retRes = TicTacTec.TA.Library.Core.Correl(0, UBound(mdhlc4, 1), ohlc_close1, ohlc_close2, InTimePeriod, Nothing, Nothing, CorelResult)
+        If retRes <> TicTacTec.TA.Library.Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & retRes.ToString())
 
         Call Array.Reverse(CorelResult)
 
@@ -371,6 +377,7 @@ Partial Public Class AddinModule
         Dim retRes As TicTacTec.TA.Library.Core.RetCode
 
         retRes = TicTacTec.TA.Library.Core.Beta(0, UBound(mdhlc4, 1), ohlc_close1, ohlc_close2, InTimePeriod, Nothing, Nothing, BetaResult)
+        If retRes <> TicTacTec.TA.Library.Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & retRes.ToString())
 
         Call Array.Reverse(BetaResult)
 
