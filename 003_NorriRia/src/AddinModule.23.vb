@@ -115,7 +115,7 @@ Partial Public Class AddinModule
             End If
             indicatorIndex = Array.IndexOf(Indicators, "MESA Adaptive Moving Average")
             If (indicatorIndex > -1) Then
-                PlaceTechResultMulti(resultCell, MAMA1(), 1, "MESA Adaptive Moving Average", "", "")
+                PlaceTechResultMulti(resultCell, MAMA1(), 2, "MESA Adaptive Moving Average", "FAMA", "")
             End If
             indicatorIndex = Array.IndexOf(Indicators, "MidPoint over period")
             If (indicatorIndex > -1) Then
