@@ -108,6 +108,7 @@ Partial Public Class AddinModule
         ' row count minus the lookback.
         Dim outReal(UBound(myInput) - lookbackTotal) As Double
         Dim lRetCode As Core.RetCode = Core.MidPrice(0, UBound(myInput), myHighData, myLowData, TimePeriod, outBeginIdx, outNBElement, outReal)
+        If lRetCode <> Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & lRetCode.ToString())
         ' After reversal, index 0 holds the newest bar, so output row i lines up with input row i
         ' and the oldest lookback rows get no value.
         Array.Reverse(outReal)
@@ -276,6 +277,7 @@ Partial Public Class AddinModule
         Dim lookbackTotal = Core.MidPointLookback(TimePeriod)
         Dim outReal(UBound(myInput) - lookbackTotal) As Double
         Dim lRetCode As Core.RetCode = Core.MidPoint(0, UBound(myInput), myInputData, TimePeriod, outBeginIdx, outNBElement, outReal)
+        If lRetCode <> Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & lRetCode.ToString())
         Array.Reverse(outReal)
         Midpoint1 = outReal
     End Function
@@ -304,6 +306,7 @@ Partial Public Class AddinModule
         Dim lookbackTotal = Core.WmaLookback(TimePeriod)
         Dim outReal(UBound(myInput) - lookbackTotal) As Double
         Dim lRetCode As Core.RetCode = Core.Wma(0, UBound(myInput), myInputData, TimePeriod, outBeginIdx, outNBElement, outReal)
+        If lRetCode <> Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & lRetCode.ToString())
         Array.Reverse(outReal)
         WMA1 = outReal
     End Function
@@ -332,6 +335,7 @@ Partial Public Class AddinModule
         Dim lookbackTotal = Core.TrimaLookback(TimePeriod)
         Dim outReal(UBound(myInput) - lookbackTotal) As Double
         Dim lRetCode As Core.RetCode = Core.Trima(0, UBound(myInput), myInputData, TimePeriod, outBeginIdx, outNBElement, outReal)
+        If lRetCode <> Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & lRetCode.ToString())
         Array.Reverse(outReal)
         TRIMA1 = outReal
     End Function
@@ -363,6 +367,7 @@ Partial Public Class AddinModule
         Dim lookbackTotal = Core.TemaLookback(TimePeriod)
         Dim outReal(UBound(myInput) - lookbackTotal) As Double
         Dim lRetCode As Core.RetCode = Core.Tema(0, UBound(myInput), myInputData, TimePeriod, outBeginIdx, outNBElement, outReal)
+        If lRetCode <> Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & lRetCode.ToString())
         Array.Reverse(outReal)
         TEMA1 = outReal
     End Function
@@ -399,6 +404,7 @@ Partial Public Class AddinModule
         Dim lookbackTotal = Core.T3Lookback(TimePeriod, VFactor)
         Dim outReal(UBound(myInput) - lookbackTotal) As Double
         Dim lRetCode As Core.RetCode = Core.T3(0, UBound(myInput), myInputData, TimePeriod, VFactor, outBeginIdx, outNBElement, outReal)
+        If lRetCode <> Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & lRetCode.ToString())
         Array.Reverse(outReal)
         T31 = outReal
     End Function
@@ -430,6 +436,7 @@ Partial Public Class AddinModule
         ' lookback, the bound drops below zero and no value can be produced.
         Dim outReal(UBound(myInput) - lookbackTotal) As Double
         Dim lRetCode As Core.RetCode = Core.Sma(0, UBound(myInput), myInputData, TimePeriod, outBeginIdx, outNBElement, outReal)
+        If lRetCode <> Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & lRetCode.ToString())
         Array.Reverse(outReal)
         SMA1 = outReal
     End Function
@@ -467,6 +474,7 @@ Partial Public Class AddinModule
         Dim lookbackTotal = Core.MovingAverageLookback(TimePeriod, MAType)
         Dim outReal(UBound(myInput) - lookbackTotal) As Double
         Dim lRetCode As Core.RetCode = Core.MovingAverage(0, UBound(myInput), myInputData, TimePeriod, MAType, outBeginIdx, outNBElement, outReal)
+        If lRetCode <> Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & lRetCode.ToString())
         Array.Reverse(outReal)
         MA1 = outReal
     End Function
@@ -497,6 +505,7 @@ Partial Public Class AddinModule
         Dim lookbackTotal = Core.KamaLookback(TimePeriod)
         Dim outReal(UBound(myInput) - lookbackTotal) As Double
         Dim lRetCode As Core.RetCode = Core.Kama(0, UBound(myInput), myInputData, TimePeriod, outBeginIdx, outNBElement, outReal)
+        If lRetCode <> Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & lRetCode.ToString())
         Array.Reverse(outReal)
         KAMA1 = outReal
     End Function
@@ -527,6 +536,7 @@ Partial Public Class AddinModule
         Dim lookbackTotal = Core.DemaLookback(TimePeriod)
         Dim outReal(UBound(myInput) - lookbackTotal) As Double
         Dim lRetCode As Core.RetCode = Core.Dema(0, UBound(myInput), myInputData, TimePeriod, outBeginIdx, outNBElement, outReal)
+        If lRetCode <> Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & lRetCode.ToString())
         Array.Reverse(outReal)
         DEMA1 = outReal
     End Function

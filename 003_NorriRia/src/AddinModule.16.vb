@@ -62,6 +62,7 @@ Partial Public Class AddinModule
         ' discarded. The array size above is the only thing that ties the output to the input
         ' rows.
         rc = TicTacTec.TA.Library.Core.Ppo(startIdx:=0, endIdx:=UBound(data, 1), inReal:=close, optInFastPeriod:=optInFastPeriod, optInSlowPeriod:=optInSlowPeriod, optInMAType:=optInMAType, outBegIdx:=-10, outNBElement:=-10, outReal:=values)
+        If rc <> TicTacTec.TA.Library.Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & rc.ToString())
 
 
         ' After this reversal, values(0) lines up with data row 0, and the rows with no value fall
@@ -121,6 +122,7 @@ Partial Public Class AddinModule
         ' period that is passed to the call.
         Dim values(UBound(data, 1) - TicTacTec.TA.Library.Core.PlusDMLookback(optInFastPeriod)) As Double
         rc = TicTacTec.TA.Library.Core.PlusDM(startIdx:=0, endIdx:=UBound(data, 1), inHigh:=highData, inLow:=lowData, optInTimePeriod:=optInFastPeriod, outBegIdx:=-10, outNBElement:=-10, outReal:=values)
+        If rc <> TicTacTec.TA.Library.Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & rc.ToString())
         Array.Reverse(values)
 
         Return values
@@ -179,6 +181,7 @@ Partial Public Class AddinModule
 
         Dim values(UBound(data, 1) - TicTacTec.TA.Library.Core.MinusDMLookback(optInFastPeriod)) As Double
         rc = TicTacTec.TA.Library.Core.MinusDM(startIdx:=0, endIdx:=UBound(data, 1), inHigh:=highData, inLow:=lowData, optInTimePeriod:=optInFastPeriod, outBegIdx:=-10, outNBElement:=-10, outReal:=values)
+        If rc <> TicTacTec.TA.Library.Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & rc.ToString())
         Array.Reverse(values)
 
         Return values
@@ -213,6 +216,7 @@ Partial Public Class AddinModule
 
         Dim values(UBound(data, 1) - TicTacTec.TA.Library.Core.MomLookback(optInTimePeriod)) As Double
         rc = TicTacTec.TA.Library.Core.Mom(startIdx:=0, endIdx:=UBound(data, 1), inReal:=closes, optInTimePeriod:=optInTimePeriod, outBegIdx:=-10, outNBElement:=-10, outReal:=values)
+        If rc <> TicTacTec.TA.Library.Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & rc.ToString())
 
         Array.Reverse(values)
 
@@ -265,6 +269,7 @@ Partial Public Class AddinModule
 
         Dim values(UBound(data, 1) - TicTacTec.TA.Library.Core.PlusDILookback(optInFastPeriod)) As Double
         rc = TicTacTec.TA.Library.Core.PlusDI(startIdx:=0, endIdx:=UBound(data, 1), inHigh:=highData, inLow:=lowData, inClose:=closeData, optInTimePeriod:=optInFastPeriod, outBegIdx:=-10, outNBElement:=-10, outReal:=values)
+        If rc <> TicTacTec.TA.Library.Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & rc.ToString())
         Array.Reverse(values)
 
         Return values
@@ -322,6 +327,7 @@ Partial Public Class AddinModule
 
         Dim values(UBound(data, 1) - TicTacTec.TA.Library.Core.MinusDILookback(optInFastPeriod)) As Double
         rc = TicTacTec.TA.Library.Core.MinusDI(startIdx:=0, endIdx:=UBound(data, 1), inHigh:=highData, inLow:=lowData, inClose:=closeData, optInTimePeriod:=optInFastPeriod, outBegIdx:=-10, outNBElement:=-10, outReal:=values)
+        If rc <> TicTacTec.TA.Library.Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & rc.ToString())
         Array.Reverse(values)
 
         Return values
@@ -387,6 +393,7 @@ Partial Public Class AddinModule
         ' endIdx comes from the OHLC data, not the volume data, so a shorter volume range makes
         ' the call read past its end.
         rc = TicTacTec.TA.Library.Core.Mfi(startIdx:=0, endIdx:=UBound(data, 1), inHigh:=highData, inLow:=lowData, inClose:=closeData, inVolume:=volume, optInTimePeriod:=optInTimePeriod, outBegIdx:=-10, outNBElement:=-10, outReal:=values)
+        If rc <> TicTacTec.TA.Library.Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & rc.ToString())
         Array.Reverse(values)
 
         Return values
@@ -423,6 +430,7 @@ Partial Public Class AddinModule
         Dim values3(UBound(data, 1) - TicTacTec.TA.Library.Core.MacdFixLookback(optInSignalPeriod)) As Double
 
         rc = TicTacTec.TA.Library.Core.MacdFix(startIdx:=0, endIdx:=UBound(data, 1), inReal:=closes, optInSignalPeriod:=optInSignalPeriod, outBegIdx:=-10, outNBElement:=-10, outMACD:=values1, outMACDSignal:=values2, outMACDHist:=values3)
+        If rc <> TicTacTec.TA.Library.Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & rc.ToString())
         Array.Reverse(values1)
         Array.Reverse(values2)
         Array.Reverse(values3)
@@ -479,6 +487,7 @@ Partial Public Class AddinModule
         Dim values3(UBound(data, 1) - TicTacTec.TA.Library.Core.MacdExtLookback(optInFastPeriod, optInFastMAType, optInSlowPeriod, optInSlowMAType, optInSignalPeriod, optInSignalMAType)) As Double
         rc = TicTacTec.TA.Library.Core.MacdExt(startIdx:=0, endIdx:=UBound(data, 1), inReal:=closes, optInFastPeriod:=optInFastPeriod, optInFastMAType:=optInFastMAType, optInSlowPeriod:=optInSlowPeriod, optInSlowMAType:=optInSlowMAType, optInSignalPeriod:=optInSignalPeriod, optInSignalMAType:=optInSignalMAType, _
                                         outBegIdx:=-10, outNBElement:=-10, outMACD:=values1, outMACDSignal:=values2, outMACDHist:=values3)
+        If rc <> TicTacTec.TA.Library.Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & rc.ToString())
         Array.Reverse(values1)
         Array.Reverse(values2)
         Array.Reverse(values3)
@@ -522,6 +531,7 @@ Partial Public Class AddinModule
         Dim values2(UBound(data, 1) - TicTacTec.TA.Library.Core.MacdLookback(optInFastPeriod, optInSlowPeriod, optInSignalPeriod)) As Double
         Dim values3(UBound(data, 1) - TicTacTec.TA.Library.Core.MacdLookback(optInFastPeriod, optInSlowPeriod, optInSignalPeriod)) As Double
         rc = TicTacTec.TA.Library.Core.Macd(startIdx:=0, endIdx:=UBound(data, 1), inReal:=closes, optInFastPeriod:=optInFastPeriod, optInSlowPeriod:=optInSlowPeriod, optInSignalPeriod:=optInSignalPeriod, outBegIdx:=-10, outNBElement:=-10, outMACD:=values1, outMACDSignal:=values2, outMACDHist:=values3)
+        If rc <> TicTacTec.TA.Library.Core.RetCode.Success Then Throw New ArgumentException("Time Period: " & rc.ToString())
 
         Array.Reverse(values1)
         Array.Reverse(values2)
