@@ -320,7 +320,9 @@ Partial Public Class AddinModule
         If My.Settings.UseDefaultValuesforTech = True Then
             penetr = 0.3
         Else
-            penetr = ExcelApp.InputBox("What penetration level", "NorriRia", 0.3)
+            Dim answer As Object = ExcelApp.InputBox("What penetration level", "NorriRia", 0.3)
+            If TypeOf answer Is Boolean Then Throw New Exception("Incorrect inputs, try again.")
+            penetr = answer
         End If
         ReDim outCodeUD(UBound(quoteArray, 1) - Core.CdlEveningStarLookback(penetr))
 
@@ -401,7 +403,9 @@ Partial Public Class AddinModule
         If My.Settings.UseDefaultValuesforTech = True Then
             penetr = 0.5
         Else
-            penetr = ExcelApp.InputBox("What penetration level", "NorriRia", 0.5)
+            Dim answer As Object = ExcelApp.InputBox("What penetration level", "NorriRia", 0.5)
+            If TypeOf answer Is Boolean Then Throw New Exception("Incorrect inputs, try again.")
+            penetr = answer
         End If
 
         ReDim outCodeUD(UBound(quoteArray, 1) - Core.CdlMatHoldLookback(penetr))

@@ -428,7 +428,9 @@ Partial Public Class AddinModule
         If My.Settings.UseDefaultValuesforTech = True Then
             redPen = 0.3
         Else
-            redPen = ExcelApp.InputBox("What penetration level", Default:=0.3)
+            Dim answer As Object = ExcelApp.InputBox("What penetration level", Default:=0.3)
+            If TypeOf answer Is Boolean Then Throw New Exception("Incorrect inputs, try again.")
+            redPen = answer
         End If
 
         ' The lookback is taken with the same penetration that is passed to the pattern call, so
@@ -484,7 +486,9 @@ Partial Public Class AddinModule
         If My.Settings.UseDefaultValuesforTech = True Then
             redPen = 0.3
         Else
-            redPen = ExcelApp.InputBox("What penetration level", "NorriRia", Default:=0.3)
+            Dim answer As Object = ExcelApp.InputBox("What penetration level", "NorriRia", Default:=0.3)
+            If TypeOf answer Is Boolean Then Throw New Exception("Incorrect inputs, try again.")
+            redPen = answer
         End If
 
         ' The penetration given here must be the one passed to the call below, so the size matches
