@@ -153,7 +153,7 @@ Partial Public Class AddinModule
                     ExcelApp.ActiveCell.FormulaR1C1 = "=QM_GetOptionChainInTheMoney(""" & stockSymbol & """)"
 
                 Catch ex As Exception
-
+                    Logging.LogMessageToFile(ex)
                 End Try
 
 
@@ -218,7 +218,7 @@ Partial Public Class AddinModule
                     ExcelApp.ActiveCell.FormulaR1C1 = "=QM_GetOptionChainOutOfTheMoney(""" & stockSymbol & """)"
 
                 Catch ex As Exception
-
+                    Logging.LogMessageToFile(ex)
                 End Try
 
 
@@ -284,7 +284,7 @@ Partial Public Class AddinModule
                     ExcelApp.ActiveCell.FormulaR1C1 = "=QM_GetOptionChainMonthlies(""" & stockSymbol & """)"
 
                 Catch ex As Exception
-
+                    Logging.LogMessageToFile(ex)
                 End Try
 
 
@@ -347,7 +347,7 @@ Partial Public Class AddinModule
                     ExcelApp.ActiveCell.FormulaR1C1 = "=QM_GetOptionChainWeeklies(""" & stockSymbol & """)"
 
                 Catch ex As Exception
-
+                    Logging.LogMessageToFile(ex)
                 End Try
 
 
@@ -409,7 +409,7 @@ Partial Public Class AddinModule
                     ExcelApp.ActiveCell.FormulaR1C1 = "=QM_GetOptionChainQuarterlies(""" & stockSymbol & """)"
 
                 Catch ex As Exception
-
+                    Logging.LogMessageToFile(ex)
                 End Try
 
 
@@ -472,7 +472,7 @@ Partial Public Class AddinModule
                     ExcelApp.ActiveCell.FormulaR1C1 = "=QM_GetOptionChainNearTerm(""" & stockSymbol & """)"
 
                 Catch ex As Exception
-
+                    Logging.LogMessageToFile(ex)
                 End Try
 
 
@@ -536,7 +536,7 @@ Partial Public Class AddinModule
                     ExcelApp.ActiveCell.FormulaR1C1 = "=QM_GetOptionChainActive(""" & stockSymbol & """)"
 
                 Catch ex As Exception
-
+                    Logging.LogMessageToFile(ex)
                 End Try
 
 
@@ -600,7 +600,7 @@ Partial Public Class AddinModule
                     ExcelApp.ActiveCell.FormulaR1C1 = "=QM_GetOptionChainStructured(""" & stockSymbol & """)"
 
                 Catch ex As Exception
-
+                    Logging.LogMessageToFile(ex)
                 End Try
 
 
