@@ -259,6 +259,8 @@ Module genericitems
 
         Catch ex As Exception
             MsgBox("Please check  Symbol you have in the cell. The symbol must be a valid stock symbol")
+        Finally
+            AddinModule.CurrentInstance.ExcelApp.DisplayAlerts = True
         End Try
     End Sub
 
