@@ -610,6 +610,8 @@ Partial Public Class AddinModule
             get_url_value1(publicvars.mainurlforapisetting & "BalanceSheet/" & ExcelApp.Selection.value & "/y", True, "")
         Catch ex As System.Exception
             MsgBox("Could not get the data for this Symbol. The symbol must be a valid US stock symbol", 4096, "NorriRia")
+        Finally
+            ExcelApp.DisplayAlerts = True
         End Try
 
 
