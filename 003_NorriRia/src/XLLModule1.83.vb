@@ -303,6 +303,7 @@ Partial Public Class XLLModule1
             ' those results are discarded.
             Dim res = Core.Sma(0, UBound(MyRange), MyArray, Interval, -10, -10,
                            OutArray)
+            If res <> Core.RetCode.Success Then Throw New ArgumentException("SMA could not be calculated: " & res.ToString())
 
             Array.Reverse(OutArray)
             Return OutArray
