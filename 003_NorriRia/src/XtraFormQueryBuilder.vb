@@ -33,7 +33,7 @@ Public Class XtraFormQueryBuilder
     End Sub
 
     Private Sub WebView1_RequestPermissions(ByVal sender As Object, ByVal e As EO.WebBrowser.RequestPermissionEventArgs) Handles WebView1.RequestPermissions
-        e.Allow()
+        e.Deny()
     End Sub
 
     ''' <summary>
