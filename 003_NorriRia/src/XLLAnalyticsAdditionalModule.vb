@@ -772,7 +772,7 @@ Partial Public Class XLLAnalyticsAdditionalModule
                 ' All four value segments are filled here. For example, period 36, rate 0.03 and
                 ' the defaults give
                 ' "portfolio/effecient_frontier_chart/36/0.03/monthly/dummy/dummy".
-                Dim portfolioUrl As String = String.Format("portfolio/effecient_frontier_chart/{0}/{1}/{2}/{3}/dummy", period, riskFreeRate, granularity, runDate)
+                Dim portfolioUrl As String = String.Format(Globalization.CultureInfo.InvariantCulture, "portfolio/effecient_frontier_chart/{0}/{1}/{2}/{3}/dummy", period, riskFreeRate, granularity, runDate)
 
                 Using stream = GroupCalls.PostAndGetStream(portfolioUrl, dataDict)
                     ExcelHelper.AddImage(stream)
@@ -822,13 +822,13 @@ Partial Public Class XLLAnalyticsAdditionalModule
                 ' both go to the same path.
                 If String.IsNullOrEmpty(reportPassword) Then
                     reportPassword = ""
-                    Dim portfolioUrl As String = String.Format("portfolio/effecient_frontier_report/{0}/{1}/{2}/{3}/dummy", period, riskFreeRate, granularity, runDate)
+                    Dim portfolioUrl As String = String.Format(Globalization.CultureInfo.InvariantCulture, "portfolio/effecient_frontier_report/{0}/{1}/{2}/{3}/dummy", period, riskFreeRate, granularity, runDate)
                     reporturl = GroupCalls.PostAndGetValue(Of String)(portfolioUrl, dataDict)
                 Else
                     userDetails.Password = reportPassword
                     frontierreport.portfolio = dataDict
                     frontierreport.userDetails = userDetails
-                    Dim portfolioUrl As String = String.Format("portfolio/effecient_frontier_report/{0}/{1}/{2}/{3}/dummy", period, riskFreeRate, granularity, runDate)
+                    Dim portfolioUrl As String = String.Format(Globalization.CultureInfo.InvariantCulture, "portfolio/effecient_frontier_report/{0}/{1}/{2}/{3}/dummy", period, riskFreeRate, granularity, runDate)
                     reporturl = GroupCalls.PostAndGetValue(Of String)(portfolioUrl, frontierreport)
                 End If
 
