@@ -111,12 +111,15 @@ Partial Public Class XLLModule1
                     Dim argLower As String = apiArgName.ToLower
                     If argLower.Contains("expire") OrElse argLower.Contains("date") OrElse argLower = "start" OrElse argLower = "end" Then
                         Try
-                            ' Any 10-character value containing a dash is sent unchanged. Other
-                            ' parsing is never tried for such values.
+                            ' A 10-character value with a dash is sent unchanged in year-month-day
+                            ' form; in any other form it is parsed as a date.
                             If ArgVal.Length = 10 AndAlso ArgVal.Contains("-"c) Then
                                 Dim dtParts() As String = ArgVal.Split("-"c)
+                                Dim dashed As DateTime
                                 If dtParts.Length = 3 AndAlso dtParts(0).Length = 4 AndAlso IsNumeric(dtParts(0)) AndAlso IsNumeric(dtParts(1)) AndAlso IsNumeric(dtParts(2)) Then
                                     apiValue = ArgVal
+                                ElseIf DateTime.TryParse(ArgVal, dashed) Then
+                                    apiValue = dashed.ToString("yyyy-MM-dd")
                                 End If
                             Else
                                 Dim dblVal As Double
