@@ -107,7 +107,7 @@ Partial Public Class XLLModule1
 
             Try
                 Dim app As Microsoft.Office.Interop.Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim SelectionObject As Microsoft.Office.Interop.Excel.Range = app.Selection
+                Dim SelectionObject As Microsoft.Office.Interop.Excel.Range = TryCast(app.Selection, Microsoft.Office.Interop.Excel.Range)
                 Dim Caller = SelectionObject
 
                 SimpleMovinAverage.SetupEnvForSingle()

@@ -257,7 +257,7 @@ Partial Public Class XLLModule1
             Try
                 Dim temp As Object
                 Dim app As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim RngWhereFunctionCalled As Excel.Range = app.Selection
+                Dim RngWhereFunctionCalled As Excel.Range = TryCast(app.Selection, Excel.Range)
                 Dim selectedRange As Excel.Range = RngWhereFunctionCalled
 
                 ' An empty argument from the cell skips the Optional default, so the default is
@@ -302,7 +302,7 @@ Partial Public Class XLLModule1
             Try
                 Dim temp As Object
                 Dim app As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim RngWhereFunctionCalled As Excel.Range = app.Selection
+                Dim RngWhereFunctionCalled As Excel.Range = TryCast(app.Selection, Excel.Range)
                 Dim selectedRange As Excel.Range = RngWhereFunctionCalled
 
                 TechnicalCommonMethods.SetupEnvForSingle()
@@ -334,7 +334,7 @@ Partial Public Class XLLModule1
             Try
                 Dim temp As Object
                 Dim app As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim RngWhereFunctionCalled As Excel.Range = app.Selection
+                Dim RngWhereFunctionCalled As Excel.Range = TryCast(app.Selection, Excel.Range)
                 Dim selectedRange As Excel.Range = RngWhereFunctionCalled
 
                 TechnicalCommonMethods.SetupEnvForSingle()
@@ -374,7 +374,7 @@ Partial Public Class XLLModule1
             Try
                 Dim temp As Object
                 Dim app As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim RngWhereFunctionCalled As Excel.Range = app.Selection
+                Dim RngWhereFunctionCalled As Excel.Range = TryCast(app.Selection, Excel.Range)
                 Dim selectedRange As Excel.Range = RngWhereFunctionCalled
 
                 TechnicalCommonMethods.SetupEnvForSingle()
@@ -409,7 +409,7 @@ Partial Public Class XLLModule1
             Try
                 Dim temp As Object
                 Dim app As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim RngWhereFunctionCalled As Excel.Range = app.Selection
+                Dim RngWhereFunctionCalled As Excel.Range = TryCast(app.Selection, Excel.Range)
                 Dim selectedRange As Excel.Range = RngWhereFunctionCalled
 
                 TechnicalCommonMethods.SetupEnvForSingle()
@@ -445,7 +445,7 @@ Partial Public Class XLLModule1
             Try
                 Dim temp As Object
                 Dim app As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim RngWhereFunctionCalled As Excel.Range = app.Selection
+                Dim RngWhereFunctionCalled As Excel.Range = TryCast(app.Selection, Excel.Range)
                 Dim selectedRange As Excel.Range = RngWhereFunctionCalled
 
                 TechnicalCommonMethods.SetupEnvForSingle()
@@ -480,7 +480,7 @@ Partial Public Class XLLModule1
             Try
                 Dim temp As Object
                 Dim app As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim RngWhereFunctionCalled As Excel.Range = app.Selection
+                Dim RngWhereFunctionCalled As Excel.Range = TryCast(app.Selection, Excel.Range)
                 Dim selectedRange As Excel.Range = RngWhereFunctionCalled
 
                 TechnicalCommonMethods.SetupEnvForSingle()
@@ -515,7 +515,7 @@ Partial Public Class XLLModule1
             Try
                 Dim temp As Object
                 Dim app As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim RngWhereFunctionCalled As Excel.Range = app.Selection
+                Dim RngWhereFunctionCalled As Excel.Range = TryCast(app.Selection, Excel.Range)
                 Dim selectedRange As Excel.Range = RngWhereFunctionCalled
 
                 TechnicalCommonMethods.SetupEnvForSingle()
@@ -549,7 +549,7 @@ Partial Public Class XLLModule1
 
             Try
                 Dim app As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim RngWhereFunctionCalled As Excel.Range = app.Selection
+                Dim RngWhereFunctionCalled As Excel.Range = TryCast(app.Selection, Excel.Range)
                 Dim selectedRange As Excel.Range = RngWhereFunctionCalled
 
                 TechnicalCommonMethods.SetupEnvForSingle()
@@ -570,7 +570,7 @@ Partial Public Class XLLModule1
             Try
                 Dim temp As Object
                 Dim app As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim RngWhereFunctionCalled As Excel.Range = app.Selection
+                Dim RngWhereFunctionCalled As Excel.Range = TryCast(app.Selection, Excel.Range)
                 Dim selectedRange As Excel.Range = RngWhereFunctionCalled
 
                 TechnicalCommonMethods.SetupEnvForSingle()
@@ -602,7 +602,7 @@ Partial Public Class XLLModule1
             Try
                 Dim temp As Object
                 Dim app As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim RngWhereFunctionCalled As Excel.Range = app.Selection
+                Dim RngWhereFunctionCalled As Excel.Range = TryCast(app.Selection, Excel.Range)
                 Dim selectedRange As Excel.Range = RngWhereFunctionCalled
 
                 TechnicalCommonMethods.SetupEnvForSingle()
@@ -652,7 +652,7 @@ Partial Public Class XLLModule1
             Try
                 Dim temp As Object
                 Dim app As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim RngWhereFunctionCalled As Excel.Range = app.Selection
+                Dim RngWhereFunctionCalled As Excel.Range = TryCast(app.Selection, Excel.Range)
                 Dim selectedRange As Excel.Range = RngWhereFunctionCalled
 
                 TechnicalCommonMethods.SetupEnvForSingle()

@@ -25,9 +25,9 @@ Partial Public Class XLLModule1
                 Dim objReturnValue As Object
                 Dim objApp As Microsoft.Office.Interop.Excel._Application = AddinModule.CurrentInstance.ExcelApp
                 Dim rngOutput As Microsoft.Office.Interop.Excel.Range
-                ' Selection is converted to a Range here; if something else is selected, such as a
-                ' shape, the conversion throws and the result is "NA".
-                rngOutput = objApp.Selection
+                ' Selection is taken as a Range here; if something else is selected, such as a
+                ' shape, rngOutput is Nothing, which nothing below reads.
+                rngOutput = TryCast(objApp.Selection, Microsoft.Office.Interop.Excel.Range)
                 With rngOutput
                     ' This runs right before the indicator call, in the same position in every
                     ' function here.
@@ -69,7 +69,7 @@ Partial Public Class XLLModule1
                 Dim objReturnValue As Object
                 Dim objApp As Microsoft.Office.Interop.Excel._Application = AddinModule.CurrentInstance.ExcelApp
                 Dim rngOutput As Microsoft.Office.Interop.Excel.Range
-                rngOutput = objApp.Selection
+                rngOutput = TryCast(objApp.Selection, Microsoft.Office.Interop.Excel.Range)
                 With rngOutput
                     TechnicalCommonMethods.SetupEnvForSingle()
                     ' CInt rounds half to even. For example, "14.5" becomes 14 and "15.5" becomes
@@ -98,7 +98,7 @@ Partial Public Class XLLModule1
                 Dim objReturnValue As Object
                 Dim objApp As Microsoft.Office.Interop.Excel._Application = AddinModule.CurrentInstance.ExcelApp
                 Dim rngOutput As Microsoft.Office.Interop.Excel.Range
-                rngOutput = objApp.Selection
+                rngOutput = TryCast(objApp.Selection, Microsoft.Office.Interop.Excel.Range)
                 With rngOutput
                     TechnicalCommonMethods.SetupEnvForSingle()
                     objReturnValue = TechnicalIndicatorFunctions.ChandeMomentumIndicator(Series, CInt(TimePeriod))
@@ -122,7 +122,7 @@ Partial Public Class XLLModule1
                 Dim objReturnValue As Object
                 Dim objApp As Microsoft.Office.Interop.Excel._Application = AddinModule.CurrentInstance.ExcelApp
                 Dim rngOutput As Microsoft.Office.Interop.Excel.Range
-                rngOutput = objApp.Selection
+                rngOutput = TryCast(objApp.Selection, Microsoft.Office.Interop.Excel.Range)
                 With rngOutput
                     TechnicalCommonMethods.SetupEnvForSingle()
                     objReturnValue = TechnicalIndicatorFunctions.ClosingMarubozu(Data)
@@ -146,7 +146,7 @@ Partial Public Class XLLModule1
                 Dim objReturnValue As Object
                 Dim objApp As Microsoft.Office.Interop.Excel._Application = AddinModule.CurrentInstance.ExcelApp
                 Dim rngOutput As Microsoft.Office.Interop.Excel.Range
-                rngOutput = objApp.Selection
+                rngOutput = TryCast(objApp.Selection, Microsoft.Office.Interop.Excel.Range)
                 With rngOutput
                     TechnicalCommonMethods.SetupEnvForSingle()
                     objReturnValue = TechnicalIndicatorFunctions.ConcealingBabySwallow(Data)
@@ -170,7 +170,7 @@ Partial Public Class XLLModule1
                 Dim objReturnValue As Object
                 Dim objApp As Microsoft.Office.Interop.Excel._Application = AddinModule.CurrentInstance.ExcelApp
                 Dim rngOutput As Microsoft.Office.Interop.Excel.Range
-                rngOutput = objApp.Selection
+                rngOutput = TryCast(objApp.Selection, Microsoft.Office.Interop.Excel.Range)
                 With rngOutput
                     TechnicalCommonMethods.SetupEnvForSingle()
                     objReturnValue = TechnicalIndicatorFunctions.CounterAttack(Data)
@@ -195,7 +195,7 @@ Partial Public Class XLLModule1
                 Dim objReturnValue As Object
                 Dim objApp As Microsoft.Office.Interop.Excel._Application = AddinModule.CurrentInstance.ExcelApp
                 Dim rngOutput As Microsoft.Office.Interop.Excel.Range
-                rngOutput = objApp.Selection
+                rngOutput = TryCast(objApp.Selection, Microsoft.Office.Interop.Excel.Range)
                 With rngOutput
                     TechnicalCommonMethods.SetupEnvForSingle()
                     objReturnValue = TechnicalIndicatorFunctions.ChaikinADLine(Data, Volume)
@@ -222,7 +222,7 @@ Partial Public Class XLLModule1
                 Dim objReturnValue As Object
                 Dim objApp As Microsoft.Office.Interop.Excel._Application = AddinModule.CurrentInstance.ExcelApp
                 Dim rngOutput As Microsoft.Office.Interop.Excel.Range
-                rngOutput = objApp.Selection
+                rngOutput = TryCast(objApp.Selection, Microsoft.Office.Interop.Excel.Range)
                 With rngOutput
                     TechnicalCommonMethods.SetupEnvForSingle()
                     ' Both periods are converted inside the Try, so if either one is not a number
@@ -250,7 +250,7 @@ Partial Public Class XLLModule1
                 Dim objReturnValue As Object
                 Dim objApp As Microsoft.Office.Interop.Excel._Application = AddinModule.CurrentInstance.ExcelApp
                 Dim rngOutput As Microsoft.Office.Interop.Excel.Range
-                rngOutput = objApp.Selection
+                rngOutput = TryCast(objApp.Selection, Microsoft.Office.Interop.Excel.Range)
                 With rngOutput
                     TechnicalCommonMethods.SetupEnvForSingle()
                     objReturnValue = TechnicalIndicatorFunctions.DEMA1(Series, CInt(Days))
@@ -275,7 +275,7 @@ Partial Public Class XLLModule1
                 Dim objReturnValue As Object
                 Dim objApp As Microsoft.Office.Interop.Excel._Application = AddinModule.CurrentInstance.ExcelApp
                 Dim rngOutput As Microsoft.Office.Interop.Excel.Range
-                rngOutput = objApp.Selection
+                rngOutput = TryCast(objApp.Selection, Microsoft.Office.Interop.Excel.Range)
                 With rngOutput
                     TechnicalCommonMethods.SetupEnvForSingle()
                     objReturnValue = TechnicalIndicatorFunctions.DirectionalMovementIndex(Data, CInt(Days))
@@ -301,7 +301,7 @@ Partial Public Class XLLModule1
                 Dim objReturnValue As Object
                 Dim objApp As Microsoft.Office.Interop.Excel._Application = AddinModule.CurrentInstance.ExcelApp
                 Dim rngOutput As Microsoft.Office.Interop.Excel.Range
-                rngOutput = objApp.Selection
+                rngOutput = TryCast(objApp.Selection, Microsoft.Office.Interop.Excel.Range)
                 With rngOutput
                     ' Here the default is applied inside the Try; since this assignment cannot
                     ' throw, the outcome is the same as applying it before.
@@ -330,7 +330,7 @@ Partial Public Class XLLModule1
                 Dim objReturnValue As Object
                 Dim objApp As Microsoft.Office.Interop.Excel._Application = AddinModule.CurrentInstance.ExcelApp
                 Dim rngOutput As Microsoft.Office.Interop.Excel.Range
-                rngOutput = objApp.Selection
+                rngOutput = TryCast(objApp.Selection, Microsoft.Office.Interop.Excel.Range)
                 With rngOutput
                     TechnicalCommonMethods.SetupEnvForSingle()
                     objReturnValue = TechnicalIndicatorFunctions.Doji(data)
@@ -354,7 +354,7 @@ Partial Public Class XLLModule1
                 Dim objReturnValue As Object
                 Dim objApp As Microsoft.Office.Interop.Excel._Application = AddinModule.CurrentInstance.ExcelApp
                 Dim rngOutput As Microsoft.Office.Interop.Excel.Range
-                rngOutput = objApp.Selection
+                rngOutput = TryCast(objApp.Selection, Microsoft.Office.Interop.Excel.Range)
                 With rngOutput
                     TechnicalCommonMethods.SetupEnvForSingle()
                     objReturnValue = TechnicalIndicatorFunctions.DojiStar(Data)
@@ -379,7 +379,7 @@ Partial Public Class XLLModule1
                 Dim objReturnValue As Object
                 Dim objApp As Microsoft.Office.Interop.Excel._Application = AddinModule.CurrentInstance.ExcelApp
                 Dim rngOutput As Microsoft.Office.Interop.Excel.Range
-                rngOutput = objApp.Selection
+                rngOutput = TryCast(objApp.Selection, Microsoft.Office.Interop.Excel.Range)
                 With rngOutput
                     TechnicalCommonMethods.SetupEnvForSingle()
                     objReturnValue = TechnicalIndicatorFunctions.DragonFlyDoji(Data)
@@ -403,7 +403,7 @@ Partial Public Class XLLModule1
                 Dim objReturnValue As Object
                 Dim objApp As Microsoft.Office.Interop.Excel._Application = AddinModule.CurrentInstance.ExcelApp
                 Dim rngOutput As Microsoft.Office.Interop.Excel.Range
-                rngOutput = objApp.Selection
+                rngOutput = TryCast(objApp.Selection, Microsoft.Office.Interop.Excel.Range)
                 With rngOutput
                     TechnicalCommonMethods.SetupEnvForSingle()
                     objReturnValue = TechnicalIndicatorFunctions.EngulfingPattern(Data)
@@ -428,7 +428,7 @@ Partial Public Class XLLModule1
                 Dim objReturnValue As Object
                 Dim objApp As Microsoft.Office.Interop.Excel._Application = AddinModule.CurrentInstance.ExcelApp
                 Dim rngOutput As Microsoft.Office.Interop.Excel.Range
-                rngOutput = objApp.Selection
+                rngOutput = TryCast(objApp.Selection, Microsoft.Office.Interop.Excel.Range)
                 With rngOutput
                     ' As in TFL_DarkCloudCover, only null or empty text takes the default;
                     ' whitespace reaches CDbl and gives "NA".
@@ -456,7 +456,7 @@ Partial Public Class XLLModule1
                 Dim objReturnValue As Object
                 Dim objApp As Microsoft.Office.Interop.Excel._Application = AddinModule.CurrentInstance.ExcelApp
                 Dim rngOutput As Microsoft.Office.Interop.Excel.Range
-                rngOutput = objApp.Selection
+                rngOutput = TryCast(objApp.Selection, Microsoft.Office.Interop.Excel.Range)
                 With rngOutput
                     If String.IsNullOrEmpty(Penetration) Then Penetration = "0.3"
                     TechnicalCommonMethods.SetupEnvForSingle()
@@ -483,7 +483,7 @@ Partial Public Class XLLModule1
                 Dim objReturnValue As Object
                 Dim objApp As Microsoft.Office.Interop.Excel._Application = AddinModule.CurrentInstance.ExcelApp
                 Dim rngOutput As Microsoft.Office.Interop.Excel.Range
-                rngOutput = objApp.Selection
+                rngOutput = TryCast(objApp.Selection, Microsoft.Office.Interop.Excel.Range)
                 With rngOutput
                     TechnicalCommonMethods.SetupEnvForSingle()
                     objReturnValue = TechnicalIndicatorFunctions.EMA1(Series, CInt(Days))
@@ -507,7 +507,7 @@ Partial Public Class XLLModule1
                 Dim objReturnValue As Object
                 Dim objApp As Microsoft.Office.Interop.Excel._Application = AddinModule.CurrentInstance.ExcelApp
                 Dim rngOutput As Microsoft.Office.Interop.Excel.Range
-                rngOutput = objApp.Selection
+                rngOutput = TryCast(objApp.Selection, Microsoft.Office.Interop.Excel.Range)
                 With rngOutput
                     TechnicalCommonMethods.SetupEnvForSingle()
                     objReturnValue = TechnicalIndicatorFunctions.GraveStoneDoji(Data)

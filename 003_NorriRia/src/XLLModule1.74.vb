@@ -17,7 +17,7 @@ Partial Public Class XLLModule1
             If Not Licensing.IsLicenseValid Then Return msg
             Try
                 Dim e As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim lSelection As Excel.Range = CType(e.Selection, Excel.Range)
+                Dim lSelection As Excel.Range = TryCast(e.Selection, Excel.Range)
                 Dim defaultRef As Excel.Range = lSelection
                 TechnicalCommonMethods.SetupEnvForSingle()
                 Dim retData As Object = TechnicalIndicatorFunctions.Hammer(Data)
@@ -51,7 +51,7 @@ Partial Public Class XLLModule1
             If Not Licensing.IsLicenseValid Then Return msg
             Try
                 Dim e As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim lSelection As Excel.Range = CType(e.Selection, Excel.Range)
+                Dim lSelection As Excel.Range = TryCast(e.Selection, Excel.Range)
                 Dim defaultRef As Excel.Range = lSelection
                 TechnicalCommonMethods.SetupEnvForSingle()
                 Dim retData As Object = TechnicalIndicatorFunctions.HangingMan(Data)
@@ -72,7 +72,7 @@ Partial Public Class XLLModule1
             If Not Licensing.IsLicenseValid Then Return msg
             Try
                 Dim e As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim lSelection As Excel.Range = CType(e.Selection, Excel.Range)
+                Dim lSelection As Excel.Range = TryCast(e.Selection, Excel.Range)
                 Dim defaultRef As Excel.Range = lSelection
                 TechnicalCommonMethods.SetupEnvForSingle()
                 Dim retData As Object = TechnicalIndicatorFunctions.HaramiPattern(Data)
@@ -94,7 +94,7 @@ Partial Public Class XLLModule1
             If Not Licensing.IsLicenseValid Then Return msg
             Try
                 Dim e As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim lSelection As Excel.Range = CType(e.Selection, Excel.Range)
+                Dim lSelection As Excel.Range = TryCast(e.Selection, Excel.Range)
                 Dim defaultRef As Excel.Range = lSelection
                 TechnicalCommonMethods.SetupEnvForSingle()
                 Dim retData As Object = TechnicalIndicatorFunctions.HaramiCross(Data)
@@ -116,7 +116,7 @@ Partial Public Class XLLModule1
             If Not Licensing.IsLicenseValid Then Return msg
             Try
                 Dim e As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim lSelection As Excel.Range = CType(e.Selection, Excel.Range)
+                Dim lSelection As Excel.Range = TryCast(e.Selection, Excel.Range)
                 Dim defaultRef As Excel.Range = lSelection
                 TechnicalCommonMethods.SetupEnvForSingle()
                 Dim retData As Object = TechnicalIndicatorFunctions.HighWave(Data)
@@ -138,7 +138,7 @@ Partial Public Class XLLModule1
             If Not Licensing.IsLicenseValid Then Return msg
             Try
                 Dim e As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim lSelection As Excel.Range = CType(e.Selection, Excel.Range)
+                Dim lSelection As Excel.Range = TryCast(e.Selection, Excel.Range)
                 Dim defaultRef As Excel.Range = lSelection
                 TechnicalCommonMethods.SetupEnvForSingle()
                 Dim retData As Object = TechnicalIndicatorFunctions.Hikake(Data)
@@ -160,7 +160,7 @@ Partial Public Class XLLModule1
             If Not Licensing.IsLicenseValid Then Return msg
             Try
                 Dim e As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim lSelection As Excel.Range = CType(e.Selection, Excel.Range)
+                Dim lSelection As Excel.Range = TryCast(e.Selection, Excel.Range)
                 Dim defaultRef As Excel.Range = lSelection
                 TechnicalCommonMethods.SetupEnvForSingle()
                 Dim retData As Object = TechnicalIndicatorFunctions.HomingPigieon(Data)
@@ -183,7 +183,7 @@ Partial Public Class XLLModule1
             If Not Licensing.IsLicenseValid Then Return msg
             Try
                 Dim e As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim lSelection As Excel.Range = CType(e.Selection, Excel.Range)
+                Dim lSelection As Excel.Range = TryCast(e.Selection, Excel.Range)
                 Dim defaultRef As Excel.Range = lSelection
                 TechnicalCommonMethods.SetupEnvForSingle()
                 Dim retData As Object = TechnicalIndicatorFunctions.HTTrendLine(Series)
@@ -205,7 +205,7 @@ Partial Public Class XLLModule1
             If Not Licensing.IsLicenseValid Then Return msg
             Try
                 Dim e As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim lSelection As Excel.Range = CType(e.Selection, Excel.Range)
+                Dim lSelection As Excel.Range = TryCast(e.Selection, Excel.Range)
                 Dim defaultRef As Excel.Range = lSelection
                 TechnicalCommonMethods.SetupEnvForSingle()
                 Dim retData As Object = TechnicalIndicatorFunctions.DCPeriod(Series)
@@ -227,7 +227,7 @@ Partial Public Class XLLModule1
             If Not Licensing.IsLicenseValid Then Return msg
             Try
                 Dim e As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim lSelection As Excel.Range = CType(e.Selection, Excel.Range)
+                Dim lSelection As Excel.Range = TryCast(e.Selection, Excel.Range)
                 Dim defaultRef As Excel.Range = lSelection
                 TechnicalCommonMethods.SetupEnvForSingle()
                 Dim retData As Object = TechnicalIndicatorFunctions.DCPhase(Series)
@@ -249,7 +249,7 @@ Partial Public Class XLLModule1
             If Not Licensing.IsLicenseValid Then Return msg
             Try
                 Dim e As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim lSelection As Excel.Range = CType(e.Selection, Excel.Range)
+                Dim lSelection As Excel.Range = TryCast(e.Selection, Excel.Range)
                 Dim defaultRef As Excel.Range = lSelection
                 TechnicalCommonMethods.SetupEnvForSingle()
                 Dim retData As Object = TechnicalIndicatorFunctions.DCPhasor(Series)
@@ -270,7 +270,7 @@ Partial Public Class XLLModule1
             If Not Licensing.IsLicenseValid Then Return msg
             Try
                 Dim e As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim lSelection As Excel.Range = CType(e.Selection, Excel.Range)
+                Dim lSelection As Excel.Range = TryCast(e.Selection, Excel.Range)
                 Dim defaultRef As Excel.Range = lSelection
                 TechnicalCommonMethods.SetupEnvForSingle()
                 Dim retData As Object = TechnicalIndicatorFunctions.DCSine(Series)
@@ -292,7 +292,7 @@ Partial Public Class XLLModule1
             If Not Licensing.IsLicenseValid Then Return msg
             Try
                 Dim e As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim lSelection As Excel.Range = CType(e.Selection, Excel.Range)
+                Dim lSelection As Excel.Range = TryCast(e.Selection, Excel.Range)
                 Dim defaultRef As Excel.Range = lSelection
                 TechnicalCommonMethods.SetupEnvForSingle()
                 Dim retData As Object = TechnicalIndicatorFunctions.HTTrendMode(Series)
@@ -313,7 +313,7 @@ Partial Public Class XLLModule1
             If Not Licensing.IsLicenseValid Then Return msg
             Try
                 Dim e As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim lSelection As Excel.Range = CType(e.Selection, Excel.Range)
+                Dim lSelection As Excel.Range = TryCast(e.Selection, Excel.Range)
                 Dim defaultRef As Excel.Range = lSelection
                 TechnicalCommonMethods.SetupEnvForSingle()
                 Dim retData As Object = TechnicalIndicatorFunctions.IdenticalThreeCrows(Data)
@@ -334,7 +334,7 @@ Partial Public Class XLLModule1
             If Not Licensing.IsLicenseValid Then Return msg
             Try
                 Dim e As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim lSelection As Excel.Range = CType(e.Selection, Excel.Range)
+                Dim lSelection As Excel.Range = TryCast(e.Selection, Excel.Range)
                 Dim defaultRef As Excel.Range = lSelection
                 TechnicalCommonMethods.SetupEnvForSingle()
                 Dim retData As Object = TechnicalIndicatorFunctions.InvertedHammer(Data)
@@ -355,7 +355,7 @@ Partial Public Class XLLModule1
             If Not Licensing.IsLicenseValid Then Return msg
             Try
                 Dim e As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim lSelection As Excel.Range = CType(e.Selection, Excel.Range)
+                Dim lSelection As Excel.Range = TryCast(e.Selection, Excel.Range)
                 Dim defaultRef As Excel.Range = lSelection
                 TechnicalCommonMethods.SetupEnvForSingle()
                 Dim retData As Object = TechnicalIndicatorFunctions.InNeckPattern(Data)
@@ -376,7 +376,7 @@ Partial Public Class XLLModule1
             If Not Licensing.IsLicenseValid Then Return msg
             Try
                 Dim e As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim lSelection As Excel.Range = CType(e.Selection, Excel.Range)
+                Dim lSelection As Excel.Range = TryCast(e.Selection, Excel.Range)
                 Dim defaultRef As Excel.Range = lSelection
                 TechnicalCommonMethods.SetupEnvForSingle()
                 Dim retData As Object = TechnicalIndicatorFunctions.Kicking(Data)
@@ -398,7 +398,7 @@ Partial Public Class XLLModule1
             If Not Licensing.IsLicenseValid Then Return msg
             Try
                 Dim e As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim lSelection As Excel.Range = CType(e.Selection, Excel.Range)
+                Dim lSelection As Excel.Range = TryCast(e.Selection, Excel.Range)
                 Dim defaultRef As Excel.Range = lSelection
                 TechnicalCommonMethods.SetupEnvForSingle()
                 Dim retData As Object = TechnicalIndicatorFunctions.KickingByLength(Data)
@@ -424,7 +424,7 @@ Partial Public Class XLLModule1
             If String.IsNullOrEmpty(TimePeriod) Then TimePeriod = CStr(30)
             Try
                 Dim e As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim rng As Excel.Range = CType(e.Selection, Excel.Range)
+                Dim rng As Excel.Range = TryCast(e.Selection, Excel.Range)
                 Dim defaultRef As Excel.Range = rng
                 TechnicalCommonMethods.SetupEnvForSingle()
                 ' CInt is inside the Try, so a non-numeric TimePeriod gives "NA" rather than an
@@ -451,7 +451,7 @@ Partial Public Class XLLModule1
             If String.IsNullOrEmpty(TimePeriod) Then TimePeriod = "5"
             Try
                 Dim e As Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim rng As Excel.Range = CType(e.Selection, Excel.Range)
+                Dim rng As Excel.Range = TryCast(e.Selection, Excel.Range)
                 Dim defaultRef As Excel.Range = rng
                 TechnicalCommonMethods.SetupEnvForSingle()
                 ' The window is converted with CInt, so text that will not convert gives "NA". The

@@ -31,7 +31,7 @@ Partial Public Class XLLModule1
                 ' If no add-in instance or Excel application is available, a member access below
                 ' throws and the function returns "NA".
                 Dim ex As Microsoft.Office.Interop.Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim sel As Microsoft.Office.Interop.Excel.Range = ex.Selection
+                Dim sel As Microsoft.Office.Interop.Excel.Range = TryCast(ex.Selection, Microsoft.Office.Interop.Excel.Range)
                 Dim mr As Microsoft.Office.Interop.Excel.Range = sel
                 TechnicalCommonMethods.SetupEnvForSingle()
                 tempoutput = TechnicalIndicatorFunctions.LinerRegressionIntercept(Series, TimePeriod)
@@ -66,7 +66,7 @@ Partial Public Class XLLModule1
             Try
                 Dim tempoutput As Object
                 Dim ex As Microsoft.Office.Interop.Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim sel As Microsoft.Office.Interop.Excel.Range = ex.Selection
+                Dim sel As Microsoft.Office.Interop.Excel.Range = TryCast(ex.Selection, Microsoft.Office.Interop.Excel.Range)
                 Dim mr As Microsoft.Office.Interop.Excel.Range = sel
                 TechnicalCommonMethods.SetupEnvForSingle()
                 tempoutput = TechnicalIndicatorFunctions.LinerRegressionSlope(Series, TimePeriod)
@@ -86,7 +86,7 @@ Partial Public Class XLLModule1
             Try
                 Dim tempoutput As Object
                 Dim ex As Microsoft.Office.Interop.Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim sel As Microsoft.Office.Interop.Excel.Range = ex.Selection
+                Dim sel As Microsoft.Office.Interop.Excel.Range = TryCast(ex.Selection, Microsoft.Office.Interop.Excel.Range)
                 Dim mr As Microsoft.Office.Interop.Excel.Range = sel
                 TechnicalCommonMethods.SetupEnvForSingle()
                 tempoutput = TechnicalIndicatorFunctions.LinerRegressionAngle(Series, TimePeriod)
@@ -109,7 +109,7 @@ Partial Public Class XLLModule1
             Try
                 Dim tempoutput As Object
                 Dim ex As Microsoft.Office.Interop.Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim sel As Microsoft.Office.Interop.Excel.Range = ex.Selection
+                Dim sel As Microsoft.Office.Interop.Excel.Range = TryCast(ex.Selection, Microsoft.Office.Interop.Excel.Range)
                 Dim mr As Microsoft.Office.Interop.Excel.Range = sel
                 TechnicalCommonMethods.SetupEnvForSingle()
                 tempoutput = TechnicalIndicatorFunctions.LadderBottom(Data)
@@ -128,7 +128,7 @@ Partial Public Class XLLModule1
             Try
                 Dim tempoutput As Object
                 Dim ex As Microsoft.Office.Interop.Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim sel As Microsoft.Office.Interop.Excel.Range = ex.Selection
+                Dim sel As Microsoft.Office.Interop.Excel.Range = TryCast(ex.Selection, Microsoft.Office.Interop.Excel.Range)
                 Dim mr As Microsoft.Office.Interop.Excel.Range = sel
                 TechnicalCommonMethods.SetupEnvForSingle()
                 tempoutput = TechnicalIndicatorFunctions.LongLeggedDoji(Data)
@@ -147,7 +147,7 @@ Partial Public Class XLLModule1
             Try
                 Dim tempoutput As Object
                 Dim ex As Microsoft.Office.Interop.Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim sel As Microsoft.Office.Interop.Excel.Range = ex.Selection
+                Dim sel As Microsoft.Office.Interop.Excel.Range = TryCast(ex.Selection, Microsoft.Office.Interop.Excel.Range)
                 Dim mr As Microsoft.Office.Interop.Excel.Range = sel
                 TechnicalCommonMethods.SetupEnvForSingle()
                 tempoutput = TechnicalIndicatorFunctions.LongLineCandle(Data)
@@ -166,7 +166,7 @@ Partial Public Class XLLModule1
             Try
                 Dim tempoutput As Object
                 Dim ex As Microsoft.Office.Interop.Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim sel As Microsoft.Office.Interop.Excel.Range = ex.Selection
+                Dim sel As Microsoft.Office.Interop.Excel.Range = TryCast(ex.Selection, Microsoft.Office.Interop.Excel.Range)
                 Dim mr As Microsoft.Office.Interop.Excel.Range = sel
                 TechnicalCommonMethods.SetupEnvForSingle()
                 tempoutput = TechnicalIndicatorFunctions.MatchingLow(Data)
@@ -188,7 +188,7 @@ Partial Public Class XLLModule1
             Try
                 Dim tempoutput As Object
                 Dim ex As Microsoft.Office.Interop.Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim sel As Microsoft.Office.Interop.Excel.Range = ex.Selection
+                Dim sel As Microsoft.Office.Interop.Excel.Range = TryCast(ex.Selection, Microsoft.Office.Interop.Excel.Range)
                 Dim mr As Microsoft.Office.Interop.Excel.Range = sel
                 ' Unlike the period defaults elsewhere, this one sits inside the Try. Either
                 ' placement gives the same result, because assigning a literal cannot throw.
@@ -210,7 +210,7 @@ Partial Public Class XLLModule1
             Try
                 Dim tempoutput As Object
                 Dim ex As Microsoft.Office.Interop.Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim sel As Microsoft.Office.Interop.Excel.Range = ex.Selection
+                Dim sel As Microsoft.Office.Interop.Excel.Range = TryCast(ex.Selection, Microsoft.Office.Interop.Excel.Range)
                 Dim mr As Microsoft.Office.Interop.Excel.Range = sel
                 If String.IsNullOrEmpty(Penetration) Then Penetration = "0.3"
                 TechnicalCommonMethods.SetupEnvForSingle()
@@ -230,7 +230,7 @@ Partial Public Class XLLModule1
             Try
                 Dim tempoutput As Object
                 Dim ex As Microsoft.Office.Interop.Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim sel As Microsoft.Office.Interop.Excel.Range = ex.Selection
+                Dim sel As Microsoft.Office.Interop.Excel.Range = TryCast(ex.Selection, Microsoft.Office.Interop.Excel.Range)
                 Dim mr As Microsoft.Office.Interop.Excel.Range = sel
                 TechnicalCommonMethods.SetupEnvForSingle()
                 tempoutput = TechnicalIndicatorFunctions.Marubozu(Data)
@@ -256,7 +256,7 @@ Partial Public Class XLLModule1
             Try
                 Dim tempoutput As Object
                 Dim ex As Microsoft.Office.Interop.Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim sel As Microsoft.Office.Interop.Excel.Range = ex.Selection
+                Dim sel As Microsoft.Office.Interop.Excel.Range = TryCast(ex.Selection, Microsoft.Office.Interop.Excel.Range)
                 Dim mr As Microsoft.Office.Interop.Excel.Range = sel
                 TechnicalCommonMethods.SetupEnvForSingle()
                 tempoutput = TechnicalIndicatorFunctions.Midpoint1(Data, TimePeriod, MAType)
@@ -275,7 +275,7 @@ Partial Public Class XLLModule1
             Try
                 Dim tempoutput As Object
                 Dim ex As Microsoft.Office.Interop.Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim sel As Microsoft.Office.Interop.Excel.Range = ex.Selection
+                Dim sel As Microsoft.Office.Interop.Excel.Range = TryCast(ex.Selection, Microsoft.Office.Interop.Excel.Range)
                 Dim mr As Microsoft.Office.Interop.Excel.Range = sel
                 TechnicalCommonMethods.SetupEnvForSingle()
                 tempoutput = TechnicalIndicatorFunctions.HikakeMod(Data)
@@ -294,7 +294,7 @@ Partial Public Class XLLModule1
             Try
                 Dim tempoutput As Object
                 Dim ex As Microsoft.Office.Interop.Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim sel As Microsoft.Office.Interop.Excel.Range = ex.Selection
+                Dim sel As Microsoft.Office.Interop.Excel.Range = TryCast(ex.Selection, Microsoft.Office.Interop.Excel.Range)
                 Dim mr As Microsoft.Office.Interop.Excel.Range = sel
                 If String.IsNullOrEmpty(Penetration) Then Penetration = "0.3"
                 TechnicalCommonMethods.SetupEnvForSingle()
@@ -315,7 +315,7 @@ Partial Public Class XLLModule1
             Try
                 Dim tempoutput As Object
                 Dim ex As Microsoft.Office.Interop.Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim sel As Microsoft.Office.Interop.Excel.Range = ex.Selection
+                Dim sel As Microsoft.Office.Interop.Excel.Range = TryCast(ex.Selection, Microsoft.Office.Interop.Excel.Range)
                 Dim mr As Microsoft.Office.Interop.Excel.Range = sel
                 TechnicalCommonMethods.SetupEnvForSingle()
                 tempoutput = TechnicalIndicatorFunctions.MINUS_DI(Data, TimePeriod)
@@ -335,7 +335,7 @@ Partial Public Class XLLModule1
             Try
                 Dim tempoutput As Object
                 Dim ex As Microsoft.Office.Interop.Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim sel As Microsoft.Office.Interop.Excel.Range = ex.Selection
+                Dim sel As Microsoft.Office.Interop.Excel.Range = TryCast(ex.Selection, Microsoft.Office.Interop.Excel.Range)
                 Dim mr As Microsoft.Office.Interop.Excel.Range = sel
                 TechnicalCommonMethods.SetupEnvForSingle()
                 tempoutput = TechnicalIndicatorFunctions.MINUS_DM(Data, TimePeriod)
@@ -358,7 +358,7 @@ Partial Public Class XLLModule1
             Try
                 Dim tempoutput As Object
                 Dim ex As Microsoft.Office.Interop.Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim sel As Microsoft.Office.Interop.Excel.Range = ex.Selection
+                Dim sel As Microsoft.Office.Interop.Excel.Range = TryCast(ex.Selection, Microsoft.Office.Interop.Excel.Range)
                 Dim mr As Microsoft.Office.Interop.Excel.Range = sel
                 TechnicalCommonMethods.SetupEnvForSingle()
                 tempoutput = TechnicalIndicatorFunctions.MAMA1(Series, FastLimit, SlowLimit)
@@ -379,7 +379,7 @@ Partial Public Class XLLModule1
             Try
                 Dim tempoutput As Object
                 Dim ex As Microsoft.Office.Interop.Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim sel As Microsoft.Office.Interop.Excel.Range = ex.Selection
+                Dim sel As Microsoft.Office.Interop.Excel.Range = TryCast(ex.Selection, Microsoft.Office.Interop.Excel.Range)
                 Dim mr As Microsoft.Office.Interop.Excel.Range = sel
                 TechnicalCommonMethods.SetupEnvForSingle()
                 tempoutput = TechnicalIndicatorFunctions.MAMA1(Series, FastLimit, SlowLimit)
@@ -406,7 +406,7 @@ Partial Public Class XLLModule1
             Try
                 Dim tempoutput As Object
                 Dim ex As Microsoft.Office.Interop.Excel._Application = AddinModule.CurrentInstance.ExcelApp
-                Dim sel As Microsoft.Office.Interop.Excel.Range = ex.Selection
+                Dim sel As Microsoft.Office.Interop.Excel.Range = TryCast(ex.Selection, Microsoft.Office.Interop.Excel.Range)
                 Dim mr As Microsoft.Office.Interop.Excel.Range = sel
                 TechnicalCommonMethods.SetupEnvForSingle()
                 ' If this routine returns a 2-D array, Transpose swaps its dimensions and rval

@@ -35,7 +35,7 @@ Partial Public Class XLLModule1
                 Dim xlApp = AddinModule.CurrentInstance.ExcelApp
                 Dim cell As Excel.Range
                 Dim LocalCaller As Excel.Range
-                LocalCaller = CType(xlApp.Selection, Excel.Range)
+                LocalCaller = TryCast(xlApp.Selection, Excel.Range)
                 cell = LocalCaller
                 Call TechnicalCommonMethods.SetupEnvForSingle()
                 ' The arguments go in by position as period and MA type pairs for fast, slow and
@@ -82,7 +82,7 @@ Partial Public Class XLLModule1
                 Dim xlApp = AddinModule.CurrentInstance.ExcelApp
                 Dim cell As Excel.Range
                 Dim LocalCaller As Excel.Range
-                LocalCaller = CType(xlApp.Selection, Excel.Range)
+                LocalCaller = TryCast(xlApp.Selection, Excel.Range)
                 cell = LocalCaller
                 Call TechnicalCommonMethods.SetupEnvForSingle()
                 ' A non-numeric or out-of-range signal period makes CInt throw, and the call
@@ -109,7 +109,7 @@ Partial Public Class XLLModule1
                 Dim xlApp = AddinModule.CurrentInstance.ExcelApp
                 Dim cell As Excel.Range
                 Dim LocalCaller As Excel.Range
-                LocalCaller = CType(xlApp.Selection, Excel.Range)
+                LocalCaller = TryCast(xlApp.Selection, Excel.Range)
                 cell = LocalCaller
                 Call TechnicalCommonMethods.SetupEnvForSingle()
                 Dim indicatorData = TechnicalIndicatorFunctions.MedianPrice(Data)
@@ -134,7 +134,7 @@ Partial Public Class XLLModule1
                 Dim xlApp = AddinModule.CurrentInstance.ExcelApp
                 Dim cell As Excel.Range
                 Dim LocalCaller As Excel.Range
-                LocalCaller = CType(xlApp.Selection, Excel.Range)
+                LocalCaller = TryCast(xlApp.Selection, Excel.Range)
                 cell = LocalCaller
                 Call TechnicalCommonMethods.SetupEnvForSingle()
                 ' Data is passed through untouched, so its shape is whatever MidpointP1 expects.
@@ -160,7 +160,7 @@ Partial Public Class XLLModule1
                 Dim xlApp = AddinModule.CurrentInstance.ExcelApp
                 Dim cell As Excel.Range
                 Dim LocalCaller As Excel.Range
-                LocalCaller = CType(xlApp.Selection, Excel.Range)
+                LocalCaller = TryCast(xlApp.Selection, Excel.Range)
                 cell = LocalCaller
                 Call TechnicalCommonMethods.SetupEnvForSingle()
                 ' Price data and volume come in as two separate ranges and are handed to MFI as
@@ -187,7 +187,7 @@ Partial Public Class XLLModule1
                 Dim xlApp = AddinModule.CurrentInstance.ExcelApp
                 Dim cell As Excel.Range
                 Dim LocalCaller As Excel.Range
-                LocalCaller = CType(xlApp.Selection, Excel.Range)
+                LocalCaller = TryCast(xlApp.Selection, Excel.Range)
                 cell = LocalCaller
                 Call TechnicalCommonMethods.SetupEnvForSingle()
                 Dim indicatorData = TechnicalIndicatorFunctions.Momemtum(Series, CInt(TimePeriod))
@@ -214,7 +214,7 @@ Partial Public Class XLLModule1
                 Dim xlApp = AddinModule.CurrentInstance.ExcelApp
                 Dim cell As Excel.Range
                 Dim LocalCaller As Excel.Range
-                LocalCaller = CType(xlApp.Selection, Excel.Range)
+                LocalCaller = TryCast(xlApp.Selection, Excel.Range)
                 cell = LocalCaller
                 Call TechnicalCommonMethods.SetupEnvForSingle()
                 ' Both the period and the MA type go through CInt, so each carries the same
@@ -241,7 +241,7 @@ Partial Public Class XLLModule1
                 Dim xlApp = AddinModule.CurrentInstance.ExcelApp
                 Dim cell As Excel.Range
                 Dim LocalCaller As Excel.Range
-                LocalCaller = CType(xlApp.Selection, Excel.Range)
+                LocalCaller = TryCast(xlApp.Selection, Excel.Range)
                 cell = LocalCaller
                 Call TechnicalCommonMethods.SetupEnvForSingle()
                 Dim indicatorData = TechnicalIndicatorFunctions.NATR(Data, CInt(TimePeriod))
@@ -264,7 +264,7 @@ Partial Public Class XLLModule1
                 Dim xlApp = AddinModule.CurrentInstance.ExcelApp
                 Dim cell As Excel.Range
                 Dim LocalCaller As Excel.Range
-                LocalCaller = CType(xlApp.Selection, Excel.Range)
+                LocalCaller = TryCast(xlApp.Selection, Excel.Range)
                 cell = LocalCaller
                 Call TechnicalCommonMethods.SetupEnvForSingle()
                 ' The pattern result goes through the same Double copy, so every element it
@@ -289,7 +289,7 @@ Partial Public Class XLLModule1
                 Dim xlApp = AddinModule.CurrentInstance.ExcelApp
                 Dim cell As Excel.Range
                 Dim LocalCaller As Excel.Range
-                LocalCaller = CType(xlApp.Selection, Excel.Range)
+                LocalCaller = TryCast(xlApp.Selection, Excel.Range)
                 cell = LocalCaller
                 Call TechnicalCommonMethods.SetupEnvForSingle()
                 ' The close series and the volume are passed as separate ranges in that order, and
@@ -314,7 +314,7 @@ Partial Public Class XLLModule1
                 Dim xlApp = AddinModule.CurrentInstance.ExcelApp
                 Dim cell As Excel.Range
                 Dim LocalCaller As Excel.Range
-                LocalCaller = CType(xlApp.Selection, Excel.Range)
+                LocalCaller = TryCast(xlApp.Selection, Excel.Range)
                 cell = LocalCaller
                 Call TechnicalCommonMethods.SetupEnvForSingle()
                 ' The pattern result goes through the same Double copy, so every element it
@@ -341,7 +341,7 @@ Partial Public Class XLLModule1
                 Dim xlApp = AddinModule.CurrentInstance.ExcelApp
                 Dim cell As Excel.Range
                 Dim LocalCaller As Excel.Range
-                LocalCaller = CType(xlApp.Selection, Excel.Range)
+                LocalCaller = TryCast(xlApp.Selection, Excel.Range)
                 cell = LocalCaller
                 Call TechnicalCommonMethods.SetupEnvForSingle()
                 Dim indicatorData = TechnicalIndicatorFunctions.PLUS_DM(Data, CInt(TimePeriod))
@@ -366,7 +366,7 @@ Partial Public Class XLLModule1
                 Dim xlApp = AddinModule.CurrentInstance.ExcelApp
                 Dim cell As Excel.Range
                 Dim LocalCaller As Excel.Range
-                LocalCaller = CType(xlApp.Selection, Excel.Range)
+                LocalCaller = TryCast(xlApp.Selection, Excel.Range)
                 cell = LocalCaller
                 Call TechnicalCommonMethods.SetupEnvForSingle()
                 Dim indicatorData = TechnicalIndicatorFunctions.PLUS_DI(Data, CInt(TimePeriod))
@@ -396,7 +396,7 @@ Partial Public Class XLLModule1
                 Dim xlApp = AddinModule.CurrentInstance.ExcelApp
                 Dim cell As Excel.Range
                 Dim LocalCaller As Excel.Range
-                LocalCaller = CType(xlApp.Selection, Excel.Range)
+                LocalCaller = TryCast(xlApp.Selection, Excel.Range)
                 cell = LocalCaller
                 Call TechnicalCommonMethods.SetupEnvForSingle()
                 ' The arguments go in by position as fast, slow and then MA type. All three are
@@ -427,7 +427,7 @@ Partial Public Class XLLModule1
                 Dim xlApp = AddinModule.CurrentInstance.ExcelApp
                 Dim cell As Excel.Range
                 Dim LocalCaller As Excel.Range
-                LocalCaller = CType(xlApp.Selection, Excel.Range)
+                LocalCaller = TryCast(xlApp.Selection, Excel.Range)
                 cell = LocalCaller
                 Call TechnicalCommonMethods.SetupEnvForSingle()
                 ' CDbl reads the text using the current culture's number format. Non-numeric text
@@ -470,7 +470,7 @@ Partial Public Class XLLModule1
                 Dim xlApp = AddinModule.CurrentInstance.ExcelApp
                 Dim cell As Excel.Range
                 Dim LocalCaller As Excel.Range
-                LocalCaller = CType(xlApp.Selection, Excel.Range)
+                LocalCaller = TryCast(xlApp.Selection, Excel.Range)
                 cell = LocalCaller
                 Call TechnicalCommonMethods.SetupEnvForSingle()
                 ' The eight Double arguments go in strictly by position, in the order the

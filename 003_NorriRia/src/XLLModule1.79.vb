@@ -35,7 +35,7 @@ Partial Public Class XLLModule1
             Try
 
                 Dim app As _Application = AddinModule.CurrentInstance.ExcelApp
-                Dim Rng As Excel.Range = app.Selection
+                Dim Rng As Excel.Range = TryCast(app.Selection, Excel.Range)
                 Dim Rng2 As Excel.Range = Rng
 
                 TechnicalCommonMethods.SetupEnvForSingle()
@@ -73,7 +73,7 @@ Partial Public Class XLLModule1
             Try
 
                 Dim app As _Application = AddinModule.CurrentInstance.ExcelApp
-                Dim Rng As Excel.Range = app.Selection
+                Dim Rng As Excel.Range = TryCast(app.Selection, Excel.Range)
                 Dim Rng2 As Excel.Range = Rng
 
                 TechnicalCommonMethods.SetupEnvForSingle()
@@ -111,7 +111,7 @@ Partial Public Class XLLModule1
             Try
 
                 Dim app As _Application = AddinModule.CurrentInstance.ExcelApp
-                Dim Rng As Excel.Range = app.Selection
+                Dim Rng As Excel.Range = TryCast(app.Selection, Excel.Range)
                 Dim Rng2 As Excel.Range = Rng
 
                 TechnicalCommonMethods.SetupEnvForSingle()
@@ -147,7 +147,7 @@ Partial Public Class XLLModule1
             Try
 
                 Dim app As _Application = AddinModule.CurrentInstance.ExcelApp
-                Dim Rng As Excel.Range = app.Selection
+                Dim Rng As Excel.Range = TryCast(app.Selection, Excel.Range)
                 Dim Rng2 As Excel.Range = Rng
 
                 TechnicalCommonMethods.SetupEnvForSingle()
@@ -176,7 +176,7 @@ Partial Public Class XLLModule1
             Try
 
                 Dim app As _Application = AddinModule.CurrentInstance.ExcelApp
-                Dim Rng As Excel.Range = app.Selection
+                Dim Rng As Excel.Range = TryCast(app.Selection, Excel.Range)
                 Dim Rng2 As Excel.Range = Rng
 
                 TechnicalCommonMethods.SetupEnvForSingle()
@@ -208,7 +208,7 @@ Partial Public Class XLLModule1
             Try
 
                 Dim app As _Application = AddinModule.CurrentInstance.ExcelApp
-                Dim Rng As Excel.Range = app.Selection
+                Dim Rng As Excel.Range = TryCast(app.Selection, Excel.Range)
                 Dim Rng2 As Excel.Range = Rng
 
                 TechnicalCommonMethods.SetupEnvForSingle()
@@ -240,7 +240,7 @@ Partial Public Class XLLModule1
             Try
 
                 Dim app As _Application = AddinModule.CurrentInstance.ExcelApp
-                Dim Rng As Excel.Range = app.Selection
+                Dim Rng As Excel.Range = TryCast(app.Selection, Excel.Range)
                 Dim Rng2 As Excel.Range = Rng
 
                 TechnicalCommonMethods.SetupEnvForSingle()
@@ -272,7 +272,7 @@ Partial Public Class XLLModule1
             Try
 
                 Dim app As _Application = AddinModule.CurrentInstance.ExcelApp
-                Dim Rng As Excel.Range = app.Selection
+                Dim Rng As Excel.Range = TryCast(app.Selection, Excel.Range)
                 Dim Rng2 As Excel.Range = Rng
 
                 TechnicalCommonMethods.SetupEnvForSingle()
