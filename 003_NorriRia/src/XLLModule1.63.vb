@@ -387,7 +387,7 @@ Partial Public Class XLLModule1
         End Function
 
         ''' <summary>
-        ''' Same lookup with the field code "REVPERINVCAP". The symbol and year are placed in the
+        ''' Same lookup with the field code "REVPERCOMMEQ". The symbol and year are placed in the
         ''' path as given.
         ''' </summary>
         Shared Function hf_Revenue_per_Dollar_Common_Equity(Symbol As String, year As String, Optional quarter As String = "1", Optional TTM As String = "")
@@ -399,7 +399,7 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim newtabname As String = "REVPERINVCAP"
+                Dim newtabname As String = "REVPERCOMMEQ"
                 Dim fString As String = ToFindString(newtabname, Symbol.ToUpper, quarter, TTM)
                 Dim addString As String = ""
                 If quarter = "" Then

@@ -268,13 +268,13 @@ Partial Public Class XLLModule1
         End Function
 
         ''' <summary>
-        ''' Shared pattern, sending property code RECVTURNOVR as written here.
+        ''' Shared pattern with property code REVPERINVCAP.
         ''' </summary>
         Public Shared Function hf_Revenue_per_Dollar_Invested_Capital(ByVal [Symbol] As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional TTM As String = "") As Object
             If ExcelHelper.CheckSymbol([Symbol]) = False Then Return "NA"
             Try
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then Return msg
-                Dim prpid = "RECVTURNOVR"
+                Dim prpid = "REVPERINVCAP"
                 Dim valuetypeid As String = ToFindString(prpid, [Symbol].ToUpper(), quarter, TTM)
                 Dim u As String = ""
                 If quarter = "" Then quarter = "2"

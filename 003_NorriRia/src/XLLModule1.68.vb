@@ -404,7 +404,7 @@ Partial Public Class XLLModule1
         End Function
 
         ''' <summary>
-        ''' Same steps as the first function, with cacheitem "REVPERCASH". The cacheitem string
+        ''' Same steps as the first function, with cacheitem "RNDEXPPCTREV". The cacheitem string
         ''' alone decides which figure comes back.
         ''' </summary>
         Public Shared Function hf_RandD_Expense_as_Percentage_of_Revenue(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
@@ -418,7 +418,7 @@ Partial Public Class XLLModule1
                     hf_RandD_Expense_as_Percentage_of_Revenue = msg
                     Exit Function
                 End If
-                Dim cacheitem As String = "REVPERCASH"
+                Dim cacheitem As String = "RNDEXPPCTREV"
                 Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
 
                 Dim ws As String = ""

@@ -410,7 +410,7 @@ Partial Public Class XLLModule1
         End Function
 
         ''' <summary>
-        ''' Sends the code REVPERCOMMEQ. Apart from that, it behaves the same as
+        ''' Sends the code REVPERPLANT. Apart from that, it behaves the same as
         ''' hf_Income_Acquired_in_Process_RandD.
         ''' </summary>
         Public Shared Function hf_Revenue_per_Dollar_Plant_Net(Symbol As String, year As String, Optional quarter As String = "1", Optional TTM As String = "") As Object
@@ -419,7 +419,7 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim ric As String = "REVPERCOMMEQ"
+                Dim ric As String = "REVPERPLANT"
                 Dim selectedStatement As String = ToFindString(ric, Symbol.ToUpper(), quarter, TTM)
                 Dim stUrl As String = ""
                 If quarter = "" Then quarter = "2"
