@@ -526,7 +526,7 @@ Partial Public Class XLLModule1
         End Function
 
         ''' <summary>
-        ''' Sends the code INVTRNOVR. Apart from that, it behaves the same as
+        ''' Sends the code RECVTURNOVR. Apart from that, it behaves the same as
         ''' hf_Income_Acquired_in_Process_RandD.
         ''' </summary>
         Public Shared Function hf_Receivable_Turnover(Symbol As String, year As String, Optional quarter As String = "1", Optional TTM As String = "") As Object
@@ -535,7 +535,7 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim ric As String = "INVTRNOVR"
+                Dim ric As String = "RECVTURNOVR"
                 Dim selectedStatement As String = ToFindString(ric, Symbol.ToUpper(), quarter, TTM)
                 Dim stUrl As String = ""
                 If quarter = "" Then quarter = "2"
