@@ -158,12 +158,20 @@ Partial Public Class AddinModule
                 ' Single quotes are doubled so that a user name with an apostrophe stays inside
                 ' the SQL string literal.
                 x = RunDBScalarInt("select top 1 user_id from norriria.dbo.user_detail where user_name='" & Replace(My.Settings.UserName, "'", "''") & "';", "")
+                If x = 0 Then
+                    Microsoft.VisualBasic.MsgBox("Could not find your user details, the portfolio was not created.", MsgBoxStyle.Exclamation, "NorriRia")
+                    Exit Sub
+                End If
                 Dim query As String
                 ' The description comes from the cell to the right of the selected name, and both
                 ' created_date and updated_date get today's value.
                 query = "INSERT INTO p_user_portfolio_detail(user_id, portfolio_name, description, created_date, updated_date) " & _
                         "VALUES (" & x & ",'" & Replace(CStr(ExcelApp.Selection.Value), "'", "''") & "','" & Replace(CStr(ExcelApp.Selection.Offset(0, 1).value), "'", "''") & "', convert(date,'" & TransactionDate & "',103), convert(date,'" & TransactionDate & "',103));"
                 RunDB(query, "")
+                If countPortfolio(ExcelApp.Selection.Value, x) = 0 Then
+                    Microsoft.VisualBasic.MsgBox("The portfolio could not be added, please try again.", MsgBoxStyle.Exclamation, "NorriRia")
+                    Exit Sub
+                End If
                 Microsoft.VisualBasic.MsgBox("Added new portfolio " & ExcelApp.Selection.Value, MsgBoxStyle.SystemModal)
             Catch err As Exception
                 Microsoft.VisualBasic.MsgBox(err.Message, MsgBoxStyle.SystemModal, "NorriRia")
