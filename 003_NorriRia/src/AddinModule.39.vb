@@ -17,15 +17,14 @@ Partial Public Class AddinModule
         Dim str As String = ""
         ' Exactly one of str and val is assigned below. The other keeps its empty-string start, so
         ' the restore call always gets one filled slot.
-        Dim val As String = ""
+        Dim val As Object = ""
         If (selectedcell.HasFormula) Then
             ' Formula gives A1-style text, while the sample is written through FormulaR1C1. The
             ' saved text must go back through Formula, or any cell references in it would be read
             ' in the wrong notation.
             str = selectedcell.Formula
         Else
-            ' Value is turned into a String implicitly. An empty cell gives Nothing, not the empty
-            ' string. A number or date comes back as text, so its original type is not kept.
+            ' An empty cell gives Nothing, not the empty string. A number or date keeps its type.
             val = selectedcell.Value()
         End If
 
@@ -58,7 +57,7 @@ Partial Public Class AddinModule
 
         'If the cell has formula, retain the formula in case the new formula user selects not valid
         Dim str As String = ""
-        Dim val As String = ""
+        Dim val As Object = ""
         If (selectedcell.HasFormula) Then
             str = selectedcell.Formula
         Else
@@ -89,7 +88,7 @@ Partial Public Class AddinModule
 
         'If the cell has formula, retain the formula in case the new formula user selects not valid
         Dim str As String = ""
-        Dim val As String = ""
+        Dim val As Object = ""
         If (selectedcell.HasFormula) Then
             str = selectedcell.Formula
         Else
@@ -118,7 +117,7 @@ Partial Public Class AddinModule
 
         'If the cell has formula, retain the formula in case the new formula user selects not valid
         Dim str As String = ""
-        Dim val As String = ""
+        Dim val As Object = ""
         If (selectedcell.HasFormula) Then
             str = selectedcell.Formula
         Else
@@ -145,7 +144,7 @@ Partial Public Class AddinModule
 
         'If the cell has formula, retain the formula in case the new formula user selects not valid
         Dim str As String = ""
-        Dim val As String = ""
+        Dim val As Object = ""
         If (selectedcell.HasFormula) Then
             str = selectedcell.Formula
         Else
@@ -172,7 +171,7 @@ Partial Public Class AddinModule
 
         'If the cell has formula, retain the formula in case the new formula user selects not valid
         Dim str As String = ""
-        Dim val As String = ""
+        Dim val As Object = ""
         If (selectedcell.HasFormula) Then
             str = selectedcell.Formula
         Else
@@ -199,7 +198,7 @@ Partial Public Class AddinModule
 
         'If the cell has formula, retain the formula in case the new formula user selects not valid
         Dim str As String = ""
-        Dim val As String = ""
+        Dim val As Object = ""
         If (selectedcell.HasFormula) Then
             str = selectedcell.Formula
         Else
@@ -225,7 +224,7 @@ Partial Public Class AddinModule
 
         'If the cell has formula, retain the formula in case the new formula user selects not valid
         Dim str As String = ""
-        Dim val As String = ""
+        Dim val As Object = ""
         If (selectedcell.HasFormula) Then
             str = selectedcell.Formula
         Else
@@ -250,7 +249,7 @@ Partial Public Class AddinModule
 
         'If the cell has formula, retain the formula in case the new formula user selects not valid
         Dim str As String = ""
-        Dim val As String = ""
+        Dim val As Object = ""
         If (selectedcell.HasFormula) Then
             str = selectedcell.Formula
         Else
@@ -279,7 +278,7 @@ Partial Public Class AddinModule
 
         'If the cell has formula, retain the formula in case the new formula user selects not valid
         Dim str As String = ""
-        Dim val As String = ""
+        Dim val As Object = ""
         If (selectedcell.HasFormula) Then
             str = selectedcell.Formula
         Else
@@ -311,7 +310,7 @@ Partial Public Class AddinModule
 
         'If the cell has formula, retain the formula in case the new formula user selects not valid
         Dim str As String = ""
-        Dim val As String = ""
+        Dim val As Object = ""
         If (selectedcell.HasFormula) Then
             str = selectedcell.Formula
         Else
@@ -337,7 +336,7 @@ Partial Public Class AddinModule
 
         'If the cell has formula, retain the formula in case the new formula user selects not valid
         Dim str As String = ""
-        Dim val As String = ""
+        Dim val As Object = ""
         If (selectedcell.HasFormula) Then
             str = selectedcell.Formula
         Else
@@ -362,7 +361,7 @@ Partial Public Class AddinModule
 
         'If the cell has formula, retain the formula in case the new formula user selects not valid
         Dim str As String = ""
-        Dim val As String = ""
+        Dim val As Object = ""
         If (selectedcell.HasFormula) Then
             str = selectedcell.Formula
         Else
@@ -388,7 +387,7 @@ Partial Public Class AddinModule
 
         'If the cell has formula, retain the formula in case the new formula user selects not valid
         Dim str As String = ""
-        Dim val As String = ""
+        Dim val As Object = ""
         If (selectedcell.HasFormula) Then
             str = selectedcell.Formula
         Else
@@ -416,7 +415,7 @@ Partial Public Class AddinModule
 
         'If the cell has formula, retain the formula in case the new formula user selects not valid
         Dim str As String = ""
-        Dim val As String = ""
+        Dim val As Object = ""
         If (selectedcell.HasFormula) Then
             str = selectedcell.Formula
         Else
@@ -444,7 +443,7 @@ Partial Public Class AddinModule
 
         'If the cell has formula, retain the formula in case the new formula user selects not valid
         Dim str As String = ""
-        Dim val As String = ""
+        Dim val As Object = ""
         If (selectedcell.HasFormula) Then
             str = selectedcell.Formula
         Else
@@ -472,7 +471,7 @@ Partial Public Class AddinModule
 
         'If the cell has formula, retain the formula in case the new formula user selects not valid
         Dim str As String = ""
-        Dim val As String = ""
+        Dim val As Object = ""
         If (selectedcell.HasFormula) Then
             str = selectedcell.Formula
         Else
@@ -500,7 +499,7 @@ Partial Public Class AddinModule
 
         'If the cell has formula, retain the formula in case the new formula user selects not valid
         Dim str As String = ""
-        Dim val As String = ""
+        Dim val As Object = ""
         If (selectedcell.HasFormula) Then
             str = selectedcell.Formula
         Else
@@ -528,7 +527,7 @@ Partial Public Class AddinModule
 
         'If the cell has formula, retain the formula in case the new formula user selects not valid
         Dim str As String = ""
-        Dim val As String = ""
+        Dim val As Object = ""
         If (selectedcell.HasFormula) Then
             str = selectedcell.Formula
         Else
@@ -555,7 +554,7 @@ Partial Public Class AddinModule
 
         'If the cell has formula, retain the formula in case the new formula user selects not valid
         Dim str As String = ""
-        Dim val As String = ""
+        Dim val As Object = ""
         If (selectedcell.HasFormula) Then
             str = selectedcell.Formula
         Else
@@ -581,7 +580,7 @@ Partial Public Class AddinModule
 
         'If the cell has formula, retain the formula in case the new formula user selects not valid
         Dim str As String = ""
-        Dim val As String = ""
+        Dim val As Object = ""
         If (selectedcell.HasFormula) Then
             str = selectedcell.Formula
         Else
@@ -607,7 +606,7 @@ Partial Public Class AddinModule
 
         'If the cell has formula, retain the formula in case the new formula user selects not valid
         Dim str As String = ""
-        Dim val As String = ""
+        Dim val As Object = ""
         If (selectedcell.HasFormula) Then
             str = selectedcell.Formula
         Else
@@ -634,7 +633,7 @@ Partial Public Class AddinModule
 
         'If the cell has formula, retain the formula in case the new formula user selects not valid
         Dim str As String = ""
-        Dim val As String = ""
+        Dim val As Object = ""
         If (selectedcell.HasFormula) Then
             str = selectedcell.Formula
         Else
@@ -661,7 +660,7 @@ Partial Public Class AddinModule
 
         'If the cell has formula, retain the formula in case the new formula user selects not valid
         Dim str As String = ""
-        Dim val As String = ""
+        Dim val As Object = ""
         If (selectedcell.HasFormula) Then
             str = selectedcell.Formula
         Else
@@ -687,7 +686,7 @@ Partial Public Class AddinModule
 
         'If the cell has formula, retain the formula in case the new formula user selects not valid
         Dim str As String = ""
-        Dim val As String = ""
+        Dim val As Object = ""
         If (selectedcell.HasFormula) Then
             str = selectedcell.Formula
         Else
@@ -714,7 +713,7 @@ Partial Public Class AddinModule
 
         'If the cell has formula, retain the formula in case the new formula user selects not valid
         Dim str As String = ""
-        Dim val As String = ""
+        Dim val As Object = ""
         If (selectedcell.HasFormula) Then
             str = selectedcell.Formula
         Else

@@ -16,7 +16,7 @@ Partial Public Class AddinModule
         ' holds any formatting, and the restore call below gets none to put back.
         r.ClearFormats()
         Dim lastFormula As String = ""
-        Dim lastValue As String = ""
+        Dim lastValue As Object = ""
         ' Only one of the two snapshots is filled. The other keeps its initial value, so
         ' retainLastValue always receives one of its first two arguments unchanged.
         If r.HasFormula Then
@@ -25,8 +25,7 @@ Partial Public Class AddinModule
             ' for it.
             lastFormula = r.Formula
         Else
-            ' Value is converted to String here, so a number is kept only as text. For example,
-            ' 3.5 becomes "3.5" under a culture that uses a point as the decimal separator.
+            ' Value is kept with its type, so a number or date goes back as it was.
             lastValue = r.Value
         End If
         ' Doubled quotes inside the literal become single quotes in the formula, so this writes
@@ -44,7 +43,7 @@ Partial Public Class AddinModule
         Dim r As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         r.ClearFormats()
         Dim lastFormula As String = ""
-        Dim lastValue As String = ""
+        Dim lastValue As Object = ""
         If r.HasFormula Then
             lastFormula = r.Formula
         Else
@@ -61,7 +60,7 @@ Partial Public Class AddinModule
         Dim r As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         r.ClearFormats()
         Dim lastFormula As String = ""
-        Dim lastValue As String = ""
+        Dim lastValue As Object = ""
         If r.HasFormula Then
             lastFormula = r.Formula
         Else
@@ -75,7 +74,7 @@ Partial Public Class AddinModule
         Dim r As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         r.ClearFormats()
         Dim lastFormula As String = ""
-        Dim lastValue As String = ""
+        Dim lastValue As Object = ""
         If r.HasFormula Then
             lastFormula = r.Formula
         Else
@@ -89,7 +88,7 @@ Partial Public Class AddinModule
         Dim r As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         r.ClearFormats()
         Dim lastFormula As String = ""
-        Dim lastValue As String = ""
+        Dim lastValue As Object = ""
         If r.HasFormula Then
             lastFormula = r.Formula
         Else
@@ -103,7 +102,7 @@ Partial Public Class AddinModule
         Dim r As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         r.ClearFormats()
         Dim lastFormula As String = ""
-        Dim lastValue As String = ""
+        Dim lastValue As Object = ""
         If r.HasFormula Then
             lastFormula = r.Formula
         Else
@@ -119,7 +118,7 @@ Partial Public Class AddinModule
         Dim r As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         r.ClearFormats()
         Dim lastFormula As String = ""
-        Dim lastValue As String = ""
+        Dim lastValue As Object = ""
         If r.HasFormula Then
             lastFormula = r.Formula
         Else
@@ -133,7 +132,7 @@ Partial Public Class AddinModule
         Dim r As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         r.ClearFormats()
         Dim lastFormula As String = ""
-        Dim lastValue As String = ""
+        Dim lastValue As Object = ""
         If r.HasFormula Then
             lastFormula = r.Formula
         Else
@@ -150,7 +149,7 @@ Partial Public Class AddinModule
         Dim r As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         r.ClearFormats()
         Dim lastFormula As String = ""
-        Dim lastValue As String = ""
+        Dim lastValue As Object = ""
         If r.HasFormula Then
             lastFormula = r.Formula
         Else
@@ -165,7 +164,7 @@ Partial Public Class AddinModule
         Dim r As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         r.ClearFormats()
         Dim lastFormula As String = ""
-        Dim lastValue As String = ""
+        Dim lastValue As Object = ""
         If r.HasFormula Then
             lastFormula = r.Formula
         Else
@@ -179,7 +178,7 @@ Partial Public Class AddinModule
         Dim r As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         r.ClearFormats()
         Dim lastFormula As String = ""
-        Dim lastValue As String = ""
+        Dim lastValue As Object = ""
         If r.HasFormula Then
             lastFormula = r.Formula
         Else
@@ -197,7 +196,7 @@ Partial Public Class AddinModule
         Dim r As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         r.ClearFormats()
         Dim lastFormula As String = ""
-        Dim lastValue As String = ""
+        Dim lastValue As Object = ""
         If r.HasFormula Then
             lastFormula = r.Formula
         Else
@@ -212,7 +211,7 @@ Partial Public Class AddinModule
         Dim r As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         r.ClearFormats()
         Dim lastFormula As String = ""
-        Dim lastValue As String = ""
+        Dim lastValue As Object = ""
         If r.HasFormula Then
             lastFormula = r.Formula
         Else
@@ -226,7 +225,7 @@ Partial Public Class AddinModule
         Dim r As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         r.ClearFormats()
         Dim lastFormula As String = ""
-        Dim lastValue As String = ""
+        Dim lastValue As Object = ""
         If r.HasFormula Then
             lastFormula = r.Formula
         Else
@@ -240,7 +239,7 @@ Partial Public Class AddinModule
         Dim r As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         r.ClearFormats()
         Dim lastFormula As String = ""
-        Dim lastValue As String = ""
+        Dim lastValue As Object = ""
         If r.HasFormula Then
             lastFormula = r.Formula
         Else
@@ -255,7 +254,7 @@ Partial Public Class AddinModule
         Dim r As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         r.ClearFormats()
         Dim lastFormula As String = ""
-        Dim lastValue As String = ""
+        Dim lastValue As Object = ""
         If r.HasFormula Then
             lastFormula = r.Formula
         Else
@@ -269,7 +268,7 @@ Partial Public Class AddinModule
         Dim r As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         r.ClearFormats()
         Dim lastFormula As String = ""
-        Dim lastValue As String = ""
+        Dim lastValue As Object = ""
         If r.HasFormula Then
             lastFormula = r.Formula
         Else
@@ -283,7 +282,7 @@ Partial Public Class AddinModule
         Dim r As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         r.ClearFormats()
         Dim lastFormula As String = ""
-        Dim lastValue As String = ""
+        Dim lastValue As Object = ""
         If r.HasFormula Then
             lastFormula = r.Formula
         Else
@@ -297,7 +296,7 @@ Partial Public Class AddinModule
         Dim r As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         r.ClearFormats()
         Dim lastFormula As String = ""
-        Dim lastValue As String = ""
+        Dim lastValue As Object = ""
         If r.HasFormula Then
             lastFormula = r.Formula
         Else
@@ -311,7 +310,7 @@ Partial Public Class AddinModule
         Dim r As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         r.ClearFormats()
         Dim lastFormula As String = ""
-        Dim lastValue As String = ""
+        Dim lastValue As Object = ""
         If r.HasFormula Then
             lastFormula = r.Formula
         Else
@@ -325,7 +324,7 @@ Partial Public Class AddinModule
         Dim r As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         r.ClearFormats()
         Dim lastFormula As String = ""
-        Dim lastValue As String = ""
+        Dim lastValue As Object = ""
         If r.HasFormula Then
             lastFormula = r.Formula
         Else
@@ -339,7 +338,7 @@ Partial Public Class AddinModule
         Dim r As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         r.ClearFormats()
         Dim lastFormula As String = ""
-        Dim lastValue As String = ""
+        Dim lastValue As Object = ""
         If r.HasFormula Then
             lastFormula = r.Formula
         Else
@@ -353,7 +352,7 @@ Partial Public Class AddinModule
         Dim r As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         r.ClearFormats()
         Dim lastFormula As String = ""
-        Dim lastValue As String = ""
+        Dim lastValue As Object = ""
         If r.HasFormula Then
             lastFormula = r.Formula
         Else
@@ -369,7 +368,7 @@ Partial Public Class AddinModule
         Dim r As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         r.ClearFormats()
         Dim lastFormula As String = ""
-        Dim lastValue As String = ""
+        Dim lastValue As Object = ""
         If r.HasFormula Then
             lastFormula = r.Formula
         Else
@@ -383,7 +382,7 @@ Partial Public Class AddinModule
         Dim r As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         r.ClearFormats()
         Dim lastFormula As String = ""
-        Dim lastValue As String = ""
+        Dim lastValue As Object = ""
         If r.HasFormula Then
             lastFormula = r.Formula
         Else
@@ -397,7 +396,7 @@ Partial Public Class AddinModule
         Dim r As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         r.ClearFormats()
         Dim lastFormula As String = ""
-        Dim lastValue As String = ""
+        Dim lastValue As Object = ""
         If r.HasFormula Then
             lastFormula = r.Formula
         Else
@@ -411,7 +410,7 @@ Partial Public Class AddinModule
         Dim r As Microsoft.Office.Interop.Excel.Range = ExcelApp.ActiveCell
         r.ClearFormats()
         Dim lastFormula As String = ""
-        Dim lastValue As String = ""
+        Dim lastValue As Object = ""
         If r.HasFormula Then
             lastFormula = r.Formula
         Else

@@ -28,7 +28,7 @@ Partial Public Class AddinModule
         cell.ClearFormats()
         ' Only one of the two is filled. The other stays "", which tells the restore step whether
         ' a formula or a plain value was there.
-        Dim lastExistingFo = "", lastExistingValue = ""
+        Dim lastExistingFo = "", lastExistingValue As Object = ""
         ' The cell must be read before the sample formula is written, or the earlier content is
         ' gone. Moving the write above this block would make a cancel restore the sample itself.
         If cell.HasFormula Then
@@ -58,7 +58,7 @@ Partial Public Class AddinModule
     Private Sub btnKeyRatioEarningsDate_OnClick(ByVal sender As Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles btnKeyRatioEarningsDate.OnClick
         Dim cell As Range = ExcelApp.ActiveCell
         cell.ClearFormats()
-        Dim lastExistingFo = "", lastExistingValue = ""
+        Dim lastExistingFo = "", lastExistingValue As Object = ""
         If cell.HasFormula Then
             lastExistingFo = cell.Formula
         Else
@@ -80,7 +80,7 @@ Partial Public Class AddinModule
     Private Sub btnPerformanceTwoDate_OnClick(ByVal sender As Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles btnPerformanceTwoDate.OnClick, AdxRibbonSplitButton35.OnClick
         Dim cell As Range = ExcelApp.ActiveCell
         cell.ClearFormats()
-        Dim lastExistingFo = "", lastExistingValue = ""
+        Dim lastExistingFo = "", lastExistingValue As Object = ""
         If cell.HasFormula Then
             lastExistingFo = cell.Formula
         Else
@@ -98,7 +98,7 @@ Partial Public Class AddinModule
     Private Sub btnPerformance7DayReturn_OnClick(ByVal sender As Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles btnPerformance7DayReturn.OnClick
         Dim cell As Range = ExcelApp.ActiveCell
         cell.ClearFormats()
-        Dim lastExistingFo = "", lastExistingValue = ""
+        Dim lastExistingFo = "", lastExistingValue As Object = ""
         If cell.HasFormula Then
             lastExistingFo = cell.Formula
         Else
@@ -116,7 +116,7 @@ Partial Public Class AddinModule
     Private Sub btnPerformance30DaysReturn_OnClick(ByVal sender As Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles btnPerformance30DaysReturn.OnClick
         Dim cell As Range = ExcelApp.ActiveCell
         cell.ClearFormats()
-        Dim lastExistingFo = "", lastExistingValue = ""
+        Dim lastExistingFo = "", lastExistingValue As Object = ""
         If cell.HasFormula Then
             lastExistingFo = cell.Formula
         Else
@@ -132,7 +132,7 @@ Partial Public Class AddinModule
     Private Sub btnPerformance3MonthReturn_OnClick(ByVal sender As Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles btnPerformance3MonthReturn.OnClick
         Dim cell As Range = ExcelApp.ActiveCell
         cell.ClearFormats()
-        Dim lastExistingFo = "", lastExistingValue = ""
+        Dim lastExistingFo = "", lastExistingValue As Object = ""
         If cell.HasFormula Then
             lastExistingFo = cell.Formula
         Else
@@ -148,7 +148,7 @@ Partial Public Class AddinModule
     Private Sub btnPerformance1YearReturn_OnClick(ByVal sender As Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles btnPerformance1YearReturn.OnClick
         Dim cell As Range = ExcelApp.ActiveCell
         cell.ClearFormats()
-        Dim lastExistingFo = "", lastExistingValue = ""
+        Dim lastExistingFo = "", lastExistingValue As Object = ""
         If cell.HasFormula Then
             lastExistingFo = cell.Formula
         Else
@@ -164,7 +164,7 @@ Partial Public Class AddinModule
     Private Sub btnPerformance5YearReturn_OnClick(ByVal sender As Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles btnPerformance5YearReturn.OnClick
         Dim cell As Range = ExcelApp.ActiveCell
         cell.ClearFormats()
-        Dim lastExistingFo = "", lastExistingValue = ""
+        Dim lastExistingFo = "", lastExistingValue As Object = ""
         If cell.HasFormula Then
             lastExistingFo = cell.Formula
         Else
@@ -184,7 +184,7 @@ Partial Public Class AddinModule
     Private Sub btnPerformanceWTDReturn_OnClick(ByVal sender As Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles btnPerformanceWTDReturn.OnClick
         Dim cell As Range = ExcelApp.ActiveCell
         cell.ClearFormats()
-        Dim lastExistingFo = "", lastExistingValue = ""
+        Dim lastExistingFo = "", lastExistingValue As Object = ""
         If cell.HasFormula Then
             lastExistingFo = cell.Formula
         Else
@@ -200,7 +200,7 @@ Partial Public Class AddinModule
     Private Sub btnPerformanceQTDReturn_OnClick(ByVal sender As Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles btnPerformanceQTDReturn.OnClick
         Dim cell As Range = ExcelApp.ActiveCell
         cell.ClearFormats()
-        Dim lastExistingFo = "", lastExistingValue = ""
+        Dim lastExistingFo = "", lastExistingValue As Object = ""
         If cell.HasFormula Then
             lastExistingFo = cell.Formula
         Else
@@ -216,7 +216,7 @@ Partial Public Class AddinModule
     Private Sub btnPerformanceYTDReturn_OnClick(ByVal sender As Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles btnPerformanceYTDReturn.OnClick
         Dim cell As Range = ExcelApp.ActiveCell
         cell.ClearFormats()
-        Dim lastExistingFo = "", lastExistingValue = ""
+        Dim lastExistingFo = "", lastExistingValue As Object = ""
         If cell.HasFormula Then
             lastExistingFo = cell.Formula
         Else
@@ -232,7 +232,7 @@ Partial Public Class AddinModule
     Private Sub btnPerformanceMTDReturn_OnClick(ByVal sender As Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles btnPerformanceMTDReturn.OnClick
         Dim cell As Range = ExcelApp.ActiveCell
         cell.ClearFormats()
-        Dim lastExistingFo = "", lastExistingValue = ""
+        Dim lastExistingFo = "", lastExistingValue As Object = ""
         If cell.HasFormula Then
             lastExistingFo = cell.Formula
         Else
@@ -252,7 +252,7 @@ Partial Public Class AddinModule
     Private Sub btnPerformanceVolatilityTwoDate_OnClick(ByVal sender As Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles btnPerformanceVolatilityTwoDate.OnClick
         Dim cell As Range = ExcelApp.ActiveCell
         cell.ClearFormats()
-        Dim lastExistingFo = "", lastExistingValue = ""
+        Dim lastExistingFo = "", lastExistingValue As Object = ""
         If cell.HasFormula Then
             lastExistingFo = cell.Formula
         Else
@@ -268,7 +268,7 @@ Partial Public Class AddinModule
     Private Sub btnPerformanceVolatility7Day_OnClick(ByVal sender As Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles btnPerformanceVolatility7Day.OnClick
         Dim cell As Range = ExcelApp.ActiveCell
         cell.ClearFormats()
-        Dim lastExistingFo = "", lastExistingValue = ""
+        Dim lastExistingFo = "", lastExistingValue As Object = ""
         If cell.HasFormula Then
             lastExistingFo = cell.Formula
         Else
@@ -283,7 +283,7 @@ Partial Public Class AddinModule
     Private Sub btnPerformanceVolatility30Day_OnClick(ByVal sender As Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles btnPerformanceVolatility30Day.OnClick
         Dim cell As Range = ExcelApp.ActiveCell
         cell.ClearFormats()
-        Dim lastExistingFo = "", lastExistingValue = ""
+        Dim lastExistingFo = "", lastExistingValue As Object = ""
         If cell.HasFormula Then
             lastExistingFo = cell.Formula
         Else
@@ -302,7 +302,7 @@ Partial Public Class AddinModule
     Private Sub btnPerformanceBetaTwoDates_OnClick(ByVal sender As Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles btnPerformanceBetaTwoDates.OnClick
         Dim cell As Range = ExcelApp.ActiveCell
         cell.ClearFormats()
-        Dim lastExistingFo = "", lastExistingValue = ""
+        Dim lastExistingFo = "", lastExistingValue As Object = ""
         If cell.HasFormula Then
             lastExistingFo = cell.Formula
         Else
@@ -318,7 +318,7 @@ Partial Public Class AddinModule
     Private Sub btnPerformanceBeta7Day_OnClick(ByVal sender As Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles btnPerformanceBeta7Day.OnClick
         Dim cell As Range = ExcelApp.ActiveCell
         cell.ClearFormats()
-        Dim lastExistingFo = "", lastExistingValue = ""
+        Dim lastExistingFo = "", lastExistingValue As Object = ""
         If cell.HasFormula Then
             lastExistingFo = cell.Formula
         Else
@@ -333,7 +333,7 @@ Partial Public Class AddinModule
     Private Sub btnPerformance30DayBeta_OnClick(ByVal sender As Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles btnPerformance30DayBeta.OnClick
         Dim cell As Range = ExcelApp.ActiveCell
         cell.ClearFormats()
-        Dim lastExistingFo = "", lastExistingValue = ""
+        Dim lastExistingFo = "", lastExistingValue As Object = ""
         If cell.HasFormula Then
             lastExistingFo = cell.Formula
         Else
@@ -354,7 +354,7 @@ Partial Public Class AddinModule
     Private Sub btnFundamentalsRevenueLastYear_OnClick(ByVal sender As Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles btnFundamentalsRevenueLastYear.OnClick, AdxRibbonSplitButton36.OnClick
         Dim cell As Range = ExcelApp.ActiveCell
         cell.ClearFormats()
-        Dim lastExistingFo = "", lastExistingValue = ""
+        Dim lastExistingFo = "", lastExistingValue As Object = ""
         If cell.HasFormula Then
             lastExistingFo = cell.Formula
         Else
@@ -371,7 +371,7 @@ Partial Public Class AddinModule
     Private Sub btnFundamentalsRevenueLastQuater_OnClick(ByVal sender As Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles btnFundamentalsRevenueLastQuater.OnClick
         Dim cell As Range = ExcelApp.ActiveCell
         cell.ClearFormats()
-        Dim lastExistingFo = "", lastExistingValue = ""
+        Dim lastExistingFo = "", lastExistingValue As Object = ""
         If cell.HasFormula Then
             lastExistingFo = cell.Formula
         Else
@@ -387,7 +387,7 @@ Partial Public Class AddinModule
     Private Sub btnFundamentalsRevenue2021_OnClick(ByVal sender As Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles btnFundamentalsRevenue2021.OnClick
         Dim cell As Range = ExcelApp.ActiveCell
         cell.ClearFormats()
-        Dim lastExistingFo = "", lastExistingValue = ""
+        Dim lastExistingFo = "", lastExistingValue As Object = ""
         If cell.HasFormula Then
             lastExistingFo = cell.Formula
         Else
@@ -404,7 +404,7 @@ Partial Public Class AddinModule
     Private Sub btnFundamentalsRevenueQuarter2021_OnClick(ByVal sender As Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles btnFundamentalsRevenueQuarter2021.OnClick
         Dim cell As Range = ExcelApp.ActiveCell
         cell.ClearFormats()
-        Dim lastExistingFo = "", lastExistingValue = ""
+        Dim lastExistingFo = "", lastExistingValue As Object = ""
         If cell.HasFormula Then
             lastExistingFo = cell.Formula
         Else
@@ -421,7 +421,7 @@ Partial Public Class AddinModule
     Private Sub btnFundamentalsRevenue3Quarter_OnClick(ByVal sender As Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles btnFundamentalsRevenue3Quarter.OnClick
         Dim cell As Range = ExcelApp.ActiveCell
         cell.ClearFormats()
-        Dim lastExistingFo = "", lastExistingValue = ""
+        Dim lastExistingFo = "", lastExistingValue As Object = ""
         If cell.HasFormula Then
             lastExistingFo = cell.Formula
         Else
@@ -438,7 +438,7 @@ Partial Public Class AddinModule
     Private Sub btnFundamentalsRevenue3Year_OnClick(ByVal sender As Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles btnFundamentalsRevenue3Year.OnClick
         Dim cell As Range = ExcelApp.ActiveCell
         cell.ClearFormats()
-        Dim lastExistingFo = "", lastExistingValue = ""
+        Dim lastExistingFo = "", lastExistingValue As Object = ""
         If cell.HasFormula Then
             lastExistingFo = cell.Formula
         Else
@@ -455,7 +455,7 @@ Partial Public Class AddinModule
     Private Sub btnFundamentalsCOGS_OnClick(ByVal sender As Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles btnFundamentalsCOGS.OnClick
         Dim cell As Range = ExcelApp.ActiveCell
         cell.ClearFormats()
-        Dim lastExistingFo = "", lastExistingValue = ""
+        Dim lastExistingFo = "", lastExistingValue As Object = ""
         If cell.HasFormula Then
             lastExistingFo = cell.Formula
         Else
@@ -473,7 +473,7 @@ Partial Public Class AddinModule
     Private Sub btnFundamentalsGrossProfit_OnClick(ByVal sender As Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles btnFundamentalsGrossProfit.OnClick
         Dim cell As Range = ExcelApp.ActiveCell
         cell.ClearFormats()
-        Dim lastExistingFo = "", lastExistingValue = ""
+        Dim lastExistingFo = "", lastExistingValue As Object = ""
         If cell.HasFormula Then
             lastExistingFo = cell.Formula
         Else
@@ -489,7 +489,7 @@ Partial Public Class AddinModule
     Private Sub btnFundamentalsDepreciation_OnClick(ByVal sender As Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles btnFundamentalsDepreciation.OnClick
         Dim cell As Range = ExcelApp.ActiveCell
         cell.ClearFormats()
-        Dim lastExistingFo = "", lastExistingValue = ""
+        Dim lastExistingFo = "", lastExistingValue As Object = ""
         If cell.HasFormula Then
             lastExistingFo = cell.Formula
         Else

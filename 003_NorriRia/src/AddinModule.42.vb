@@ -26,14 +26,14 @@ Partial Public Class AddinModule
         Dim oRange As Range = ExcelApp.ActiveCell
         oRange.ClearFormats()
         Dim oldFormula As String = ""
-        Dim oldValue As String = ""
+        Dim oldValue As Object = ""
 
         ' Only one of oldFormula and oldValue is filled. The other stays an empty string, and
         ' retainLastValue receives both.
         If CBool(oRange.HasFormula) Then
             oldFormula = CStr(oRange.Formula)
         Else
-            oldValue = CStr(oRange.Value)
+            oldValue = oRange.Value
         End If
 
         ' The formula has no cell references, so writing it through FormulaR1C1 gives the same
@@ -51,12 +51,12 @@ Partial Public Class AddinModule
         Dim oRange As Range = ExcelApp.ActiveCell
         oRange.ClearFormats()
         Dim oldFormula As String = ""
-        Dim oldValue As String = ""
+        Dim oldValue As Object = ""
 
         If CBool(oRange.HasFormula) Then
             oldFormula = CStr(oRange.Formula)
         Else
-            oldValue = CStr(oRange.Value)
+            oldValue = oRange.Value
         End If
 
         oRange.FormulaR1C1 = String.Format("={0}(""MSFT"",""ly"")", "hf_Total_Assets")
@@ -70,12 +70,12 @@ Partial Public Class AddinModule
         Dim oRange As Range = ExcelApp.ActiveCell
         oRange.ClearFormats()
         Dim oldFormula As String = ""
-        Dim oldValue As String = ""
+        Dim oldValue As Object = ""
 
         If CBool(oRange.HasFormula) Then
             oldFormula = CStr(oRange.Formula)
         Else
-            oldValue = CStr(oRange.Value)
+            oldValue = oRange.Value
         End If
 
         oRange.FormulaR1C1 = String.Format("={0}(""MSFT"",""ly"")", "hf_Total_Liabilities")
@@ -89,12 +89,12 @@ Partial Public Class AddinModule
         Dim oRange As Range = ExcelApp.ActiveCell
         oRange.ClearFormats()
         Dim oldFormula As String = ""
-        Dim oldValue As String = ""
+        Dim oldValue As Object = ""
 
         If CBool(oRange.HasFormula) Then
             oldFormula = CStr(oRange.Formula)
         Else
-            oldValue = CStr(oRange.Value)
+            oldValue = oRange.Value
         End If
 
         oRange.FormulaR1C1 = String.Format("={0}(""MSFT"",""ly"")", "hf_Property_Plant_Equipment_Net")
@@ -108,12 +108,12 @@ Partial Public Class AddinModule
         Dim oRange As Range = ExcelApp.ActiveCell
         oRange.ClearFormats()
         Dim oldFormula As String = ""
-        Dim oldValue As String = ""
+        Dim oldValue As Object = ""
 
         If CBool(oRange.HasFormula) Then
             oldFormula = CStr(oRange.Formula)
         Else
-            oldValue = CStr(oRange.Value)
+            oldValue = oRange.Value
         End If
 
         oRange.FormulaR1C1 = String.Format("={0}(""MSFT"",""ly"")", "hf_Cash_per_Share")
@@ -127,12 +127,12 @@ Partial Public Class AddinModule
         Dim oRange As Range = ExcelApp.ActiveCell
         oRange.ClearFormats()
         Dim oldFormula As String = ""
-        Dim oldValue As String = ""
+        Dim oldValue As Object = ""
 
         If CBool(oRange.HasFormula) Then
             oldFormula = CStr(oRange.Formula)
         Else
-            oldValue = CStr(oRange.Value)
+            oldValue = oRange.Value
         End If
 
         oRange.FormulaR1C1 = String.Format("={0}(""MSFT"",""ly"")", "hf_Cash_Flow_per_Share")
@@ -146,12 +146,12 @@ Partial Public Class AddinModule
         Dim oRange As Range = ExcelApp.ActiveCell
         oRange.ClearFormats()
         Dim oldFormula As String = ""
-        Dim oldValue As String = ""
+        Dim oldValue As Object = ""
 
         If CBool(oRange.HasFormula) Then
             oldFormula = CStr(oRange.Formula)
         Else
-            oldValue = CStr(oRange.Value)
+            oldValue = oRange.Value
         End If
 
         oRange.FormulaR1C1 = String.Format("={0}(""MSFT"",""ly"")", "hf_Debt_to_Equity_Ratio")
@@ -238,12 +238,12 @@ Partial Public Class AddinModule
         Dim oRange As Range = ExcelApp.ActiveCell
         oRange.ClearFormats()
         Dim oldFormula As String = ""
-        Dim oldValue As String = ""
+        Dim oldValue As Object = ""
 
         If CBool(oRange.HasFormula) Then
             oldFormula = CStr(oRange.Formula)
         Else
-            oldValue = CStr(oRange.Value)
+            oldValue = oRange.Value
         End If
 
         Dim symbolValue As String = getOptionSymbolValue()
@@ -266,12 +266,12 @@ Partial Public Class AddinModule
         Dim oRange As Range = ExcelApp.ActiveCell
         oRange.ClearFormats()
         Dim oldFormula As String = ""
-        Dim oldValue As String = ""
+        Dim oldValue As Object = ""
 
         If CBool(oRange.HasFormula) Then
             oldFormula = CStr(oRange.Formula)
         Else
-            oldValue = CStr(oRange.Value)
+            oldValue = oRange.Value
         End If
 
         oRange.FormulaR1C1 = String.Format("={0}(""equity"",""msft"",2,""buy"",""market"",""day"")", "TradeSingleLegTradier")
@@ -286,12 +286,12 @@ Partial Public Class AddinModule
         Dim oRange As Range = ExcelApp.ActiveCell
         oRange.ClearFormats()
         Dim oldFormula As String = ""
-        Dim oldValue As String = ""
+        Dim oldValue As Object = ""
 
         If CBool(oRange.HasFormula) Then
             oldFormula = CStr(oRange.Formula)
         Else
-            oldValue = CStr(oRange.Value)
+            oldValue = oRange.Value
         End If
 
         oRange.FormulaR1C1 = String.Format("={0}(""msft"",3,,""buy"",""market"")", "TradeSingleLegOrion")
@@ -306,12 +306,12 @@ Partial Public Class AddinModule
         Dim oRange As Range = ExcelApp.ActiveCell
         oRange.ClearFormats()
         Dim oldFormula As String = ""
-        Dim oldValue As String = ""
+        Dim oldValue As Object = ""
 
         If CBool(oRange.HasFormula) Then
             oldFormula = CStr(oRange.Formula)
         Else
-            oldValue = CStr(oRange.Value)
+            oldValue = oRange.Value
         End If
 
         oRange.FormulaR1C1 = String.Format("={0}(""equity"",""msft"",2,""buy"",""market"",""day"")", "TradeSingleLegThinkOrSwim")
@@ -326,12 +326,12 @@ Partial Public Class AddinModule
         Dim oRange As Range = ExcelApp.ActiveCell
         oRange.ClearFormats()
         Dim oldFormula As String = ""
-        Dim oldValue As String = ""
+        Dim oldValue As Object = ""
 
         If CBool(oRange.HasFormula) Then
             oldFormula = CStr(oRange.Formula)
         Else
-            oldValue = CStr(oRange.Value)
+            oldValue = oRange.Value
         End If
 
         ' getMRoundData runs here and again inside getOptionSymbolValue, so this click sends two
@@ -376,12 +376,12 @@ Partial Public Class AddinModule
         Dim oRange As Range = ExcelApp.ActiveCell
         oRange.ClearFormats()
         Dim oldFormula As String = ""
-        Dim oldValue As String = ""
+        Dim oldValue As Object = ""
 
         If CBool(oRange.HasFormula) Then
             oldFormula = CStr(oRange.Formula)
         Else
-            oldValue = CStr(oRange.Value)
+            oldValue = oRange.Value
         End If
 
         oRange.FormulaR1C1 = String.Format("={0}(""MSFT"")", "ImpliedVolatilityPct1m")
@@ -396,12 +396,12 @@ Partial Public Class AddinModule
         Dim oRange As Range = ExcelApp.ActiveCell
         oRange.ClearFormats()
         Dim oldFormula As String = ""
-        Dim oldValue As String = ""
+        Dim oldValue As Object = ""
 
         If CBool(oRange.HasFormula) Then
             oldFormula = CStr(oRange.Formula)
         Else
-            oldValue = CStr(oRange.Value)
+            oldValue = oRange.Value
         End If
 
         oRange.FormulaR1C1 = String.Format("={0}(""MSFT"")", "ImpliedVolatilityPct1y")
@@ -416,12 +416,12 @@ Partial Public Class AddinModule
         Dim oRange As Range = ExcelApp.ActiveCell
         oRange.ClearFormats()
         Dim oldFormula As String = ""
-        Dim oldValue As String = ""
+        Dim oldValue As Object = ""
 
         If CBool(oRange.HasFormula) Then
             oldFormula = CStr(oRange.Formula)
         Else
-            oldValue = CStr(oRange.Value)
+            oldValue = oRange.Value
         End If
 
         oRange.FormulaR1C1 = String.Format("={0}(""MSFT"")", "ImpliedVolatilityRank1m")
@@ -435,12 +435,12 @@ Partial Public Class AddinModule
         Dim oRange As Range = ExcelApp.ActiveCell
         oRange.ClearFormats()
         Dim oldFormula As String = ""
-        Dim oldValue As String = ""
+        Dim oldValue As Object = ""
 
         If CBool(oRange.HasFormula) Then
             oldFormula = CStr(oRange.Formula)
         Else
-            oldValue = CStr(oRange.Value)
+            oldValue = oRange.Value
         End If
 
         oRange.FormulaR1C1 = String.Format("={0}(""MSFT"")", "ImpliedVolatilityRank1y")

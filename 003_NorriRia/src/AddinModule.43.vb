@@ -266,7 +266,7 @@ Partial Public Class AddinModule
         Dim rng As Range = ExcelApp.ActiveCell
         rng.ClearFormats()
         Dim val1 As String = ""
-        Dim val2 As String = ""
+        Dim val2 As Object = ""
         If rng.HasFormula Then
             val1 = rng.Formula
         Else
@@ -287,7 +287,7 @@ Partial Public Class AddinModule
         Dim rng As Range = ExcelApp.ActiveCell
         rng.ClearFormats()
         Dim val1 As String = ""
-        Dim val2 As String = ""
+        Dim val2 As Object = ""
         If rng.HasFormula Then
             val1 = rng.Formula
         Else
@@ -308,7 +308,7 @@ Partial Public Class AddinModule
         Dim rng As Range = ExcelApp.ActiveCell
         rng.ClearFormats()
         Dim val1 As String = ""
-        Dim val2 As String = ""
+        Dim val2 As Object = ""
         If rng.HasFormula Then
             val1 = rng.Formula
         Else
@@ -329,7 +329,7 @@ Partial Public Class AddinModule
         Dim rng As Range = ExcelApp.ActiveCell
         rng.ClearFormats()
         Dim val1 As String = ""
-        Dim val2 As String = ""
+        Dim val2 As Object = ""
         If rng.HasFormula Then
             val1 = rng.Formula
         Else
@@ -350,7 +350,7 @@ Partial Public Class AddinModule
         Dim rng As Range = ExcelApp.ActiveCell
         rng.ClearFormats()
         Dim val1 As String = ""
-        Dim val2 As String = ""
+        Dim val2 As Object = ""
         If rng.HasFormula Then
             val1 = rng.Formula
         Else
@@ -371,7 +371,7 @@ Partial Public Class AddinModule
         Dim rng As Range = ExcelApp.ActiveCell
         rng.ClearFormats()
         Dim val1 As String = ""
-        Dim val2 As String = ""
+        Dim val2 As Object = ""
         If rng.HasFormula Then
             val1 = rng.Formula
         Else
