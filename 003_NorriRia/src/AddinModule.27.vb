@@ -40,6 +40,7 @@ Partial Public Class AddinModule
         End Try
     End Sub
     Public Sub get_url_value_no_header_no_format_below_selection(ByVal url As String)
+        Dim displaystatus As Object = CurrentInstance.ExcelApp.DisplayAlerts
         Try
             With CurrentInstance.ExcelApp
 
@@ -88,6 +89,8 @@ Partial Public Class AddinModule
             End With
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            CurrentInstance.ExcelApp.DisplayAlerts = displaystatus
         End Try
 
     End Sub

@@ -26,6 +26,7 @@ Partial Public Class AddinModule
 
         ' CObj makes these calls late-bound, so member names are resolved only at run time.
         ' ScreenUpdating is True so the user sees the rows as they are written.
+        Dim displaystatus As Object = CurrentInstance.ExcelApp.DisplayAlerts
         With CObj(CurrentInstance.ExcelApp)
             .DisplayAlerts = False
             .ScreenUpdating = True
@@ -36,6 +37,8 @@ Partial Public Class AddinModule
             get_url_value1(publicvars.mainurlforapisetting & "dividends_yesterday", True, "")
         Catch ex As System.Exception
             MsgBox("An error occurred: " & ex.Message)
+        Finally
+            ExcelApp.DisplayAlerts = displaystatus
         End Try
 
     End Sub
@@ -52,6 +55,7 @@ Partial Public Class AddinModule
             Exit Sub
         End If
 
+        Dim displaystatus As Object = CurrentInstance.ExcelApp.DisplayAlerts
         With CObj(CurrentInstance.ExcelApp)
             .DisplayAlerts = False
             .ScreenUpdating = True
@@ -62,6 +66,8 @@ Partial Public Class AddinModule
             get_url_value1(publicvars.mainurlforapisetting & "upcoming_dividend_dates", True, "")
         Catch ex As System.Exception
             MsgBox("An error occurred: " & ex.Message)
+        Finally
+            ExcelApp.DisplayAlerts = displaystatus
         End Try
 
     End Sub
@@ -603,6 +609,7 @@ Partial Public Class AddinModule
             MsgBox("Nothing selected with a stock symbol, select a cell that has the symbol and try again", 4096, "NorriRia")
             Exit Sub
         End If
+        Dim displaystatus As Object = ExcelApp.DisplayAlerts
         ExcelApp.DisplayAlerts = False
 
         Try
@@ -611,7 +618,7 @@ Partial Public Class AddinModule
         Catch ex As System.Exception
             MsgBox("Could not get the data for this Symbol. The symbol must be a valid US stock symbol", 4096, "NorriRia")
         Finally
-            ExcelApp.DisplayAlerts = True
+            ExcelApp.DisplayAlerts = displaystatus
         End Try
 
 

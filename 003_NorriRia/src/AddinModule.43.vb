@@ -251,10 +251,13 @@ Partial Public Class AddinModule
         End If
 
 
+        Dim displaystatus As Object = ExcelApp.DisplayAlerts
         ExcelApp.DisplayAlerts = False
         Try
             get_url_value1(mainurlforapisetting + "split_history/" + genericitems.CleanListOfStocks(), True, "")
         Catch ex As Exception
+        Finally
+            ExcelApp.DisplayAlerts = displaystatus
         End Try
     End Sub
 
