@@ -97,7 +97,7 @@ Partial Public Class AddinModule
             ' Each sheet is compared by name and released once it no longer matches; the scan
             ' stops at the first match.
             For Each ws As Microsoft.Office.Interop.Excel.Worksheet In workbook.Worksheets
-                If ws.Name = sheetName Then
+                If String.Equals(ws.Name, sheetName, StringComparison.OrdinalIgnoreCase) Then
                     sheetExists = True
                     Exit For
                 End If
@@ -111,7 +111,7 @@ Partial Public Class AddinModule
                     sheetName = "Stock Data " & i
                     sheetExists = False
                     For Each ws As Microsoft.Office.Interop.Excel.Worksheet In workbook.Worksheets
-                        If ws.Name = sheetName Then
+                        If String.Equals(ws.Name, sheetName, StringComparison.OrdinalIgnoreCase) Then
                             sheetExists = True
                             Exit For
                         End If
