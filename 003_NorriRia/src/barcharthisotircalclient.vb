@@ -27,7 +27,7 @@ Public Class barcharthisotircalclient
     Private Const SWP_NOMOVE As Integer = &H2
     Private Const SWP_NOACTIVATE As Integer = &H10
     Private Const SWP_SHOWWINDOW As Integer = &H40
-    Private Declare Sub SetWindowPos Lib "User32" (ByVal hWnd As Long, ByVal hWndInsertAfter As Long, ByVal X As Long, ByVal Y As Long, ByVal cx As Long, ByVal cy As Long, ByVal wFlags As Long)
+    Private Declare Sub SetWindowPos Lib "User32" (ByVal hWnd As IntPtr, ByVal hWndInsertAfter As IntPtr, ByVal X As Integer, ByVal Y As Integer, ByVal cx As Integer, ByVal cy As Integer, ByVal wFlags As Integer)
 
     ''' <summary>
     ''' The options supply the provider user name and password for every request.
