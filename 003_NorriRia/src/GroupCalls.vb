@@ -460,6 +460,7 @@ Module GroupCalls
                 Await Task.Run(Sub() FetchOneToCache(relative))
             Next
         Catch ex As Exception
+            Logging.LogMessageToFile(ex)
         Finally
             ExtendedMemoryCache.ExtraCacheSeconds = 0
         End Try
