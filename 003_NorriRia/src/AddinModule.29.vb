@@ -240,10 +240,6 @@ Partial Public Class AddinModule
             If no_of_symbols > 10 Then
                 MsgBox("Maximum of 10 Stocks allowed per call")
                 Exit Sub
-                Try
-                    Throw New Exception("An exception has occurred.")
-                Catch ex As Exception
-                End Try
             End If
 
             If no_of_symbols = 0 Then

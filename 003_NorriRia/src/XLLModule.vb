@@ -240,7 +240,6 @@ Public Module RtiTime
                            Globalization.CultureInfo.InvariantCulture, dbl) AndAlso dbl <> Math.Floor(dbl) Then
             If dbl < 0 Then Return False
             Dim frac = dbl - Math.Floor(dbl)
-            If frac = 0 Then Return False
             minuteOfDay = CInt(Math.Floor(frac * 1440 + 0.0001)) Mod 1440
             Return True
         End If
