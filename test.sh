@@ -35,8 +35,15 @@ for project in tests/*/; do
   cp "$runner_dir"/xunit.console.exe "$runner_dir"/xunit.runner.*.dll "$bin/"
   if [ -f "$dll.config" ]; then cp "$dll.config" "$bin/xunit.console.exe.config"; else cp "$runner_dir/xunit.console.exe.config" "$bin/"; fi
   log=$(mktemp)
-  timeout -k 30 900 "${wrap[@]}" mono "$bin/xunit.console.exe" "$dll" -noshadow -noappdomain </dev/null 2>&1 | tee "$log" | grep -vE '^\s+at |^\s*$'
-  summary=$(grep -oE 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+' "$log" | tail -1)
+  # Mono itself now and then crashes (a SIGSEGV in the runtime) before the summary, whatever the
+  # tests do: such a run is made once more, after the data stand-in that it left is stopped.
+  for attempt in 1 2; do
+    timeout -k 30 900 "${wrap[@]}" mono "$bin/xunit.console.exe" "$dll" -noshadow -noappdomain </dev/null 2>&1 | tee "$log" | grep -vE '^\s+at |^\s*$'
+    summary=$(grep -oE 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+' "$log" | tail -1)
+    [ -n "$summary" ] || ! grep -q 'Native Crash Reporting' "$log" || [ "$attempt" = 2 ] && break
+    echo "Mono crashed before the summary of $name; it runs once more."
+    pkill -f "$PWD/stubs/DataServer/" || true
+  done
   if [ -z "$summary" ]; then failed=$((failed + 1)); continue; fi
   read -r total errors fails skipped <<<"$(echo "$summary" | grep -oE '[0-9]+' | tr '\n' ' ')"
   passed=$((passed + total - errors - fails - skipped))
