@@ -196,10 +196,10 @@ Partial Public Class XLLModule1
                 If String.IsNullOrEmpty(Country) Then
                     Country = CountryCode.US.ToString
                 Else
-                    ' Any input whose upper-case text contains "IN" selects IN. That covers
-                    ' "India" and "in", but also names such as "China". Every other non-empty
-                    ' value falls back to US, so only these two country codes ever reach the URL.
-                    If Country.ToUpper.Contains(CountryCode.IN.ToString) Or Country.ToUpper.Contains("INDIA") Then
+                    ' The code "IN" in any case, or any text containing "India", selects IN. Every
+                    ' other non-empty value falls back to US, so only these two country codes ever
+                    ' reach the URL.
+                    If Country.Trim.ToUpper = CountryCode.IN.ToString Or Country.ToUpper.Contains("INDIA") Then
                         Country = CountryCode.IN.ToString
                     Else
                         Country = CountryCode.US.ToString
@@ -271,11 +271,11 @@ Partial Public Class XLLModule1
                     End If
                 End If
 
-                ' Same country rule as in opt_UnusualOptionVolScanEOD, so "China" also maps to IN.
+                ' Same country rule as in opt_UnusualOptionVolScanEOD.
                 If String.IsNullOrEmpty(Country) Then
                     Country = CountryCode.US.ToString
                 Else
-                    If Country.ToUpper.Contains(CountryCode.IN.ToString) Or Country.ToUpper.Contains("INDIA") Then
+                    If Country.Trim.ToUpper = CountryCode.IN.ToString Or Country.ToUpper.Contains("INDIA") Then
                         Country = CountryCode.IN.ToString
                     Else
                         Country = CountryCode.US.ToString
@@ -339,7 +339,7 @@ Partial Public Class XLLModule1
                 If String.IsNullOrEmpty(Country) Then
                     Country = CountryCode.US.ToString
                 Else
-                    If Country.ToUpper.Contains(CountryCode.IN.ToString) Or Country.ToUpper.Contains("INDIA") Then
+                    If Country.Trim.ToUpper = CountryCode.IN.ToString Or Country.ToUpper.Contains("INDIA") Then
                         Country = CountryCode.IN.ToString
                     Else
                         Country = CountryCode.US.ToString
@@ -389,7 +389,7 @@ Partial Public Class XLLModule1
                 If String.IsNullOrEmpty(Country) Then
                     Country = CountryCode.US.ToString
                 Else
-                    If Country.ToUpper.Contains(CountryCode.IN.ToString) Or Country.ToUpper.Contains("INDIA") Then
+                    If Country.Trim.ToUpper = CountryCode.IN.ToString Or Country.ToUpper.Contains("INDIA") Then
                         Country = CountryCode.IN.ToString
                     Else
                         Country = CountryCode.US.ToString
@@ -468,7 +468,7 @@ Partial Public Class XLLModule1
                 If String.IsNullOrEmpty(Country) Then
                     Country = CountryCode.US.ToString
                 Else
-                    If Country.ToUpper.Contains(CountryCode.IN.ToString) Or Country.ToUpper.Contains("INDIA") Then
+                    If Country.Trim.ToUpper = CountryCode.IN.ToString Or Country.ToUpper.Contains("INDIA") Then
                         Country = CountryCode.IN.ToString
                     Else
                         Country = CountryCode.US.ToString
@@ -511,7 +511,7 @@ Partial Public Class XLLModule1
                 If String.IsNullOrEmpty(Country) Then
                     Country = CountryCode.US.ToString
                 Else
-                    If Country.ToUpper.Contains(CountryCode.IN.ToString) Or Country.ToUpper.Contains("INDIA") Then
+                    If Country.Trim.ToUpper = CountryCode.IN.ToString Or Country.ToUpper.Contains("INDIA") Then
                         Country = CountryCode.IN.ToString
                     Else
                         Country = CountryCode.US.ToString
@@ -554,7 +554,7 @@ Partial Public Class XLLModule1
                 If String.IsNullOrEmpty(Country) Then
                     Country = CountryCode.US.ToString
                 Else
-                    If Country.ToUpper.Contains(CountryCode.IN.ToString) Or Country.ToUpper.Contains("INDIA") Then
+                    If Country.Trim.ToUpper = CountryCode.IN.ToString Or Country.ToUpper.Contains("INDIA") Then
                         Country = CountryCode.IN.ToString
                     Else
                         Country = CountryCode.US.ToString
@@ -596,7 +596,7 @@ Partial Public Class XLLModule1
                 If String.IsNullOrEmpty(Country) Then
                     Country = CountryCode.US.ToString
                 Else
-                    If Country.ToUpper.Contains(CountryCode.IN.ToString) Or Country.ToUpper.Contains("INDIA") Then
+                    If Country.Trim.ToUpper = CountryCode.IN.ToString Or Country.ToUpper.Contains("INDIA") Then
                         Country = CountryCode.IN.ToString
                     Else
                         Country = CountryCode.US.ToString
