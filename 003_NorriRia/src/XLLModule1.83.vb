@@ -274,12 +274,12 @@ Partial Public Class XLLModule1
         Public Shared Function SMA1(ByVal Days As Integer, ByVal Data As Object)
 
             Dim MyRange As System.Array = AnySeriesDoubleData(Data)
-            Dim MyArray(MyRange.GetUpperBound(0)) As Double
+            Dim MyArray(MyRange.GetLength(0) - 1) As Double
 
             'copying data
-            For i As Integer = 0 To UBound(MyRange)
+            For i As Integer = 0 To UBound(MyArray)
                 ' Only the first column is read, even when four columns are passed.
-                MyArray(i) = MyRange.GetValue(i, 0)
+                MyArray(i) = MyRange.GetValue(i + MyRange.GetLowerBound(0), MyRange.GetLowerBound(1))
             Next
 
             ' TA-Lib works from index 0 forward; reversing before and after keeps the output in
@@ -298,10 +298,10 @@ Partial Public Class XLLModule1
 
             ' The output holds count minus lookback values. With 20 inputs and period 5 the
             ' lookback is 4, so 16 averages.
-            Dim OutArray(UBound(MyRange) - Core.SmaLookback(Interval)) As Double
+            Dim OutArray(UBound(MyArray) - Core.SmaLookback(Interval)) As Double
             ' The two -10 literals fill TA-Lib's ByRef output begin index and element count, so
             ' those results are discarded.
-            Dim res = Core.Sma(0, UBound(MyRange), MyArray, Interval, -10, -10,
+            Dim res = Core.Sma(0, UBound(MyArray), MyArray, Interval, -10, -10,
                            OutArray)
             If res <> Core.RetCode.Success Then Throw New ArgumentException("SMA could not be calculated: " & res.ToString())
 
