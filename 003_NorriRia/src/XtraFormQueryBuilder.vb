@@ -20,6 +20,10 @@ Public Class XtraFormQueryBuilder
         Dim webControl = New EO.WinForm.WebControl()
         webControl.WebView = e.WebView
         AddHandler webControl.WebView.DownloadCompleted, AddressOf webView1_DownloadCompleted
+        AddHandler webControl.WebView.Closed, Sub(s, args)
+                                                  RemoveHandler e.WebView.DownloadCompleted, AddressOf webView1_DownloadCompleted
+                                                  webControl.Dispose()
+                                              End Sub
         ' Accepting lets the new view load instead of being cancelled.
         e.Accepted = True
     End Sub

@@ -95,6 +95,7 @@ namespace EO.WebBrowser
         public event EventHandler<RequestPermissionEventArgs> RequestPermissions;
         public event EventHandler<NewWindowEventArgs> NewWindow;
         public event EventHandler<DownloadEventArgs> DownloadCompleted;
+        public event EventHandler Closed;
 #pragma warning restore CS0067
 
         /// <summary>Setting a non-empty URL loads it.</summary>
