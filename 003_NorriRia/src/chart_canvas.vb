@@ -48,7 +48,7 @@ Public Class chart_canvas
                 ' Column 0 holds the date. For the multi-year types, only columns whose last six
                 ' characters are "-Close" get a series; for example, "ABC-Close" is kept and
                 ' "ABC-Open" is skipped.
-                If CInt(chart_Type_Val) >= 3 AndAlso (Mid(stockvaluesdt.Columns(iii).ColumnName, Len(stockvaluesdt.Columns(iii).ColumnName) - 5) = "-Close" = False And CInt(chart_Type_Val) >= 3) Then
+                If CInt(chart_Type_Val) >= 3 AndAlso (stockvaluesdt.Columns(iii).ColumnName.EndsWith("-Close", StringComparison.Ordinal) = False And CInt(chart_Type_Val) >= 3) Then
                     Continue For
                 End If
                 Dim series1 As New DevExpress.XtraCharts.Series(stockvaluesdt.Columns(iii).ColumnName, DevExpress.XtraCharts.ViewType.Line)
@@ -168,12 +168,13 @@ Public Class chart_canvas
     ''' temp.jpg is overwritten on every share.
     ''' </summary>
     Private Sub ToolStripButton1_Click_1(sender As Object, e As EventArgs) Handles ToolStripButton1.Click
-        Dim bmp = New Bitmap(SplitContainer1.Panel2.Width, SplitContainer1.Panel2.Height)
+        Using bmp = New Bitmap(SplitContainer1.Panel2.Width, SplitContainer1.Panel2.Height)
         Using g = Graphics.FromImage(bmp)
             g.CopyFromScreen(Me.PointToScreen(New Point(0, SplitContainer1.Panel1.Height)), New Point(0, 0), New Size(SplitContainer1.Panel2.Width, SplitContainer1.Panel2.Height))
         End Using
 
         bmp.Save(XLLModule1.XLLContainer.GetTempFolder() & "\temp.jpg")
+        End Using
         ' which_social_media is set before the share form is created.
         publicvars.which_social_media = "Twitter"
         Dim ashareform As New frm_text_social
@@ -181,12 +182,13 @@ Public Class chart_canvas
     End Sub
 
     Private Sub ToolStripButton2_Click_1(sender As Object, e As EventArgs) Handles ToolStripButton2.Click
-        Dim bmp = New Bitmap(SplitContainer1.Panel2.Width, SplitContainer1.Panel2.Height)
+        Using bmp = New Bitmap(SplitContainer1.Panel2.Width, SplitContainer1.Panel2.Height)
         Using g = Graphics.FromImage(bmp)
             g.CopyFromScreen(Me.PointToScreen(New Point(0, SplitContainer1.Panel1.Height)), New Point(0, 0), New Size(SplitContainer1.Panel2.Width, SplitContainer1.Panel2.Height))
         End Using
 
         bmp.Save(XLLModule1.XLLContainer.GetTempFolder() & "\temp.jpg")
+        End Using
         publicvars.which_social_media = "Stocktwits"
         Dim ashareform As New frm_text_social
         ashareform.Show()
