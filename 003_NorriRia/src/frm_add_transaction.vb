@@ -71,29 +71,29 @@ Public Class frm_add_transaction
         ' Both created_date and updated_date receive the Unix timestamp of today.
         strDate = XLLModule1.XLLContainer.DateTimeToUnixTimestamp(Today())
         Try
-            If ComboBoxEdit2.SelectedItem <> "" And ComboBoxEdit3.SelectedItem <> Nothing And CommissionTextEdit.Text <> Nothing And PriceTextEdit.Text <> Nothing And CommissionTextEdit.Text <> Nothing And TaxTextEdit.Text <> PortfolioTextEdit.Text And DateDateEdit.Text <> Nothing Then
+            If ComboBoxEdit2.SelectedItem <> "" And ComboBoxEdit3.SelectedItem <> Nothing And CommissionTextEdit.Text <> Nothing And PriceTextEdit.Text <> Nothing And QuantiyTextEdit.Text <> Nothing And TaxTextEdit.Text <> Nothing And PortfolioTextEdit.Text <> Nothing And DateDateEdit.Text <> Nothing Then
 
                 Dim str As String = ""
                 Dim currency_id As String = ""
                 Dim sql As Object
-                sql = "select currency_id from currency_detail where base_currency='" & ComboBoxEdit2.EditValue & "'"
+                sql = "select currency_id from currency_detail where base_currency='" & Replace(ComboBoxEdit2.EditValue & "", "'", "''") & "'"
                 ' The ids go into the INSERT unquoted, so each lookup must yield a numeric value.
                 currency_id = AddinModule.CurrentInstance.RunDBReturnValue_local(sql, "")
 
                 Dim transaction_type_id As String = ""
-                Dim sql1 As String = "select transaction_type_id from p_transaction_type_detail where transaction_type='" + ComboBoxEdit3.EditValue & "'"
+                Dim sql1 As String = "select transaction_type_id from p_transaction_type_detail where transaction_type='" & Replace(ComboBoxEdit3.EditValue & "", "'", "''") & "'"
                 transaction_type_id = AddinModule.CurrentInstance.RunDBReturnValue_local(sql1, "")
 
                 Dim user_portfolio_id As String = ""
-                ' Only the first row with this portfolio name is used.
-                Dim sql2 As String = "Select user_portfolio_id from p_user_portfolio_detail where portfolio_name='" & Replace(PortfolioTextEdit.EditValue & "", "'", "''") & "' Limit 1;"
+                ' Only the first row with this portfolio name for the current user is used.
+                Dim sql2 As String = "Select p.user_portfolio_id from p_user_portfolio_detail as p , user_detail as ud where ud.user_id=p.user_id and ud.user_name='" & Replace(My.Settings.UserName, "'", "''") & "' and p.portfolio_name='" & Replace(PortfolioTextEdit.EditValue & "", "'", "''") & "' Limit 1;"
                 user_portfolio_id = AddinModule.CurrentInstance.RunDBReturnValue_local(sql2, "")
 
                 ' The transaction date is stored as a Unix timestamp, so the editor must hold a
                 ' date.
                 Dim snappedtime As Integer = XLLModule1.XLLContainer.DateTimeToUnixTimestamp(DateDateEdit.EditValue)
 
-                str = "INSERT INTO p_transaction_detail(user_portfolio_id, currency_id, transaction_type_id, ticker_symbol, buyorsellprice,commission, tax, amount, created_date, updated_date, quantity, transaction_date) VALUES (" & user_portfolio_id & ", " & currency_id & ", " & transaction_type_id & ",'" & Replace(SymbolTextEdit.EditValue & "", "'", "''") & "'," & PriceTextEdit.EditValue & "," & CommissionTextEdit.EditValue & "," & TaxTextEdit.EditValue & "," & AmountTextEdit.EditValue & "," & strDate & ", " & strDate & "," & QuantiyTextEdit.EditValue & "," & snappedtime & ")"
+                str = "INSERT INTO p_transaction_detail(user_portfolio_id, currency_id, transaction_type_id, ticker_symbol, buyorsellprice,commission, tax, amount, created_date, updated_date, quantity, transaction_date) VALUES (" & user_portfolio_id & ", " & currency_id & ", " & transaction_type_id & ",'" & Replace(SymbolTextEdit.EditValue & "", "'", "''") & "'," & CDbl(PriceTextEdit.EditValue).ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & CDbl(CommissionTextEdit.EditValue).ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & CDbl(TaxTextEdit.EditValue).ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & CDbl(AmountTextEdit.EditValue).ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & strDate & ", " & strDate & "," & CDbl(QuantiyTextEdit.EditValue).ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & snappedtime & ")"
                 AddinModule.CurrentInstance.RunDB_local(str, "")
             Else
                 MsgBox("Check values...", MsgBoxStyle.SystemModal, "NorriRia")
