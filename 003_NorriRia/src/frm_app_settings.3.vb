@@ -173,8 +173,10 @@ Partial Public Class frm_app_settings
         System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Tls12
 
         Dim req As System.Net.WebRequest = System.Net.WebRequest.Create("https://www.vendor.example/donotdelete.txt")
-        Dim reader As New System.IO.StreamReader(req.GetResponse().GetResponseStream())
-        Dim apiUrl As String = reader.ReadToEnd()
+        Dim apiUrl As String
+        Using resp As System.Net.WebResponse = req.GetResponse(), reader As New System.IO.StreamReader(resp.GetResponseStream())
+            apiUrl = reader.ReadToEnd()
+        End Using
 
         ' On a mismatch, the downloaded text replaces main_url_for_api only after the user
         ' confirms. This handler does not call My.Settings.Save.
@@ -212,7 +214,7 @@ Partial Public Class frm_app_settings
         _userName = bt_barchartu.EditValue
         _password = bt_barchartp.EditValue
 
-        Dim url As String = String.Format("{0}?username={1}&password={2}", LoginBaseUrl, _userName, _password)
+        Dim url As String = String.Format("{0}?username={1}&password={2}", LoginBaseUrl, System.Web.HttpUtility.UrlEncode(_userName), System.Web.HttpUtility.UrlEncode(_password))
         ddfplus.Connection.Properties("streamingversion") = "3"
         ddfplus.Connection.Mode = ddfplus.ConnectionMode.Streaming
         ddfplus.Connection.Username = _userName
@@ -220,7 +222,7 @@ Partial Public Class frm_app_settings
         ' OpenURL returns an empty string on a web error, so a failed lookup falls back to
         ' DefaultServer.
         ddfplus.Connection.Server = OpenURL(url)
-        If (ddfplus.Connection.Server.Length < 5) Then
+        If (ddfplus.Connection.Server.Length < 17) Then
             ddfplus.Connection.Server = DefaultServer
         Else
             ' The server name is what follows the first 17 characters of the reply, cut at the
@@ -236,9 +238,11 @@ Partial Public Class frm_app_settings
         ' call.
         url = HistoryUrl("MSFT", "daily", 1, 1)
         Dim result As String = OpenURL(url).Replace(vbCrLf, "")
-        ' Only these two phrases count as failure. Any other reply, including the empty string
-        ' OpenURL returns on a web error, is reported as success.
-        If result.ToLower().Contains("invalid username/password") Or result.ToLower().Contains("login failed") Then
+        ' An empty reply, which OpenURL returns on a web error, and these two phrases count as
+        ' failure. Any other reply is reported as success.
+        If result = "" Then
+            MsgBox("Could not connect to the server. Please check your connection and try again.", MsgBoxStyle.Critical, "NorriRia")
+        ElseIf result.ToLower().Contains("invalid username/password") Or result.ToLower().Contains("login failed") Then
             MsgBox("Authentication failed. Please check your username and password.", MsgBoxStyle.Critical, "NorriRia")
         Else
             MsgBox("Authentication successful!", MsgBoxStyle.Information, "NorriRia")
@@ -591,6 +595,8 @@ Partial Public Class frm_app_settings
             My.Settings.qm_show_data_replace_warning = False
         End If
         My.Settings.Save()
+        _applicationOptions.QuoteMediaDataReplacementWarning = CheckEdit_QM_Data_Replace_Warning.Checked
+        _applicationOptions.Save(Nothing)
     End Sub
 
     Private Sub SimpleButton7_Click(sender As Object, e As EventArgs) Handles SimpleButton7.Click
