@@ -135,9 +135,11 @@ Partial Public Class frm_app_settings
             Dim endpoint = _applicationOptions.ChatGPTEndpoint
             Dim model = _applicationOptions.ChatGPTModel
 
-            ' Any exception from the check is caught here and nothing is shown.
+            ' Any exception from the check is caught here, logged and shown to the user.
             Chatgpt.CheckConnection(APIKey, endpoint, model)
         Catch ex As Exception
+            Logging.LogMessageToFile(ex, Nothing)
+            MsgBox("Connection test failed: " & ex.Message, MsgBoxStyle.Exclamation, "NorriRia")
         End Try
     End Sub
 
@@ -176,7 +178,7 @@ Partial Public Class frm_app_settings
 
                 Dim content As String = Await response.Content.ReadAsStringAsync()
                 ' Split the content by new lines for successful responses
-                model = content.Split(New String() {Environment.NewLine}, StringSplitOptions.None).ToList()
+                model = content.Split(New String() {vbCrLf, vbLf, vbCr}, StringSplitOptions.RemoveEmptyEntries).ToList()
             Catch ex As Exception
             End Try
         End Using
