@@ -20,14 +20,14 @@ Public Class frm_candle_chart
         Dim rnum2 As New Random
         ' The upper bound is exclusive, so this yields 9 to 14.
         Dim myrand As Integer = rnum2.Next(9, 15) '9=Light Blue, 14=Yellow
-        ' &HFF000000 is a negative Integer literal. Adding it to the 24-bit QBColor value sets the
-        ' alpha byte to 255, so the color is opaque.
-        Return Color.FromArgb(QBColor(myrand) + &HFF000000)
+        ' QBColor gives a Win32 color value with red in the low byte. FromWin32 reads it in that
+        ' order and returns an opaque color.
+        Return ColorTranslator.FromWin32(QBColor(myrand))
     End Function
     Function RandomQBColorFont() As Color
         Dim rnum2 As New Random
         Dim myrand As Integer = rnum2.Next(0, 5) '0 to 4 uses dark colors
-        Return Color.FromArgb(QBColor(myrand) + &HFF000000)
+        Return ColorTranslator.FromWin32(QBColor(myrand))
     End Function
     Private Sub SimpleButton1_Click(sender As Object, e As EventArgs)
         Dim f As New frm_add_symbols
@@ -273,7 +273,7 @@ Public Class frm_candle_chart
         Next i
 
         'where to put the new series
-        Dim new_series_pane As Integer = 0
+        Dim new_series_pane As Integer = 1
         If My.Settings.cdlPanelAsk = True Then
             Dim q As String
             Try
@@ -287,6 +287,7 @@ Public Class frm_candle_chart
         If new_series_pane = 1 Then
             Dim w As Integer = ch1.Series.Add(ser1)
         Else
+            ch1.Series.Add(ser1)
         End If
     End Sub
 
@@ -473,7 +474,7 @@ Public Class frm_candle_chart
             Next i
 
             'where to put the new series
-            Dim new_series_pane As Integer = 0
+            Dim new_series_pane As Integer = 1
             If My.Settings.cdlPanelAsk = True Then
                 Dim q As String
                 Try
@@ -485,10 +486,11 @@ Public Class frm_candle_chart
                 End Try
             End If
 
-            ' Only the value 1 adds the series to the chart.
+            ' Every answer adds the series to the chart.
             If new_series_pane = 1 Then
                 Dim w As Integer = ch1.Series.Add(ser1)
             Else
+                ch1.Series.Add(ser1)
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -654,6 +656,7 @@ Public Class frm_candle_chart
         ' Each capture overwrites the same file in the temp folder. The file is written before the
         ' sharing form opens.
         bmp.Save(XLLContainer.GetTempFolder() & "\temp.jpg")
+        bmp.Dispose()
 
         ' The target site reaches frm_text_social through a shared variable, so it is set before
         ' the form is created.
@@ -671,6 +674,7 @@ Public Class frm_candle_chart
             g.CopyFromScreen(Me.PointToScreen(New Point(0, Me.SplitContainer1.Panel1.Height)), New Point(0, 0), New System.Drawing.Size(Me.SplitContainer1.Panel2.Width, Me.SplitContainer1.Panel2.Height))
         End Using
         bmp.Save(XLLContainer.GetTempFolder() & "\temp.jpg")
+        bmp.Dispose()
 
         publicvars.which_social_media = "Stocktwits"
         Dim f2 As New frm_text_social
