@@ -25,7 +25,7 @@ Public Class frm_lists
             ' sorted by Name.
             public_screens_grid.DataSource = dv.ToTable()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Public Class SimpleUserData
