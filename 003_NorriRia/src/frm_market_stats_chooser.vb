@@ -46,6 +46,7 @@ Public Class frm_market_stats_chooser
             Me.GridView1.Columns(0).Visible = False
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 
@@ -66,6 +67,7 @@ Public Class frm_market_stats_chooser
 
             Me.Hide()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 
