@@ -83,7 +83,7 @@ Public Class frm_preset_filter
 
     Private Function GetPresetName(defaultName As String) As String
         ' load from input box
-        If cbePresetName.SelectedIndex = _addNewScreenIndex Then
+        If cbePresetName.SelectedIndex = _addNewScreenIndex OrElse String.IsNullOrEmpty(cbePresetName.SelectedItem) Then
             Dim str As New XtraInputBoxArgs
             str.Prompt = "Please enter the Screen name:"
             str.Caption = "Enter Screen name"
@@ -113,22 +113,22 @@ Public Class frm_preset_filter
 
         Dim fileName = GetPresetFileName(presetName)
 
-        ' The writer below appends, so leftover content would put two JSON documents in one file
-        ' and break loading.
-        If IO.File.Exists(fileName) Then
-            IO.File.Delete(fileName)
-        End If
-
         ' Write to this text file.
         SaveGridOrder(_preset)
         Try
-            Using writeFile As IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter(fileName, True)
+            ' The content is written to a separate file first and then copied over the screen file,
+            ' so the existing screen stays intact if serialization or writing fails.
+            Dim tempFileName As String = IO.Path.Combine(GetTempFolder(), "tmp_" & IO.Path.GetFileName(fileName))
+            Using writeFile As IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter(tempFileName, False)
                 Dim jsonText As String = JsonConvert.SerializeObject(_preset, Formatting.Indented)
                 writeFile.WriteLine(jsonText)
                 writeFile.Close()
             End Using
+            IO.File.Copy(tempFileName, fileName, True)
+            IO.File.Delete(tempFileName)
         Catch ex As Exception
             MsgBox(ex.Message)
+            Exit Sub
         End Try
 
         ' The selection still reflects the choice made before saving, which decides between
