@@ -73,7 +73,7 @@ Partial Public Class frm_screener_options
         StrikeComboBoxEdit.SelectedIndex = 0
     End Sub
     Private Sub InitCheckedComboBoxEdit(Of TColumnType)(control As DevExpress.XtraEditors.CheckedComboBoxEdit, columnName As String)
-        Dim items As String() = _tableData.AsEnumerable.Select(Function(r) DirectCast(r(columnName), TColumnType)).Distinct.ToArray.
+        Dim items As String() = _tableData.AsEnumerable.Select(Function(r) r.Field(Of TColumnType)(columnName)).Distinct.ToArray.
                                      OrderBy(Function(x) x).Select(Function(t) t.ToString).ToArray
         InitCheckedComboBoxEdit(control, items)
     End Sub
