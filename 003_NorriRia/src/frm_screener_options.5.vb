@@ -85,9 +85,10 @@ Partial Public Class frm_screener_options
             filter.RemoveZeroFilter = Me.RemoveZeroContractsCheckEdit.Checked
 
             Dim view As DevExpress.XtraGrid.Views.Base.ColumnView = GridView1
-            Dim frm_fil = New frm_preset_filter(filter, Me, GridView1)
-            frm_fil.StartPosition = FormStartPosition.CenterParent
-            frm_fil.ShowDialog()
+            Using frm_fil = New frm_preset_filter(filter, Me, GridView1)
+                frm_fil.StartPosition = FormStartPosition.CenterParent
+                frm_fil.ShowDialog()
+            End Using
 
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -95,6 +96,7 @@ Partial Public Class frm_screener_options
     End Sub
 
     Private Sub SimpleButton2_Click(sender As Object, e As EventArgs) Handles SimpleButton2.Click
+        Dim oSplash As DevExpress.XtraSplashScreen.SplashScreenManager = Nothing
         Try
             Dim freeSheetName As String = ExcelHelper.GetFreeSheetName("Option Scanner Data")
 
@@ -111,7 +113,8 @@ Partial Public Class frm_screener_options
                         Exit Sub
                     End If
 
-                    ' With no new sheet, the data starts at the first cell of the active sheet.
+                    ' With no new sheet, the data starts one row below and one column right of the
+                    ' active cell.
                     ExcelHelper.MoveActiveCellTo(1, 1)
 
                 Case "Ask"
@@ -130,7 +133,7 @@ Partial Public Class frm_screener_options
             End Select
 
             ' Add splash screen
-            Dim oSplash As New DevExpress.XtraSplashScreen.SplashScreenManager(Me, GetType(SplashScreen1), True, True)
+            oSplash = New DevExpress.XtraSplashScreen.SplashScreenManager(Me, GetType(SplashScreen1), True, True)
             oSplash.SendCommand(SplashScreen1.SplashScreenCommand.SetCaption, "This action may take some time, please wait...")
 
             'Export this table to active sheet
@@ -140,6 +143,9 @@ Partial Public Class frm_screener_options
             oSplash.CloseWaitForm()
 
         Catch exp As Exception
+            If oSplash IsNot Nothing AndAlso oSplash.IsSplashFormVisible Then
+                oSplash.CloseWaitForm()
+            End If
             Logging.LogMessageToFile(exp, Nothing)
             MsgBox($"Cannot export data to Excel: {Environment.NewLine}{exp.Message}", , "Add-in error")
             Return

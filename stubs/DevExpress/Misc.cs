@@ -59,6 +59,7 @@ namespace DevExpress.XtraSplashScreen
             form.Refresh();
         }
         public int ClosingDelay { get; set; }
+        public bool IsSplashFormVisible => form != null;
         public void CloseWaitForm() { if (form != null) { form.Close(); form.Dispose(); form = null; } }
         public void SendCommand(Enum cmd, object arg) { (form as SplashScreen)?.ProcessCommand(cmd, arg); form?.Refresh(); }
     }
