@@ -94,6 +94,9 @@ Public Class frm_text_social
                         NorriRia.Common.AsyncWorker.EnsureSynchronizationContextExists()
                         Await AddinModule.CurrentInstance.PostStockTweet(msg, My.Settings.stk_twits_access_code, twt_img)
                     End If
+                Else
+                    NorriRia.Common.AsyncWorker.EnsureSynchronizationContextExists()
+                    Await AddinModule.CurrentInstance.PostStockTweet(test_to_post.Text, My.Settings.stk_twits_access_code)
                 End If
 
                 MsgBox("Posted", MsgBoxStyle.SystemModal, "NorriRia")
