@@ -34,8 +34,10 @@ Public Class frm_web_chart
             WebView2.LoadUrl(WebChartURL)
 
         End If
-        Me.SplitContainer1.Panel1.Show()
-        WebView2.LoadUrl(WebChartURL)
+        If Strings.Right(WebChartURL, 6) <> "stocks" AndAlso Strings.Right(WebChartURL, 13) <> "businessquant" Then
+            Me.SplitContainer1.Panel1.Show()
+            WebView2.LoadUrl(WebChartURL)
+        End If
     End Sub
 
     Private Sub TwitterToolStripMenuItem_Click(sender As Object, e As EventArgs)
@@ -116,6 +118,7 @@ Public Class frm_web_chart
 
         ' Save a temporary image file.
         bm.Save(XLLModule1.XLLContainer.GetTempFolder & "\" & "temp.jpg")
+        bm.Dispose()
 
         ' The chosen network goes into shared state rather than being passed to frm_text_social.
         which_social_media = "Twitter"
@@ -133,6 +136,7 @@ Public Class frm_web_chart
 
         ' Save a temporary image file.
         bm.Save(XLLModule1.XLLContainer.GetTempFolder & "\" & "temp.jpg")
+        bm.Dispose()
 
         which_social_media = "Stocktwits"
         Dim frm As New frm_text_social
