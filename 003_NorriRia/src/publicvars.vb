@@ -708,14 +708,15 @@ Module publicvars
                 ' The t value changes every second, making each request URL distinct so an HTTP
                 ' cache cannot answer with an earlier copy.
                 Dim urlapipath As String = If(System.Configuration.ConfigurationManager.AppSettings("NorriRia.ConfigFileUrl"), "https://config.example/new+folder/donotdelete.txt") & "?t=" & DateTime.Now.ToLocalTime
-                Dim webClientapi As New Net.WebClient()
-                Dim streamapi As StreamReader = New StreamReader(webClientapi.OpenRead(urlapipath))
-                ' The whole response, including any trailing newline, becomes the base address,
-                ' and the next line appends a path to it directly. For example, a file holding
-                ' "X/" leads to a request for "X/urlstringfordatabase", so the stored text must
-                ' end with a separator.
-                _mainurlforapisetting = streamapi.ReadToEnd()
-                streamapi.Close()
+                Using webClientapi As New Net.WebClient()
+                    Using streamapi As StreamReader = New StreamReader(webClientapi.OpenRead(urlapipath))
+                        ' The whole response, including any trailing newline, becomes the base address,
+                        ' and the next line appends a path to it directly. For example, a file holding
+                        ' "X/" leads to a request for "X/urlstringfordatabase", so the stored text must
+                        ' end with a separator.
+                        _mainurlforapisetting = streamapi.ReadToEnd()
+                    End Using
+                End Using
 
 
                 _databaseConnectionString = Common.WebRequestHelper.GetShortString(_mainurlforapisetting & "urlstringfordatabase")
@@ -732,10 +733,11 @@ Module publicvars
             Try
 
                 Dim urlapipath As String = If(System.Configuration.ConfigurationManager.AppSettings("NorriRia.ConfigFileUrl"), "https://config.example/new+folder/donotdelete.txt") & "?t=" & DateTime.Now.ToLocalTime
-                Dim webClientapi As New Net.WebClient()
-                Dim streamapi As StreamReader = New StreamReader(webClientapi.OpenRead(urlapipath))
-                _mainurlforapisetting = streamapi.ReadToEnd()
-                streamapi.Close()
+                Using webClientapi As New Net.WebClient()
+                    Using streamapi As StreamReader = New StreamReader(webClientapi.OpenRead(urlapipath))
+                        _mainurlforapisetting = streamapi.ReadToEnd()
+                    End Using
+                End Using
 
 
                 _databaseConnectionString = Common.WebRequestHelper.GetShortString(_mainurlforapisetting & "urlstringfordatabase")
