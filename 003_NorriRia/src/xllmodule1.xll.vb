@@ -143,18 +143,22 @@ Friend Partial Class XLLContainer
                     Barchart.DisconnectBarchart()
                 End If
             End If
-            AddinModule.CurrentInstance.ExcelApp.CalculateFull()
-            ' Backward compatibility - need to do it here to force Excel engine to recalculate functions 
-            If (Barchart.IsActive) Then
-                If (Barchart.RTDIsActive = True) Then
-                    Barchart.ConnectBarchart()
+            Try
+                AddinModule.CurrentInstance.ExcelApp.CalculateFull()
+            Finally
+                ' Backward compatibility - need to do it here to force Excel engine to recalculate functions 
+                If (Barchart.IsActive) Then
+                    If (Barchart.RTDIsActive = True) Then
+                        Barchart.ConnectBarchart()
+                    End If
                 End If
-            End If
+            End Try
         Catch ex As Exception
             Call Logging.LogMessageToFile(ex, Nothing)
+            Return "Refresh failed"
         Finally
             ' Also reset here so an exception cannot leave the flag set. An exception is logged
-            ' and the function still returns "Done".
+            ' and the function returns "Refresh failed".
             PublicVars.RefreshingData = False
         End Try
         Return "Done"
@@ -182,7 +186,7 @@ Friend Partial Class XLLContainer
                         ss += IIf(p.ParameterName Is Nothing, "", p.ParameterName) + ";"
                     Next
                     ' Removes the trailing separator added after the last parameter.
-                    ss = ss.Substring(0, ss.Length - 1)
+                    If ss.Length > 0 Then ss = ss.Substring(0, ss.Length - 1)
                     ss = ss.Length.ToString + "=" + ss
                 End If
             End If
@@ -204,7 +208,7 @@ Friend Partial Class XLLContainer
                     For Each p As AddinExpress.MSO.ADXExcelParameterDescriptor In AdxM.ParameterDescriptors
                         ss += IIf(p.Description Is Nothing, "", p.Description) + ";"
                     Next
-                    ss = ss.Substring(0, ss.Length - 1)
+                    If ss.Length > 0 Then ss = ss.Substring(0, ss.Length - 1)
                     ss = ss.Length.ToString + "=" + ss
                 End If
             End If
