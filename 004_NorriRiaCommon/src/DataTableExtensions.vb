@@ -11,10 +11,11 @@ Public Module DataTableExtensions
 
     For Each row As DataRow In dataTable.Rows
 
-      Dim value As T = CType(Convert.ChangeType(row.Field(Of String)(columnName), GetType(T)), T)
-      row.SetField(columnName, value)
+      Dim cell As String = row.Field(Of String)(columnName)
+      Dim values As Object() = row.ItemArray
+      values(dataTable.Columns(columnName).Ordinal) = If(cell Is Nothing, CObj(DBNull.Value), Convert.ChangeType(cell, GetType(T)))
 
-      newDataTable.ImportRow(row)
+      newDataTable.Rows.Add(values)
 
     Next
 
@@ -35,23 +36,25 @@ Public Module DataTableExtensions
     Dim newDataTable As DataTable
 
     newDataTable = dataTable.Clone()
+    newDataTable.Columns(columnName).DataType = GetType(DateTime)
     newDataTable.Columns(columnName).DefaultValue = CType(Nothing, T)
 
     For Each row As DataRow In dataTable.Rows
     
+      Dim values As Object() = row.ItemArray
       If maxlength > 10 Then
         
-        Dim result = Convert.ToDateTime(row.Field(Of DateTime)(columnName))
-        row.SetField(columnName, result)
+        Dim result = Convert.ToDateTime(row.Field(Of String)(columnName))
+        values(dataTable.Columns(columnName).Ordinal) = result
       Else
         
-        Dim result = Convert.ToDateTime(row.Field(Of DateTime)(columnName))
-        row.SetField(columnName, result)
+        Dim result = Convert.ToDateTime(row.Field(Of String)(columnName)).Date
+        values(dataTable.Columns(columnName).Ordinal) = result
       End If
       
       
       
-      newDataTable.ImportRow(row)
+      newDataTable.Rows.Add(values)
 
     Next
 
