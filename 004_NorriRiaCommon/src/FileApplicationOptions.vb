@@ -284,7 +284,7 @@ Public Class FileApplicationOptions
 	Public Event OptionsChanged As IApplicationOptions.OptionsChangedDelegate Implements IApplicationOptions.OptionsChanged
 
 	Public Sub Save(Optional ByVal filePath As String = Nothing) Implements IApplicationOptions.Save
-		' Load can leave _options as Nothing. In that case nothing is written.
+		' If _options is Nothing, nothing is written.
 		If _options Is Nothing Then Return
 
 		' A path given here becomes the default for later Save and Load calls.
@@ -328,7 +328,7 @@ Public Class FileApplicationOptions
 							Dim content = reader.ReadToEnd()
 							' JSON keys match OptionsModel property names. Keys absent from
 							' the file keep the OptionsModel defaults.
-							_options = JsonConvert.DeserializeObject(Of OptionsModel)(content)
+							_options = If(JsonConvert.DeserializeObject(Of OptionsModel)(content), New OptionsModel())
 						End Using
 					End Using
 				Else
@@ -350,10 +350,11 @@ Public Class FileApplicationOptions
 		Try
 			' The timestamp query makes each request URL differ from the previous one.
 			Dim mainurlforapisettingFileUrl As String = If(System.Configuration.ConfigurationManager.AppSettings("NorriRia.ConfigFileUrl"), "https://files.example/tempdatafiles/new+folder/donotdelete.txt") & "?t=" & DateTime.Now.ToLocalTime()
-			Dim myWebClient = New WebClient()
-			Dim reader = New StreamReader(myWebClient.OpenRead(mainurlforapisettingFileUrl))
-			_mainurlforapisetting = reader.ReadToEnd
-			reader.Close()
+			Using myWebClient = New WebClient()
+				Using reader = New StreamReader(myWebClient.OpenRead(mainurlforapisettingFileUrl))
+					_mainurlforapisetting = reader.ReadToEnd
+				End Using
+			End Using
 			' The response text is used unchanged as a prefix, so any trailing newline in it
 			' becomes part of both the host and this request.
 			_databaseConnectionString = WebRequestHelper.GetShortString(_mainurlforapisetting & "urlstringfordatabase")
