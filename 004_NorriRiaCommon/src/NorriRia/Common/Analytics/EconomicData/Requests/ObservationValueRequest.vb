@@ -19,8 +19,8 @@ Namespace NorriRia.Common.Analytics.EconomicData.Requests
             Try
                 Dim data As String = GetDataString(_arguments)
                 Dim value As Double
-                ' Parsing uses the current culture's number format.
-                If Double.TryParse(data, value) Then
+                ' Parsing uses the invariant culture's number format.
+                If Double.TryParse(data, System.Globalization.NumberStyles.Float Or System.Globalization.NumberStyles.AllowThousands, System.Globalization.CultureInfo.InvariantCulture, value) Then
                     Return value
                 Else
                     Return "NA"
