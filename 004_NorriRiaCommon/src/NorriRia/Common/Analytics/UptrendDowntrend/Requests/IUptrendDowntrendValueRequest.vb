@@ -21,7 +21,7 @@ Namespace NorriRia.Common.Analytics.UptrendDowntrend.Requests
         ''' </summary>
         Public Function GetData(symbol As String) As String Implements IUptrendDowntrendValueRequest.GetData
 
-            Dim str As String = WebRequestHelper.GetShortString(String.Format("{0}b_ud_trend/{1}/signallast?u={2}", _
+            Dim str As String = WebRequestHelper.GetShortString(String.Format("{0}b_ud_trend/{1}/trendlast?u={2}", _
                                                                          _norriRiaHost, _
                                                                          symbol, _
                                                                          _norriRiaEncryptedUsername))
