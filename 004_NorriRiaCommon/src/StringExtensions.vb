@@ -16,12 +16,21 @@ Public Module StringExtensions
         Dim separators = " ,;()?!".ToCharArray
 
         Dim words() As String = text.Split(separators)
+        Dim sb As New StringBuilder
+        Dim pos As Integer = 0
         For Each word As String In words
             If word.StartsWith("http://", StringComparison.InvariantCultureIgnoreCase) OrElse word.StartsWith("https://", StringComparison.InvariantCultureIgnoreCase) Then
-                text = text.Replace(word, $"<a href='{word}'>{word}</a>")
+                sb.Append($"<a href='{word}'>{word}</a>")
+            Else
+                sb.Append(word)
+            End If
+            pos += word.Length
+            If pos < text.Length Then
+                sb.Append(text(pos))
+                pos += 1
             End If
         Next
-        Return text
+        Return sb.ToString()
 
     End Function
 
