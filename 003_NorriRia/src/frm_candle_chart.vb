@@ -95,7 +95,7 @@ Public Class frm_candle_chart
         Next i
 
         'where to put the new series
-        Dim new_series_pane As Integer = 0
+        Dim new_series_pane As Integer = 1
         If My.Settings.cdlPanelAsk = True Then
             Dim q As String
             Try
@@ -109,6 +109,7 @@ Public Class frm_candle_chart
         If new_series_pane = 1 Then
             Dim w As Integer = ch1.Series.Add(ser1)
         Else
+            ch1.Series.Add(ser1)
         End If
     End Sub
 
