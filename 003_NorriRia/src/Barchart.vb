@@ -272,7 +272,7 @@ Module Barchart
         Try
             If IsActive And RTDIsActive = False Then
                 Dim xmlDoc As Xml.XmlDocument = New System.Xml.XmlDocument()
-                xmlDoc.Load("http://" & If(System.Configuration.ConfigurationManager.AppSettings("NorriRia.DdfQuoteServer"), "qs01.ddfplus.com") & "/stream/quotes.jsx?username=" & _applicationOptions.BarChartUser & "&password=" & _applicationOptions.BarChartPassword & "&symbols=" & Symbols)
+                xmlDoc.Load("http://" & If(System.Configuration.ConfigurationManager.AppSettings("NorriRia.DdfQuoteServer"), "qs01.ddfplus.com") & "/stream/quotes.jsx?username=" & System.Web.HttpUtility.UrlEncode(_applicationOptions.BarChartUser) & "&password=" & System.Web.HttpUtility.UrlEncode(_applicationOptions.BarChartPassword) & "&symbols=" & Symbols)
                 Dim xmlnode As XmlNodeList
                 xmlnode = xmlDoc.SelectNodes("/data/QUOTE")
                 For Each xmlRow As XmlNode In xmlnode
