@@ -112,8 +112,8 @@ Partial Public Class frm_screener_options
                     If Not CanReplaceCells() Then
                         Exit Try
                     Else
-                        ' Placement starts at position (1, 1) of the active sheet, not at the
-                        ' user's selection.
+                        ' Placement starts one row below and one column right of the active
+                        ' cell.
                         ExcelHelper.MoveActiveCellTo(1, 1)
                     End If
                 Case "Ask"
