@@ -95,6 +95,8 @@ Public Class CommonTests
         Dim html = ("Read this" & Environment.NewLine & "at https://news.example/a now").ToHtml()
 
         Assert.Equal("<html><body style='font:12pt Calibri;'><p>Read this</p><p>at <a href='https://news.example/a'>https://news.example/a</a> now</p></body></html>", html)
+        ' A link named twice is wrapped once at each place.
+        Assert.Equal("<a href='http://x.example/b'>http://x.example/b</a> or <a href='http://x.example/b'>http://x.example/b</a>", "http://x.example/b or http://x.example/b".WrapLinksWithTag())
         Assert.Equal("http://x.example/b", "see http://x.example/b here".ExtractUrl())
         Assert.Equal("", "no link".ExtractUrl())
     End Sub

@@ -167,6 +167,47 @@ Public Class RibbonTests
                           Dim chart As Object = canvas.SplitContainer1.Panel2.Controls(1)
                           Assert.Equal(2, CInt(chart.Series.Count))
                       End Using
+                      ' Three years of a one-letter ticker: its "-Close" column alone gets a series.
+                      app.ActiveSheet.Range("B2").Value = "F"
+                      app.ActiveSheet.Range("B2").Select()
+                      Using canvas As New chart_canvas With {.chart_Type_Val = "3"}
+                          AcceptingDialogs(AddressOf canvas.Show)
+                          Dim chart = CType(canvas.SplitContainer1.Panel2.Controls(1), DevExpress.XtraCharts.ChartControl)
+                          Assert.Equal({"F-Close"}, chart.Series.Cast(Of DevExpress.XtraCharts.Series)().Select(Function(x) x.Name))
+                      End Using
+                  End Sub)
+    End Sub
+
+    ' The candle chart's overlay (frm_line_chart shows the candles in frm_candle_chart) adds the
+    ' selected series, titled by the cell above it, when the pane is not asked for.
+    <Fact>
+    Public Sub CandleChartOverlaysTheSelectedSeries()
+        WithAddin(Sub(app, host, addin)
+                      Dim sheet = CType(app.ActiveSheet, Excel.Worksheet)
+                      sheet.Range("B1").Value = "SMA"
+                      For i = 0 To 19
+                          sheet.Cells(i + 2, 2).Value = 100.0 + i
+                      Next
+                      sheet.Range("B2:B21").Select()
+                      Dim ask = Settings.cdlPanelAsk
+                      Settings.cdlPanelAsk = False
+                      Try
+                          Using candles As New frm_candle_chart
+                              Dim prices As New DevExpress.XtraCharts.Series("Stock Prices", DevExpress.XtraCharts.ViewType.CandleStick)
+                              For i = 0 To 19
+                                  prices.Points.Add(New DevExpress.XtraCharts.SeriesPoint(#1/2/2024#.AddDays(i), New Double() {99, 102, 100, 101}))
+                              Next
+                              Dim chart As New DevExpress.XtraCharts.ChartControl
+                              chart.Series.Add(prices)
+                              candles.SplitContainer1.Panel2.Controls.Add(chart)
+                              candles.Show()
+                              AcceptingDialogs(AddressOf candles.AToolStripMenuItem.PerformClick)
+                              Assert.Equal(2, chart.Series.Count)
+                              Assert.Equal("SMA", chart.Series(1).Name)
+                          End Using
+                      Finally
+                          Settings.cdlPanelAsk = ask
+                      End Try
                   End Sub)
     End Sub
 

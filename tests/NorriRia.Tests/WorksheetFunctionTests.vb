@@ -111,6 +111,7 @@ Public Class WorksheetFunctionTests
     <Fact>
     Public Sub ParameterNamesOfAFunctionAreListedWithTheirLength()
         Assert.Equal("4=Data", _host.CallFunction("GetParameterNames", {"TFL_CounterAttack"}))
+        Assert.Equal("0=", _host.CallFunction("GetParameterNames", {"b_ud_trend_status"}))
     End Sub
 
     <Fact>
@@ -193,6 +194,7 @@ Public Class WorksheetFunctionServerTests
         Dim last = _sheet.Range("A2").End(Excel.XlDirection.xlDown).Row
         Assert.True(last > 100)
         Assert.Equal(_sheet.Range("C" & last).Value2, _host.CallFunction("b_ud_trend_value", {"AAPL"}))
+        Assert.Equal(_sheet.Range("C" & last).Value2, _host.CallFunction("b_ud_trend_last", {"AAPL"}))
         Dim signal = Enumerable.Range(3, last - 2).Reverse().Select(Function(r) CStr(_sheet.Range("D" & r).Value2)).First(Function(v) v <> "Hold")
         Assert.Equal(signal, _host.CallFunction("b_ud_trend_signal", {"AAPL"}))
     End Sub
@@ -214,7 +216,16 @@ Public Class WorksheetFunctionServerTests
         Dim series = CType(factory.GetRealGDPRequest({"2024-01-01", "2024-12-31"}).GetData(), IEnumerable(Of Models.ObservationValueModel)).ToList()
         Assert.Equal(12, series.Count)
         Assert.Equal(#7/1/2024#, series(6).ObservationDate)
-        Assert.Equal(CDbl(series(6).Value), factory.GetRealGDPRequest({"2024-07-01", ""}).GetData())
+        Dim value = factory.GetRealGDPRequest({"2024-07-01", ""}).GetData()
+        Assert.Equal(CDbl(series(6).Value), value)
+        ' On a machine whose numbers take a decimal comma the value reads the same.
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Assert.Equal(value, factory.GetRealGDPRequest({"2024-07-01", ""}).GetData())
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
         Dim status = CType(factory.GetRealGDPRequest({"status", ""}).GetData(), Models.StatusModel)
         Assert.Equal("RealGDP", status.Name)
     End Sub
