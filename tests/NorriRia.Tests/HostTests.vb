@@ -1,7 +1,7 @@
 Imports AddinExpress.MSO
 Imports Xunit
 
-' The start: the add-in loaded as the host program loads it (issue 12), on the local data stand-in.
+' The start: the add-in loaded as the host program loads it, on the local data stand-in.
 <Collection("DataServer")>
 Public Class HostTests
 

@@ -3,7 +3,7 @@ Imports NorriRia
 Imports Xunit
 Imports Excel = Microsoft.Office.Interop.Excel
 
-' The TFL_* technical indicators (issues 7 and 10) over price ranges on the Excel stand-in, with the
+' The TFL_* technical indicators over price ranges on the Excel stand-in, with the
 ' TA-Lib stand-in. The TFL_* functions check the licence first, so each indicator is computed by the
 ' TechnicalIndicatorFunctions member the function hands the range to; expected values are worked
 ' out by hand from the indicators' definitions.

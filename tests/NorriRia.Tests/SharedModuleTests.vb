@@ -7,7 +7,7 @@ Imports NorriRia.Common
 Imports Xunit
 Imports Excel = Microsoft.Office.Interop.Excel
 
-' The add-in's shared modules (issue 8): the licence stays refused, and the rules that the jobs rest
+' The add-in's shared modules: the licence stays refused, and the rules that the jobs rest
 ' on: the cache's expiry and keys, the group call that fills it, the Excel helpers' table printing.
 <Collection("DataServer")>
 Public Class SharedModuleTests

@@ -7,7 +7,7 @@ Imports NorriRia.Common.NorriRia.Common.CloudStorage
 Imports Xunit
 Imports Container = NorriRia.XLLModule1.XLLContainer
 
-' Issue 13: each family's request code, just behind its licence check, against the local data
+' Each vendor family's request code, just behind its licence check, against the local data
 ' stand-in; checked against the stand-in's answer to the same request fetched directly, or against a
 ' property that must hold. Then what the add-in gives for an unknown symbol and with the server down.
 <Collection("DataServer")>

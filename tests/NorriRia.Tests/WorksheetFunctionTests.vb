@@ -6,7 +6,7 @@ Imports Xunit
 Imports Excel = Microsoft.Office.Interop.Excel
 Imports Greek = NorriRia.OptionGreeksCalculator.GreekType
 
-' The worksheet functions (issue 10) as Excel calls them: XLLModule1 loaded through the host side of
+' The worksheet functions as Excel calls them: XLLModule1 loaded through the host side of
 ' the framework stand-in; a family behind the licence check is tried from the code just behind it.
 Public Class WorksheetFunctionTests
     Implements IDisposable
