@@ -11,8 +11,7 @@ Public Class GetTrendSnapshotRequest
     End Sub
 
     Public Function GetData(symbol As String) As DataTable Implements IUptrendDowntrendTableRequest.GetData
-        Dim str As DataTable = WebRequestHelper.GetData($"{_norriRiaHost}b_ud_trend/{symbol}/trend_snapshot?u={_norriRiaEncryptedUsername}", DefaultSerializers.CsvSerializer)
-        Return str
+        Return WebRequestHelper.GetData($"{_norriRiaHost}b_ud_trend/{symbol}/trend_snapshot?u={_norriRiaEncryptedUsername}", DefaultSerializers.CsvSerializer)
     End Function
 End Class
 End Namespace

@@ -11,8 +11,7 @@ Public Class GetTrendStatusRequest
     End Sub
 
     Public Function GetData() As DataTable Implements IUptrendDowntrendCommonTableRequest.GetData
-        Dim dataTable As DataTable = WebRequestHelper.GetData($"{_norriRiaHost}b_ud_status?u={_norriRiaEncryptedUsername}", DefaultSerializers.CsvSerializer)
-        Return dataTable
+        Return WebRequestHelper.GetData($"{_norriRiaHost}b_ud_status?u={_norriRiaEncryptedUsername}", DefaultSerializers.CsvSerializer)
     End Function
 End Class
 End Namespace

@@ -11,8 +11,7 @@ Public Class GetTrendTableRequest
     End Sub
 
     Public Function GetData(symbol As String) As DataTable Implements IUptrendDowntrendTableRequest.GetData
-        Dim dataTable As DataTable = WebRequestHelper.GetData($"{_norriRiaHost}b_ud_trend/{symbol}/series?u={_norriRiaEncryptedUsername}", DefaultSerializers.CsvSerializer)
-        Return dataTable
+        Return WebRequestHelper.GetData($"{_norriRiaHost}b_ud_trend/{symbol}/series?u={_norriRiaEncryptedUsername}", DefaultSerializers.CsvSerializer)
     End Function
 End Class
 End Namespace

@@ -11,8 +11,7 @@ Public Class GetTrendValueRequest
     End Sub
 
     Public Function GetData(symbol As String) As String Implements IUptrendDowntrendValueRequest.GetData
-        Dim str As String = WebRequestHelper.GetShortString($"{_norriRiaHost}b_ud_trend/{symbol}/trendlast?u={_norriRiaEncryptedUsername}")
-        Return str
+        Return WebRequestHelper.GetShortString($"{_norriRiaHost}b_ud_trend/{symbol}/trendlast?u={_norriRiaEncryptedUsername}")
     End Function
 End Class
 End Namespace
