@@ -5,9 +5,9 @@ Public Class frm_text_social
         Try
             ' Type 8 makes InputBox return a cell range. On Cancel it returns False, the For Each
             ' throws, and the empty Catch leaves the form open with an empty box.
-            Dim abcd = AddinModule.CurrentInstance.ExcelApp.InputBox("Select cells that has the message to post.", "NorriRia", Missing.Value, Missing.Value, Missing.Value, Missing.Value, Missing.Value, 8)
+            Dim selectedCells = AddinModule.CurrentInstance.ExcelApp.InputBox("Select cells that has the message to post.", "NorriRia", Missing.Value, Missing.Value, Missing.Value, Missing.Value, Missing.Value, 8)
             Dim msg = ""
-            For Each cell In abcd
+            For Each cell In selectedCells
                 ' Each non-empty cell is prefixed with the joiner setting, so cells "AAPL" and
                 ' "up" with joiner " " give " AAPL up".
                 If cell.text <> "" Then msg = msg & My.Settings.twtr_txt_jnr & cell.text
@@ -50,9 +50,8 @@ Public Class frm_text_social
                         Exit Sub
                     End If
                     If msg = "" Then
-                        Dim tst = MsgBox("There is no text message to go along the image, do you want to just post the image?", vbYesNo)
-                        ' 6 is the Yes result of the vbYesNo box.
-                        If tst = 6 Then
+                        Dim answer = MsgBox("There is no text message to go along the image, do you want to just post the image?", vbYesNo)
+                        If answer = vbYes Then
                             AddinModule.CurrentInstance.PostTweet(msg, My.Settings.twtr_cnsmr_k, My.Settings.twtr_cnsmr_scrt, My.Settings.twtr_ccss_tkn, My.Settings.twtr_ccss_tkn_scrt, twt_img)
                         Else
                             Exit Sub
@@ -81,8 +80,8 @@ Public Class frm_text_social
                         Exit Sub
                     End If
                     If msg = "" Then
-                        Dim tst = MsgBox("There is no text message to go along the image, do you want to just post the image?", vbYesNo)
-                        If tst = 6 Then
+                        Dim answer = MsgBox("There is no text message to go along the image, do you want to just post the image?", vbYesNo)
+                        If answer = vbYes Then
                             ' Called right before each Await so the code after it has a
                             ' synchronization context to resume on, where MsgBox and Me.Close run.
                             NorriRia.Common.AsyncWorker.EnsureSynchronizationContextExists()
