@@ -105,9 +105,8 @@ Module genericitems
 
             exApp.Workbooks.Add()
             exApp.ActiveSheet.Paste()
-            ' Format 6 is xlCSV. The pasted region lands in the new workbook because Workbooks.Add
-            ' makes it active.
-            exApp.ActiveWorkbook.SaveAs(strTempPath & fileName, CType(6, Excel.XlFileFormat))
+            ' The pasted region lands in the new workbook because Workbooks.Add makes it active.
+            exApp.ActiveWorkbook.SaveAs(strTempPath & fileName, Excel.XlFileFormat.xlCSV)
             ' Alerts are off so closing the CSV does not ask to save it again.
             exApp.DisplayAlerts = False
             exApp.ActiveWorkbook.Close()
