@@ -539,10 +539,10 @@ Public Class NorriRiaTrading
 
             Dim shorturl As String = NorriRia.Common.WebRequestHelper.ShortURL(myurl, publicvars.mainurlforapisetting).ToUpper
             If publicvars.NeedUpdateCacheData Then publicvars.mycache.ClearKeys({shorturl})
-            Dim bbb As String = publicvars.mycache.GetCacheValue(shorturl)
-            If bbb IsNot Nothing Then
+            Dim cachedValue As String = publicvars.mycache.GetCacheValue(shorturl)
+            If cachedValue IsNot Nothing Then
                 GroupCalls.ClearAsyncAttempts(shorturl)
-                Return bbb
+                Return cachedValue
             End If
 
             If WaitList Then

@@ -199,8 +199,8 @@ Public Class chart_canvas
             ' The chart is Panel2's second control: the designer adds PictureEdit1 first, and Load
             ' adds the chart after it. If Load failed, there is no chart and this cast throws,
             ' which the Catch reports.
-            Dim thechartssss As DevExpress.XtraCharts.ChartControl = CType(SplitContainer1.Panel2.Controls(1), DevExpress.XtraCharts.ChartControl)
-            Dim wi = New DevExpress.XtraCharts.Wizard.ChartWizard(thechartssss)
+            Dim chart As DevExpress.XtraCharts.ChartControl = CType(SplitContainer1.Panel2.Controls(1), DevExpress.XtraCharts.ChartControl)
+            Dim wi = New DevExpress.XtraCharts.Wizard.ChartWizard(chart)
             wi.ShowDialog()
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -210,8 +210,8 @@ Public Class chart_canvas
     Private Sub ToolStripButton3_Click(sender As Object, e As EventArgs) Handles ToolStripButton3.Click
         ' Same index rule as Customize Chart, but there is no Try here, so a missing chart raises
         ' an unhandled exception.
-        Dim testchart As DevExpress.XtraCharts.ChartControl = CType(SplitContainer1.Panel2.Controls(1), DevExpress.XtraCharts.ChartControl)
-        AddinModule.CurrentInstance.SaveChartControlToPNG(testchart)
+        Dim chart As DevExpress.XtraCharts.ChartControl = CType(SplitContainer1.Panel2.Controls(1), DevExpress.XtraCharts.ChartControl)
+        AddinModule.CurrentInstance.SaveChartControlToPNG(chart)
     End Sub
 
 

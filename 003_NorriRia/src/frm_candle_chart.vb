@@ -187,10 +187,10 @@ Public Class frm_candle_chart
                 For d As Integer = 1 To ch1.Series("Stock Prices").Points.Count
                     If d <= UBound(series_array_2) + 1 Then
                         If CInt(series_array_2(d - 1, 0)) <> 0 Then
-                            Dim abc As SeriesPoint = ch1.Series("Stock Prices").Points(d - 1)
+                            Dim pricePoint As SeriesPoint = ch1.Series("Stock Prices").Points(d - 1)
 
                             Dim WithAnnotation As New TextAnnotation("Annotation" & CStr(d), series_title)
-                            WithAnnotation.AnchorPoint = New SeriesPointAnchorPoint(abc)
+                            WithAnnotation.AnchorPoint = New SeriesPointAnchorPoint(pricePoint)
                             WithAnnotation.ShapePosition = New RelativePosition()
 
                             Dim rp As RelativePosition = TryCast(WithAnnotation.ShapePosition, RelativePosition)
@@ -366,10 +366,10 @@ Public Class frm_candle_chart
                 For d As Integer = 1 To ch1.Series("Stock Prices").Points.Count
                     If d <= UBound(series_array_2) + 1 Then
                         If CInt(series_array_2(d - 1, 0)) <> 0 Then
-                            Dim abc As SeriesPoint = ch1.Series("Stock Prices").Points(d - 1)
+                            Dim pricePoint As SeriesPoint = ch1.Series("Stock Prices").Points(d - 1)
 
                             Dim WithAnnotation As New TextAnnotation("Annotation" & CStr(d), series_title)
-                            WithAnnotation.AnchorPoint = New SeriesPointAnchorPoint(abc)
+                            WithAnnotation.AnchorPoint = New SeriesPointAnchorPoint(pricePoint)
                             WithAnnotation.ShapePosition = New RelativePosition()
 
                             Dim rp As RelativePosition = TryCast(WithAnnotation.ShapePosition, RelativePosition)
@@ -580,10 +580,10 @@ Public Class frm_candle_chart
                         ' pattern. For example, a column of 0, 0, 100, 0 gives one annotation, on
                         ' the third candle.
                         If CInt(series_array_2(d - 1, 0)) <> 0 Then
-                            Dim abc As SeriesPoint = ch1.Series("Stock Prices").Points(d - 1)
+                            Dim pricePoint As SeriesPoint = ch1.Series("Stock Prices").Points(d - 1)
 
                             Dim WithAnnotation As New TextAnnotation("Annotation" & CStr(d), series_title)
-                            WithAnnotation.AnchorPoint = New SeriesPointAnchorPoint(abc)
+                            WithAnnotation.AnchorPoint = New SeriesPointAnchorPoint(pricePoint)
                             WithAnnotation.ShapePosition = New RelativePosition()
 
                             ' The TryCast always succeeds, because ShapePosition was just set to a
