@@ -66,8 +66,7 @@ Module GeneralFunctions
 
             If IsNumeric(myresult) Then
                 If System.Globalization.CultureInfo.CurrentCulture.TwoLetterISOLanguageName <> "en" Then
-                    Dim t As Double = GetDouble(myresult)
-                    Return t
+                    Return GetDouble(myresult)
                 Else
                     Return CDbl(myresult)
                 End If

@@ -289,8 +289,7 @@ Public Class QouteMediaAuthenticationProviderShareSidDecorator
         Dim userName = If(_user, _applicationOptions.QuoteMediaUser)
 
         ' Example: URL A and user u1 give "A_u1". A missing part becomes empty, as in "_u1".
-        Dim key As String = $"{authUrl}_{userName}"
-        Return key
+        Return $"{authUrl}_{userName}"
     End Function
 
     ''' <summary>

@@ -211,7 +211,6 @@ Public Class QuoteMediaAuthenticationProvider
 
     Private Function GetKey(authUrl As String, userName As String) As String
         'this avoids conflicts if we connect to different urls with multiple xl addins
-        Dim key As String = $"{authUrl}_{userName}"
-        Return key
+        Return $"{authUrl}_{userName}"
     End Function
 End Class

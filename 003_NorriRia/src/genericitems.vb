@@ -86,8 +86,7 @@ Module genericitems
         Dim pattern As String = "^[a-zA-Z]*$"
         ' Keeps the leading run of letters and spaces, trailing space included: "ABC 123" gives
         ' "ABC ". No match gives "".
-        Dim v As String = Regex.Match(optionsymbol.ToString, "^[A-Za-z ]+").ToString()
-        Return v
+        Return Regex.Match(optionsymbol.ToString, "^[A-Za-z ]+").ToString()
 
     End Function
 
@@ -385,9 +384,9 @@ Module genericitems
             Else
                 ' The first quote of a new symbol gets the policy built from 60; later quotes use
                 ' 600.
-                Dim cachestrush As New System.Runtime.Caching.MemoryCache(e.Quote.Symbol)
-                cachestrush.Add(e.Quote.Timestamp, e.Quote, mycachepolicy_historical_quotes(60))
-                SymbolQuoteDicHistory.Add(e.Quote.Symbol, cachestrush)
+                Dim quoteHistory As New System.Runtime.Caching.MemoryCache(e.Quote.Symbol)
+                quoteHistory.Add(e.Quote.Timestamp, e.Quote, mycachepolicy_historical_quotes(60))
+                SymbolQuoteDicHistory.Add(e.Quote.Symbol, quoteHistory)
             End If
         Catch ex As Exception
         End Try

@@ -219,8 +219,7 @@ Public Class norriRiartd
             Dim topic = TryCast(sender, ADXRTDTopic)
             ' A sender that is not a topic gives the same "#N/A" as a failed lookup.
             If topic Is Nothing Then Return "#N/A"
-            Dim value = RtiEngine.Resolve(topic.String02)
-            Return value
+            Return RtiEngine.Resolve(topic.String02)
         Catch e As Exception
             Logging.LogMessageToFile(e, "RTI RefreshData")
         End Try
