@@ -1,7 +1,7 @@
 -- The skeleton portfolio database (SQLite) that My.Settings.portfolio_database_path names:
 -- create it with `sqlite3 portfolio.db < portfolio.sql`. Its tables and columns are those the
--- portfolio jobs' queries use (AddinModule.10.vb, AddinModule.32.vb,
--- frm_add_transaction.vb).
+-- portfolio jobs' queries use (AddinModule.PortfolioTables.vb,
+-- AddinModule.PortfolioTransactions.vb, frm_add_transaction.vb).
 CREATE TABLE currency_detail (
     currency_id INTEGER PRIMARY KEY,
     base_currency TEXT NOT NULL UNIQUE
