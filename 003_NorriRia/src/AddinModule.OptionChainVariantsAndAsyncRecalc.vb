@@ -691,7 +691,7 @@ Partial Public Class AddinModule
 
         ' Async UDF completion: debounced CalculateFull. Each request restarts the
         ' debounce window; one CalculateFull runs when things settle.
-        If e.Message = 9997 Then
+        If e.Message = BackgroundFetchWorker.MSG_ASYNC_RECALC Then
             RequestAsyncRecalc()
         End If
     End Sub
