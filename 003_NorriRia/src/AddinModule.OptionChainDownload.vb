@@ -184,9 +184,7 @@ Partial Public Class AddinModule
 
 
             ' Get a DataTable from the List.
-            Dim mydatatablenew As DataTable = ToDataTable(CallAndPutList)
-
-            Return mydatatablenew
+            Return ToDataTable(CallAndPutList)
 
         Catch ex As Exception
             ' Errors are shown to the user and an empty table is returned, so callers always
@@ -217,9 +215,7 @@ Partial Public Class AddinModule
 
 
             ' Get a DataTable from the List.
-            Dim mydatatablenew As DataTable = ToDataTable(CallAndPutList)
-
-            Return mydatatablenew
+            Return ToDataTable(CallAndPutList)
 
         Catch ex As Exception
             ' On failure an empty table is returned, the same as in getFormattedOptionChain.

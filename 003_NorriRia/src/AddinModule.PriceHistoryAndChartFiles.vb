@@ -437,9 +437,7 @@ Partial Public Class AddinModule
         ' The stream is left open because Image.FromStream needs its source stream for as long as
         ' the image is used.
         Dim ms As New MemoryStream(byteArrayIn)
-        Dim returnImage As Image = Image.FromStream(ms)
-
-        Return returnImage
+        Return Image.FromStream(ms)
 
     End Function
 

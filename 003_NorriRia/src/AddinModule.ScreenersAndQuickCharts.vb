@@ -577,8 +577,7 @@ Partial Public Class AddinModule
         Dim newGUID = System.Guid.NewGuid()
         ' A GUID has 16 bytes, which Base64 turns into 24 characters ending in "==". Substring(1,
         ' 8) takes characters 2 to 9, so the result is always 8 characters from a fresh GUID.
-        Dim uniqueString = Convert.ToBase64String(newGUID.ToByteArray()).Substring(1, 8)
-        Return uniqueString
+        Return Convert.ToBase64String(newGUID.ToByteArray()).Substring(1, 8)
 
 
     End Function
@@ -588,8 +587,7 @@ Partial Public Class AddinModule
         ' Same derivation as ShortURL: 8 Base64 characters taken from a new GUID, starting at
         ' index 1.
         Dim newGUID = System.Guid.NewGuid()
-        Dim uniqueString = Convert.ToBase64String(newGUID.ToByteArray()).Substring(1, 8)
-        Return uniqueString
+        Return Convert.ToBase64String(newGUID.ToByteArray()).Substring(1, 8)
 
 
     End Function

@@ -185,8 +185,7 @@ Partial Public Class AddinModule
         Next
 
 
-        Dim avg As Double = calcAverage(PercentageIncreaseInPriceArray)
-        Return avg
+        Return calcAverage(PercentageIncreaseInPriceArray)
 
     End Function
     '*************************************************************************************************************
@@ -238,8 +237,7 @@ Partial Public Class AddinModule
             End If
         Next
 
-        Dim avg As Double = calcAverage(PercentageDecreaseInPriceArray)
-        Return avg
+        Return calcAverage(PercentageDecreaseInPriceArray)
 
 
     End Function
