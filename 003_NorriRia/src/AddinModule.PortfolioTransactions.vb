@@ -133,23 +133,23 @@ Partial Public Class AddinModule
         If CellType(ExcelApp.Selection) <> "Value" Then MsgBox("Please select cells in the column Transaction ID only.") : Exit Sub
 
         Try
-            Dim deltariscript As String
-            For Each deltari In ExcelApp.Selection
+            Dim transactionQuery As String
+            For Each transactionCell In ExcelApp.Selection
                 ' Confirms the ID belongs to a portfolio of the local database's user, 1, as List
                 ' Transactions reads, before deleting it.
-                deltariscript = "SELECT transaction_id FROM [p_transaction_detail] where transaction_id = '" & Replace(CStr(deltari.value), "'", "''") & "' and user_portfolio_id in ( select user_portfolio_id from p_user_portfolio_detail where user_id=1) LIMIT 1;"
+                transactionQuery = "SELECT transaction_id FROM [p_transaction_detail] where transaction_id = '" & Replace(CStr(transactionCell.value), "'", "''") & "' and user_portfolio_id in ( select user_portfolio_id from p_user_portfolio_detail where user_id=1) LIMIT 1;"
 
-                If RunDBScalarInt_local(deltariscript, "") >= 1 Then
-                    deltariscript = "delete from p_transaction_detail where transaction_id='" & Replace(CStr(deltari.Value), "'", "''") & "'"
+                If RunDBScalarInt_local(transactionQuery, "") >= 1 Then
+                    transactionQuery = "delete from p_transaction_detail where transaction_id='" & Replace(CStr(transactionCell.Value), "'", "''") & "'"
                     ' A failed delete leaves the cell uncoloured and moves on to the next ID.
                     Try
-                        RunDB_local(deltariscript, "")
-                        deltari.interior.colorindex = 35
+                        RunDB_local(transactionQuery, "")
+                        transactionCell.interior.colorindex = 35
                     Catch ex As Exception
 
                     End Try
                 End If
-            Next deltari
+            Next transactionCell
             MsgBox("The transactions marked in Green were deleted.", vbSystemModal, "NorriRia")
         Catch ex As Exception
             MsgBox(ex.Message)

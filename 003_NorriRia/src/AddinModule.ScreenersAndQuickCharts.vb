@@ -434,8 +434,8 @@ Partial Public Class AddinModule
         ' The dashboard ID is stored before the browser form is created. The two dashboard buttons
         ' differ only in this value.
         publicvars.DashboardID = 1
-        Dim GoogleAPI1 = New frm_WebBrowser()
-        GoogleAPI1.Show()
+        Dim dashboardForm = New frm_WebBrowser()
+        dashboardForm.Show()
     End Sub
 
     Private Sub AdxRibbonButton164_OnClick(ByVal sender As Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles AdxRibbonButton164.OnClick
@@ -445,8 +445,8 @@ Partial Public Class AddinModule
         End If
 
         publicvars.DashboardID = 2
-        Dim GoogleAPI1 = New frm_WebBrowser()
-        GoogleAPI1.Show()
+        Dim dashboardForm = New frm_WebBrowser()
+        dashboardForm.Show()
     End Sub
 
     Private Sub AdxRibbonButton87_OnClick_2(ByVal sender As Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles AdxRibbonButton87.OnClick

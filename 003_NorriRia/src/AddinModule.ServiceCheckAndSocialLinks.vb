@@ -238,14 +238,14 @@ Partial Public Class AddinModule
             Licensing.ShowErrorMessageBox()
             Return
         End If
-        Dim uniqText As Integer = genericitems.NumberOfUniqueSymbols(genericitems.CleanListOfStocks(), "+")
+        Dim symbolCount As Integer = genericitems.NumberOfUniqueSymbols(genericitems.CleanListOfStocks(), "+")
 
-        If uniqText > 1 Then
+        If symbolCount > 1 Then
             MsgBox("Only one stock at a time")
             Return
         End If
 
-        If uniqText = 0 Then
+        If symbolCount = 0 Then
             MsgBox("Please select a cell with a ticker symbol first.", MsgBoxStyle.Information, "NorriRia")
             Return
         End If

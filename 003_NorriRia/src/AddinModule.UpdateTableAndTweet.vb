@@ -16,7 +16,7 @@ Partial Public Class AddinModule
     ''' row up to today, then leaves the table sorted newest first and formatted.
     ''' </summary>
     Private Sub AdxRibbonButton185_OnClick(ByVal sender As System.Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles AdxRibbonButton185.OnClick
-        Dim uTbl As Object
+        Dim xlApp As Object
         Try
             If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type2) = True Then
                 MsgBox(msg, vbSystemModal, "NorriRia")
@@ -24,13 +24,13 @@ Partial Public Class AddinModule
             End If
 
             Dim SheetName
-            uTbl = CurrentInstance.ExcelApp
-            SheetName = uTbl.ActiveSheet.Name
+            xlApp = CurrentInstance.ExcelApp
+            SheetName = xlApp.ActiveSheet.Name
 
-            uTbl.ScreenUpdating = False
-            uTbl.DisplayAlerts = False
+            xlApp.ScreenUpdating = False
+            xlApp.DisplayAlerts = False
 
-            Dim RangeSelection As Range = uTbl.Selection.CurrentRegion
+            Dim RangeSelection As Range = xlApp.Selection.CurrentRegion
             ' A stored range wins over the selection only on the sheet it was saved for. The first
             ' setting is checked before the Ask setting.
             If SettingSelected = True And SheetName = SettingSlectionSheetName Then
@@ -39,7 +39,7 @@ Partial Public Class AddinModule
                 If SettingAskSelected = True And SheetName = SettingAskSheetName Then
                     RangeSelection = tableRangeAskSetting
                 Else
-                    RangeSelection = uTbl.Selection.CurrentRegion
+                    RangeSelection = xlApp.Selection.CurrentRegion
                 End If
             End If
 
@@ -152,7 +152,7 @@ EndofCode:
                 ' not requested.
                 If LastDayVerify = Date.Today Then
                     MsgBox("The table is up to date. ", MsgBoxStyle.Information, "NorriRia")
-                    uTbl.ScreenUpdating = True
+                    xlApp.ScreenUpdating = True
                     Exit Sub
                 End If
             Else
@@ -160,7 +160,7 @@ EndofCode:
                 LastDayVerify = DirectCast(LastDayForPricestr, Date).AddDays(1)
                 If LastDayVerify = Date.Today Then
                     MsgBox("The table is up to date. ", MsgBoxStyle.Information, "NorriRia")
-                    uTbl.ScreenUpdating = True
+                    xlApp.ScreenUpdating = True
                     Exit Sub
                 End If
                 RangeSelection.Sort(key1:=RangeSelection.Cells(2, 1), order1:=XlSortOrder.xlAscending, Header:=XlYesNoGuess.xlYes, Orientation:=XlSortOrientation.xlSortColumns)
@@ -187,7 +187,7 @@ EndofCode:
             If LastDayForPricestr = Todayx Then
                 MsgBox("The table is already updated.", MsgBoxStyle.Information, "NorriRia")
                 RangeSelection.Sort(key1:=RangeSelection.Cells(2, 1), order1:=XlSortOrder.xlDescending, Header:=XlYesNoGuess.xlYes, Orientation:=XlSortOrientation.xlSortColumns)
-                uTbl.ScreenUpdating = True
+                xlApp.ScreenUpdating = True
                 Exit Sub
             End If
 
@@ -198,7 +198,7 @@ EndofCode:
                 Try
                     Throw New Exception("An exception has occurred.")
                 Catch ex As Exception
-                    uTbl.ScreenUpdating = True
+                    xlApp.ScreenUpdating = True
                     Exit Sub
                 End Try
             End If
@@ -206,7 +206,7 @@ EndofCode:
 
             If newmult_History = "None" Then
                 MsgBox("Please select a cell with a ticker symbol first.", MsgBoxStyle.Information, "NorriRia")
-                uTbl.ScreenUpdating = True
+                xlApp.ScreenUpdating = True
                 Exit Sub
             End If
 
@@ -234,7 +234,7 @@ EndofCode:
             If strfrom = strto Then
                 ' Equal bounds mean the first missing day is today, so there is nothing to
                 ' request.
-                uTbl.ScreenUpdating = True
+                xlApp.ScreenUpdating = True
                 Exit Sub
             End If
 
@@ -256,7 +256,7 @@ EndofCode:
                     If SettingAskSelected = True And SheetName = SettingAskSheetName Then
                         RangeSelection = tableRangeAskSetting
                     Else
-                        RangeSelection = uTbl.Selection.CurrentRegion
+                        RangeSelection = xlApp.Selection.CurrentRegion
                     End If
                 End If
                 ' Always ends newest first, whatever order the table came in.
@@ -264,10 +264,10 @@ EndofCode:
                 formatDataRangeTable(RangeSelection)
 
                 RangeSelection.Cells(2, 1).select
-                uTbl.ScreenUpdating = True
+                xlApp.ScreenUpdating = True
             Catch ex As Exception
                 MsgBox("Please check your inputs.", MsgBoxStyle.OkOnly + vbOKOnly, vbNullString)
-                uTbl.ScreenUpdating = True
+                xlApp.ScreenUpdating = True
             End Try
 
         Catch ex As Exception
@@ -275,8 +275,8 @@ EndofCode:
         Finally
             ' Runs on every exit, including the Catch above, so Excel is never left with
             ' screen updating off.
-            If Not uTbl Is Nothing Then
-                uTbl.ScreenUpdating = True
+            If Not xlApp Is Nothing Then
+                xlApp.ScreenUpdating = True
             End If
         End Try
 
