@@ -1,4 +1,0 @@
-Partial Public Class AddinModule
-    Inherits AddinExpress.MSO.ADXAddinModule
-
-End Class

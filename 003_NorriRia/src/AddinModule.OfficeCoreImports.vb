@@ -1,8 +1,0 @@
-Imports Microsoft.Office.Core
-
-Imports AddinExpress.XL
-
-Partial Public Class AddinModule
-    Inherits AddinExpress.MSO.ADXAddinModule
-
-End Class
