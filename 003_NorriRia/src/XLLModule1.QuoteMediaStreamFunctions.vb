@@ -53,13 +53,13 @@ Partial Public Class XLLModule1
 				' without a license.
 				If Not ExcelHelper.CheckSymbol(Symbol) Then Return "NA"
 				If Not Licensing.IsLicenseValid() Then Return msg
-				Dim nsJson As String = If(NumberOfStrike, "").Trim()
+				Dim numSpec As String = If(NumberOfStrike, "").Trim()
 				' Empty or missing codes mean the first strike above spot.
-				If nsJson = "" Then nsJson = "0" ' default: first strike above spot
+				If numSpec = "" Then numSpec = "0" ' default: first strike above spot
 				' Optional explicit ExpirationDate (pins every call to one expiry).
-				Dim ndStr As String = ""
+				Dim expirationSpec As String = ""
 				' An invalid or past expiry stops here before any streaming or web request.
-				If Not TryReadExpiration(ExpirationDate, ndStr) Then
+				If Not TryReadExpiration(ExpirationDate, expirationSpec) Then
 					Return "NA"
 				End If
 
@@ -67,9 +67,9 @@ Partial Public Class XLLModule1
 				If publicvars.QuoteMedia IsNot Nothing AndAlso publicvars.QuoteMedia.IsActive Then
 					' Any result other than the exact string "#SERVER" is final, including
 					' non-strings and "NA"-producing values.
-					Dim rtiNs As Object = RtiOptionCall(Symbol, nsJson, ndStr)
-					If TypeOf rtiNs IsNot String OrElse CType(rtiNs, String) <> "#SERVER" Then _
-						Return StrikeOrNA(rtiNs)
+					Dim rtiStrike As Object = RtiOptionCall(Symbol, numSpec, expirationSpec)
+					If TypeOf rtiStrike IsNot String OrElse CType(rtiStrike, String) <> "#SERVER" Then _
+						Return StrikeOrNA(rtiStrike)
 				End If
 
 				' The last price is run through StrikeOrNA, so a zero, negative or unparseable
@@ -78,10 +78,10 @@ Partial Public Class XLLModule1
 				If TypeOf LastPrice IsNot Double Then Return "NA"
 
 				' Map the strike code to the strikeSpec path segment of the server route.
-				Dim strikeSpec As String = ServerStrikeSpec(nsJson, CDbl(LastPrice))
+				Dim strikeSpec As String = ServerStrikeSpec(numSpec, CDbl(LastPrice))
 				' "0" in the date segment means no expiry pin. Example route:
 				' get_next_expiry_strike/AAPL/above_101.499999_1/strike/0.
-				Return StrikeOrNA(GeneralFunctions.FormatResult(WebClientAlternative_string(publicvars.mainurlforapisetting & "get_next_expiry_strike/" + Symbol.Trim() + "/" + strikeSpec + "/strike/" + (If(ndStr = "", "0", ndStr)), False, False)))
+				Return StrikeOrNA(GeneralFunctions.FormatResult(WebClientAlternative_string(publicvars.mainurlforapisetting & "get_next_expiry_strike/" + Symbol.Trim() + "/" + strikeSpec + "/strike/" + (If(expirationSpec = "", "0", expirationSpec)), False, False)))
 			Catch ex As Exception
 				' Every failure, including network errors, is logged and shown in the cell as
 				' "NA".
