@@ -214,9 +214,9 @@ Partial Public Class XLLModule1
                                     ' Already in correct format, use as is
                                     NewArgVal = ArgVal
                                 Else
-                                    Dim Cs As DateTime
-                                    If DateTime.TryParse(ArgVal, Cs) Then
-                                        NewArgVal = Cs.ToString("yyyy-MM-dd")
+                                    Dim parsedDate As DateTime
+                                    If DateTime.TryParse(ArgVal, parsedDate) Then
+                                        NewArgVal = parsedDate.ToString("yyyy-MM-dd")
                                     End If
                                 End If
                             Else
@@ -230,17 +230,17 @@ Partial Public Class XLLModule1
                                 ' text is read as an OLE Automation date and rewritten as
                                 ' yyyy-MM-dd.
                                 If Double.TryParse(ArgVal, OADateNumber) AndAlso OADateNumber > 1 AndAlso OADateNumber < 73050 Then
-                                    Dim Cs As DateTime = DateTime.FromOADate(OADateNumber)
-                                    NewArgVal = Cs.ToString("yyyy-MM-dd")
+                                    Dim parsedDate As DateTime = DateTime.FromOADate(OADateNumber)
+                                    NewArgVal = parsedDate.ToString("yyyy-MM-dd")
                                 Else
                                     ' Try to parse as regular date string
-                                    Dim Cs As DateTime
+                                    Dim parsedDate As DateTime
                                     ' DateTime.TryParse follows the current culture, so day
                                     ' and month order depends on the machine's settings.
                                     ' Values that do not parse, such as "all" or "STAN" for
                                     ' expire, are sent unchanged.
-                                    If DateTime.TryParse(ArgVal, Cs) Then
-                                        NewArgVal = Cs.ToString("yyyy-MM-dd")
+                                    If DateTime.TryParse(ArgVal, parsedDate) Then
+                                        NewArgVal = parsedDate.ToString("yyyy-MM-dd")
                                     End If
                                 End If
                             End If
