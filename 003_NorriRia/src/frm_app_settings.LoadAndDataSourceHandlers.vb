@@ -8,7 +8,7 @@ Partial Public Class frm_app_settings
     ''' logged and the rest of the load is skipped, so controls after the failing step keep their
     ''' designer values.
     ''' </summary>
-    Private Sub Form2_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frm_app_settings_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             If My.Settings.CheckForUpdates Then
                 cbCheckUpdates.Checked = True
@@ -158,7 +158,7 @@ Partial Public Class frm_app_settings
             My.Settings.MultiMode = False
         End If
 
-        ' Form2_Load compares this value with "Sheet", "Ask" and "Selection".
+        ' frm_app_settings_Load compares this value with "Sheet", "Ask" and "Selection".
         My.Settings.DownloadedDataPlacement = RadioGroup1.EditValue
 
         My.Settings.Save()
@@ -364,7 +364,7 @@ Partial Public Class frm_app_settings
 
     Private Sub SimpleButton10_Click_1(sender As Object, e As EventArgs) Handles SimpleButton10.Click
         My.Settings.twtr_txt_jnr = twtr_txt_jnr.Text
-        ' Form2_Load reads this setting back as a Boolean for CheckEdit1.Checked.
+        ' frm_app_settings_Load reads this setting back as a Boolean for CheckEdit1.Checked.
         My.Settings.twtr_send_media = CheckEdit1.CheckState
         My.Settings.Save()
         MsgBox("Settings saved.", 4096, "NorriRia")
@@ -388,7 +388,7 @@ Partial Public Class frm_app_settings
 
     Private Sub CheckEdit_Barchart_RTD_CheckStateChanged(sender As Object, e As EventArgs) Handles CheckEdit_Barchart_RTD.CheckStateChanged
         ' Returns early when nothing changed, so setting this box from BarChartUseRealTime in
-        ' Form2_Load does not trigger a disconnect and reconnect.
+        ' frm_app_settings_Load does not trigger a disconnect and reconnect.
         If _applicationOptions.BarChartUseRealTime = CheckEdit_Barchart_RTD.Checked Then Return
 
         ' The option changes first, then the disconnect, field clear and optional connect run, and
