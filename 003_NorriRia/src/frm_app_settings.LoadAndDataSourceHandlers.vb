@@ -181,7 +181,7 @@ Partial Public Class frm_app_settings
         ' On a mismatch, the downloaded text replaces main_url_for_api only after the user
         ' confirms. This handler does not call My.Settings.Save.
         If apiUrl = publicvars.mainurlforapisetting Then
-            MsgBox("API URL Correct.", 4096, "NorriRia")
+            MsgBox("API URL Correct.", MsgBoxStyle.SystemModal, "NorriRia")
         Else
             Dim chek = MsgBox("API URL Incorrect. Click Yes to Correct it.", vbYesNo, "NorriRia")
             If chek = vbYes Then
@@ -197,7 +197,7 @@ Partial Public Class frm_app_settings
         _applicationOptions.BarChartUser = bt_barchartu.EditValue
         _applicationOptions.BarChartPassword = bt_barchartp.EditValue
         _applicationOptions.Save(Nothing)
-        MsgBox("Settings saved.", 4096, "NorriRia")
+        MsgBox("Settings saved.", MsgBoxStyle.SystemModal, "NorriRia")
     End Sub
 
     Private Sub SimpleButton5_Click(sender As Object, e As EventArgs) Handles SimpleButton5.Click
@@ -306,7 +306,7 @@ Partial Public Class frm_app_settings
 
         My.Settings.Save()
 
-        MsgBox("Settings saved.", 4096, "NorriRia")
+        MsgBox("Settings saved.", MsgBoxStyle.SystemModal, "NorriRia")
     End Sub
 
     Private Sub CheckEdit1_CheckedChanged(sender As Object, e As EventArgs) Handles CheckEdit1.CheckedChanged
@@ -339,7 +339,7 @@ Partial Public Class frm_app_settings
 
             End If
         Catch ex As Exception
-            MsgBox("Could not get the access code. Please try again.", 4096, "NorriRia")
+            MsgBox("Could not get the access code. Please try again.", MsgBoxStyle.SystemModal, "NorriRia")
             Exit Sub
         End Try
 
@@ -349,7 +349,7 @@ Partial Public Class frm_app_settings
 
         My.Settings.Save()
 
-        MsgBox("Settings saved.", 4096, "NorriRia")
+        MsgBox("Settings saved.", MsgBoxStyle.SystemModal, "NorriRia")
     End Sub
 
     Private Sub SimpleButton9_Click_1(sender As Object, e As EventArgs) Handles SimpleButton9.Click
@@ -367,13 +367,13 @@ Partial Public Class frm_app_settings
         ' frm_app_settings_Load reads this setting back as a Boolean for CheckEdit1.Checked.
         My.Settings.twtr_send_media = CheckEdit1.CheckState
         My.Settings.Save()
-        MsgBox("Settings saved.", 4096, "NorriRia")
+        MsgBox("Settings saved.", MsgBoxStyle.SystemModal, "NorriRia")
     End Sub
 
     Private Sub SimpleButton11_Click(sender As Object, e As EventArgs) Handles SimpleButton11.Click
         My.Settings.barchartondemandkey = barchartondemandapikey.Text
         My.Settings.Save()
-        MsgBox("Settings saved.", 4096, "NorriRia")
+        MsgBox("Settings saved.", MsgBoxStyle.SystemModal, "NorriRia")
     End Sub
 
 #Region "clear file cache sub"
