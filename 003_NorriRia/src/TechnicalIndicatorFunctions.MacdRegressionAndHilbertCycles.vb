@@ -367,9 +367,7 @@ Partial Public Class TechnicalIndicatorFunctions
             ' first returns on the second.
             Dim varp As Double = AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.VarP(realData2)
             Dim covar As Double = AddinModule.CurrentInstance.ExcelApp.WorksheetFunction.Covar(realData, realData2)
-            Dim betaValue As Double = covar / varp
-
-            Return betaValue
+            Return covar / varp
         Catch ex As Exception
             ' Any failure from the Excel worksheet functions returns the text "NA" to the cell
             ' instead of a number.

@@ -271,9 +271,7 @@ Partial Public Class frm_app_settings
     ''' ...&amp;symbol=MSFT&amp;data=daily&amp;interval=1&amp;maxrecords=1&amp;format=csv&amp;order=desc.
     ''' </summary>
     Public Function HistoryUrl(ByVal symbol As String, ByVal period As String, ByVal interval As Integer, ByVal maxrecord As Integer) As String
-        Dim sx As String =
-        String.Format("{0}?username={1}&password={2}&symbol={3}&data={4}&interval={5}&maxrecords={6}&format=csv&order=desc", HistoryBaseUrl, System.Web.HttpUtility.UrlEncode(_userName), System.Web.HttpUtility.UrlEncode(_password), symbol, period, interval, maxrecord)
-        Return sx
+        Return String.Format("{0}?username={1}&password={2}&symbol={3}&data={4}&interval={5}&maxrecords={6}&format=csv&order=desc", HistoryBaseUrl, System.Web.HttpUtility.UrlEncode(_userName), System.Web.HttpUtility.UrlEncode(_password), symbol, period, interval, maxrecord)
     End Function
 
 #End Region
