@@ -11,22 +11,22 @@ Partial Public Class XLLEconomicDataAdditionalModule
 
 #Region "Social Welfare V"
 
-        Partial Friend NotInheritable Class er
+        Partial Friend NotInheritable Class EmployeesServiceProvidingQuery
 
             ''' <summary>
-            ''' aks goes into the request array first and akt second. The array literal sets that
-            ''' order, not the field declarations, so reordering the fields is harmless but swapping
-            ''' them in the literal is not.
+            ''' FirstArgument goes into the request array first and SecondArgument second. The array
+            ''' literal sets that order, not the field declarations, so reordering the fields is
+            ''' harmless but swapping them in the literal is not.
             ''' </summary>
-            Public aks As String
-            Public akt As String
+            Public FirstArgument As String
+            Public SecondArgument As String
 
             ''' <summary>
-            ''' A new two-element array is built on each call. Reassigning aks or akt afterwards
-            ''' does not change an array already handed to the factory.
+            ''' A new two-element array is built on each call. Reassigning FirstArgument or
+            ''' SecondArgument afterwards does not change an array already handed to the factory.
             ''' </summary>
             Friend Function CreateRequest(x As EconomicDataRequestsFactory) As IDataRequest(Of Object)
-                Return x.GetEmployeesServiceProvidingRequest(New String() {aks, akt})
+                Return x.GetEmployeesServiceProvidingRequest(New String() {FirstArgument, SecondArgument})
             End Function
         End Class
 #End Region
