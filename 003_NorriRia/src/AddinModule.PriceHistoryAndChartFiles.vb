@@ -204,7 +204,7 @@ Partial Public Class AddinModule
         Dim ok As Boolean = True
         Dim cnt = NumberOfUniqueSymbols(CleanListOfStocks(), "+")
         If cnt > 40 Then
-            MsgBox("Maximum of 40 Stocks allowed per call", 4096, "NorriRia")
+            MsgBox("Maximum of 40 Stocks allowed per call", MsgBoxStyle.SystemModal, "NorriRia")
             Exit Sub
         End If
         If cnt = 0 Then
@@ -226,7 +226,7 @@ Partial Public Class AddinModule
         Try
             get_url_value1(publicvars.mainurlforapisetting & "1YearPrice_d_mult/" & CleanListOfStocks(), True, "Daily Prices")
         Catch ex As System.Exception
-            MsgBox("Please check  Symbol you have in the cell. The symbol must be a valid stock symbol", 4096, "NorriRia")
+            MsgBox("Please check  Symbol you have in the cell. The symbol must be a valid stock symbol", MsgBoxStyle.SystemModal, "NorriRia")
         Finally
             Try
                 ExcelApp.DisplayAlerts = displaystatus
@@ -272,7 +272,7 @@ Partial Public Class AddinModule
         Dim cnt = NumberOfUniqueSymbols(CleanListOfStocks(), "+")
 
         If cnt > 10 Then
-            MsgBox("Maximum of 10 Stocks allowed per call", 4096, "NorriRia")
+            MsgBox("Maximum of 10 Stocks allowed per call", MsgBoxStyle.SystemModal, "NorriRia")
             Exit Sub
         End If
         If cnt = 0 Then
@@ -288,7 +288,7 @@ Partial Public Class AddinModule
             ' DisplayAlerts is switched off here and restored in Finally.
             get_url_value1(publicvars.mainurlforapisetting & "1YearPrice_d_mult/" & CleanListOfStocks() & "/30", True, "Daily Prices")
         Catch ex As System.Exception
-            MsgBox("Please check  Symbol you have in the cell. The symbol must be a valid stock symbol", 4096, "NorriRia")
+            MsgBox("Please check  Symbol you have in the cell. The symbol must be a valid stock symbol", MsgBoxStyle.SystemModal, "NorriRia")
         Finally
             Try
                 ExcelApp.DisplayAlerts = displaystatus
@@ -314,7 +314,7 @@ Partial Public Class AddinModule
         Dim cnt = NumberOfUniqueSymbols(CleanListOfStocks(), "+")
 
         If cnt > 10 Then
-            MsgBox("Maximum of 10 Stocks allowed per call", 4096, "NorriRia")
+            MsgBox("Maximum of 10 Stocks allowed per call", MsgBoxStyle.SystemModal, "NorriRia")
             Exit Sub
         End If
         If cnt = 0 Then
@@ -329,7 +329,7 @@ Partial Public Class AddinModule
         Try
             get_url_value1(publicvars.mainurlforapisetting & "1YearPrice_d_mult/" & CleanListOfStocks() & "/60", True, "Daily Prices")
         Catch ex As System.Exception
-            MsgBox("Please check  Symbol you have in the cell. The symbol must be a valid stock symbol", 4096, "NorriRia")
+            MsgBox("Please check  Symbol you have in the cell. The symbol must be a valid stock symbol", MsgBoxStyle.SystemModal, "NorriRia")
         Finally
             Try
                 ExcelApp.DisplayAlerts = displaystatus
@@ -355,7 +355,7 @@ Partial Public Class AddinModule
         Dim cnt = NumberOfUniqueSymbols(CleanListOfStocks(), "+")
 
         If cnt > 10 Then
-            MsgBox("Maximum of 10 Stocks allowed per call", 4096, "NorriRia")
+            MsgBox("Maximum of 10 Stocks allowed per call", MsgBoxStyle.SystemModal, "NorriRia")
             Exit Sub
         End If
         If cnt = 0 Then
@@ -370,7 +370,7 @@ Partial Public Class AddinModule
         Try
             get_url_value1(publicvars.mainurlforapisetting & "1YearPrice_d_mult/" & CleanListOfStocks() & "/100", True, "Daily Prices")
         Catch ex As System.Exception
-            MsgBox("Please check  Symbol you have in the cell. The symbol must be a valid stock symbol", 4096, "NorriRia")
+            MsgBox("Please check  Symbol you have in the cell. The symbol must be a valid stock symbol", MsgBoxStyle.SystemModal, "NorriRia")
         Finally
             Try
                 ExcelApp.DisplayAlerts = displaystatus
@@ -405,7 +405,7 @@ Partial Public Class AddinModule
         Dim ok As Boolean = True
         Dim cnt = NumberOfUniqueSymbols(CleanListOfStocks(), "+")
         If cnt > 10 Then
-            MsgBox("Maximum of 10 Stocks allowed per call", 4096, "NorriRia")
+            MsgBox("Maximum of 10 Stocks allowed per call", MsgBoxStyle.SystemModal, "NorriRia")
             Exit Sub
         End If
         If cnt = 0 Then
@@ -422,7 +422,7 @@ Partial Public Class AddinModule
             ' the same position.
             get_url_value1(publicvars.mainurlforapisetting & "1YearPrice_d_mult/" & CleanListOfStocks() & "/" & UserResponse, True, "Daily Prices")
         Catch ex As System.Exception
-            MsgBox("Please check  Symbol you have in the cell. The symbol must be a valid stock symbol", 4096, "NorriRia")
+            MsgBox("Please check  Symbol you have in the cell. The symbol must be a valid stock symbol", MsgBoxStyle.SystemModal, "NorriRia")
         Finally
             Try
                 ExcelApp.DisplayAlerts = displaystatus
@@ -590,7 +590,7 @@ Partial Public Class AddinModule
         ' A numeric value in the selection is rejected first, because a ticker symbol is expected
         ' as text.
         If IsNumeric(ExcelApp.Selection.value) Then
-            MsgBox("Nothing selected with a stock symbol, select a cell that has the symbol and try again", 4096, "NorriRia")
+            MsgBox("Nothing selected with a stock symbol, select a cell that has the symbol and try again", MsgBoxStyle.SystemModal, "NorriRia")
             Exit Sub
         End If
 
@@ -598,13 +598,13 @@ Partial Public Class AddinModule
         ' selection, Value is an array and cannot be compared with a string. IsNumeric on such an
         ' array is False, so a multi-cell selection gets past the first check and is stopped here.
         If ExcelApp.Selection.count > 1 Then
-            MsgBox("You selected more than one cell, only one cell allowed", 4096, "NorriRia")
+            MsgBox("You selected more than one cell, only one cell allowed", MsgBoxStyle.SystemModal, "NorriRia")
             Exit Sub
         End If
         ' An empty cell's Value compares equal to "" in Visual Basic, so this also catches a blank
         ' single cell.
         If ExcelApp.Selection.value = "" Then
-            MsgBox("Nothing selected with a stock symbol, select a cell that has the symbol and try again", 4096, "NorriRia")
+            MsgBox("Nothing selected with a stock symbol, select a cell that has the symbol and try again", MsgBoxStyle.SystemModal, "NorriRia")
             Exit Sub
         End If
         Dim displaystatus As Object = ExcelApp.DisplayAlerts
@@ -614,7 +614,7 @@ Partial Public Class AddinModule
             ' The cell's value is placed into the URL path as it stands.
             get_url_value1(publicvars.mainurlforapisetting & "BalanceSheet/" & ExcelApp.Selection.value & "/y", True, "")
         Catch ex As System.Exception
-            MsgBox("Could not get the data for this Symbol. The symbol must be a valid US stock symbol", 4096, "NorriRia")
+            MsgBox("Could not get the data for this Symbol. The symbol must be a valid US stock symbol", MsgBoxStyle.SystemModal, "NorriRia")
         Finally
             ExcelApp.DisplayAlerts = displaystatus
         End Try
