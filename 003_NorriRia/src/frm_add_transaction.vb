@@ -5,7 +5,7 @@ Public Class frm_add_transaction
     ''' Loads the current user's portfolio names. The lookup uses the name as both display and
     ''' value, so its EditValue is the name.
     ''' </summary>
-    Private Sub Form7_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frm_add_transaction_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
 
         Dim dts As DataTable

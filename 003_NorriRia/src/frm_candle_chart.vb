@@ -14,7 +14,7 @@ Public Class frm_candle_chart
     ''' </summary>
     Dim m_Rnd As New Random
 
-    Private Sub XtraForm4_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frm_candle_chart_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
     End Sub
     Function RandomQBColorBack() As Color
         Dim rnum2 As New Random

@@ -105,7 +105,7 @@ Public Class frm_date_picker
         Return $"{sheetName}{toAppend}"
     End Function
 
-    Private Sub XtraForm6_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frm_date_picker_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             CheckEdit1_open.Checked = True
             CheckEdit2_high.Checked = True
