@@ -52,7 +52,7 @@ Partial Public Class XLLModule1
                 ' "abc", quarter "3", query expression ending in "xyz" gives
                 ' getFundamentalValue/abc/NETINCCMN/xyz/<year>/3. Right returns the whole string
                 ' when it is shorter than three characters.
-                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & CStr(Right(queryExpression, 3)) & "/" & year & "/" & quarter
+                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
                 Dim ExcelFormula As String = getURLString(URL, True)
 
@@ -87,7 +87,7 @@ Partial Public Class XLLModule1
 
                 Dim URL As String = ""
                 If quarter = "" Then quarter = "2"
-                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & CStr(Right(queryExpression, 3)) & "/" & year & "/" & quarter
+                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
                 Dim ExcelFormula As String = getURLString(URL, True)
 
@@ -117,7 +117,7 @@ Partial Public Class XLLModule1
 
                 Dim URL As String = ""
                 If quarter = "" Then quarter = "2"
-                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & CStr(Right(queryExpression, 3)) & "/" & year & "/" & quarter
+                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
                 Dim ExcelFormula As String = getURLString(URL, True)
 
@@ -146,7 +146,7 @@ Partial Public Class XLLModule1
 
                 Dim URL As String = ""
                 If quarter = "" Then quarter = "2"
-                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & CStr(Right(queryExpression, 3)) & "/" & year & "/" & quarter
+                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
                 Dim ExcelFormula As String = getURLString(URL, True)
 
@@ -175,7 +175,7 @@ Partial Public Class XLLModule1
 
                 Dim URL As String = ""
                 If quarter = "" Then quarter = "2"
-                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & CStr(Right(queryExpression, 3)) & "/" & year & "/" & quarter
+                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
                 Dim ExcelFormula As String = getURLString(URL, True)
 
@@ -204,7 +204,7 @@ Partial Public Class XLLModule1
 
                 Dim URL As String = ""
                 If quarter = "" Then quarter = "2"
-                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & CStr(Right(queryExpression, 3)) & "/" & year & "/" & quarter
+                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
                 Dim ExcelFormula As String = getURLString(URL, True)
 
@@ -234,7 +234,7 @@ Partial Public Class XLLModule1
 
                 Dim URL As String = ""
                 If quarter = "" Then quarter = "2"
-                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & CStr(Right(queryExpression, 3)) & "/" & year & "/" & quarter
+                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
                 Dim ExcelFormula As String = getURLString(URL, True)
 
@@ -263,7 +263,7 @@ Partial Public Class XLLModule1
 
                 Dim URL As String = ""
                 If quarter = "" Then quarter = "2"
-                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & CStr(Right(queryExpression, 3)) & "/" & year & "/" & quarter
+                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
                 Dim ExcelFormula As String = getURLString(URL, True)
 
@@ -292,7 +292,7 @@ Partial Public Class XLLModule1
 
                 Dim URL As String = ""
                 If quarter = "" Then quarter = "2"
-                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & CStr(Right(queryExpression, 3)) & "/" & year & "/" & quarter
+                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
                 Dim ExcelFormula As String = getURLString(URL, True)
 
@@ -322,7 +322,7 @@ Partial Public Class XLLModule1
 
                 Dim URL As String = ""
                 If quarter = "" Then quarter = "2"
-                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & CStr(Right(queryExpression, 3)) & "/" & year & "/" & quarter
+                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
                 Dim ExcelFormula As String = getURLString(URL, True)
 
@@ -352,7 +352,7 @@ Partial Public Class XLLModule1
 
                 Dim URL As String = ""
                 If quarter = "" Then quarter = "2"
-                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & CStr(Right(queryExpression, 3)) & "/" & year & "/" & quarter
+                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
                 Dim ExcelFormula As String = getURLString(URL, True)
 
@@ -382,7 +382,7 @@ Partial Public Class XLLModule1
 
                 Dim URL As String = ""
                 If quarter = "" Then quarter = "2"
-                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & CStr(Right(queryExpression, 3)) & "/" & year & "/" & quarter
+                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
                 Dim ExcelFormula As String = getURLString(URL, True)
 
@@ -411,7 +411,7 @@ Partial Public Class XLLModule1
 
                 Dim URL As String = ""
                 If quarter = "" Then quarter = "2"
-                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & CStr(Right(queryExpression, 3)) & "/" & year & "/" & quarter
+                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
                 Dim ExcelFormula As String = getURLString(URL, True)
 
@@ -442,7 +442,7 @@ Partial Public Class XLLModule1
 
                 Dim URL As String = ""
                 If quarter = "" Then quarter = "2"
-                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & CStr(Right(queryExpression, 3)) & "/" & year & "/" & quarter
+                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
                 Dim ExcelFormula As String = getURLString(URL, True)
 
@@ -471,7 +471,7 @@ Partial Public Class XLLModule1
 
                 Dim URL As String = ""
                 If quarter = "" Then quarter = "2"
-                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & CStr(Right(queryExpression, 3)) & "/" & year & "/" & quarter
+                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
                 Dim ExcelFormula As String = getURLString(URL, True)
 
@@ -500,7 +500,7 @@ Partial Public Class XLLModule1
 
                 Dim URL As String = ""
                 If quarter = "" Then quarter = "2"
-                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & CStr(Right(queryExpression, 3)) & "/" & year & "/" & quarter
+                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
                 Dim ExcelFormula As String = getURLString(URL, True)
 
@@ -529,7 +529,7 @@ Partial Public Class XLLModule1
 
                 Dim URL As String = ""
                 If quarter = "" Then quarter = "2"
-                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & CStr(Right(queryExpression, 3)) & "/" & year & "/" & quarter
+                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
                 Dim ExcelFormula As String = getURLString(URL, True)
 
@@ -558,7 +558,7 @@ Partial Public Class XLLModule1
 
                 Dim URL As String = ""
                 If quarter = "" Then quarter = "2"
-                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & CStr(Right(queryExpression, 3)) & "/" & year & "/" & quarter
+                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
                 Dim ExcelFormula As String = getURLString(URL, True)
 
@@ -588,7 +588,7 @@ Partial Public Class XLLModule1
 
                 Dim URL As String = ""
                 If quarter = "" Then quarter = "2"
-                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & CStr(Right(queryExpression, 3)) & "/" & year & "/" & quarter
+                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
                 Dim ExcelFormula As String = getURLString(URL, True)
 
@@ -617,7 +617,7 @@ Partial Public Class XLLModule1
 
                 Dim URL As String = ""
                 If quarter = "" Then quarter = "2"
-                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & CStr(Right(queryExpression, 3)) & "/" & year & "/" & quarter
+                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
                 Dim ExcelFormula As String = getURLString(URL, True)
 
@@ -646,7 +646,7 @@ Partial Public Class XLLModule1
 
                 Dim URL As String = ""
                 If quarter = "" Then quarter = "2"
-                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & CStr(Right(queryExpression, 3)) & "/" & year & "/" & quarter
+                URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
                 Dim ExcelFormula As String = getURLString(URL, True)
 
