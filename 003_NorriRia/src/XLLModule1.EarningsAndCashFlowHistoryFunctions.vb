@@ -54,16 +54,16 @@ Partial Public Class XLLModule1
                 ' when it is shorter than three characters.
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim ExcelFormula As String = getURLString(URL, True)
+                Dim replyText As String = getURLString(URL, True)
 
                 ' IsNumeric and CDbl both follow the current culture, so one reply can parse
                 ' differently on machines with other decimal or group separators. A numeric reply
                 ' goes back as Double so Excel can calculate with it. An empty reply is not
                 ' numeric and comes back as empty text.
-                If IsNumeric(ExcelFormula) Then
-                    Return CDbl(ExcelFormula)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ExcelFormula
+                    Return replyText
                 End If
 
             Catch ex As Exception
@@ -89,12 +89,12 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim ExcelFormula As String = getURLString(URL, True)
+                Dim replyText As String = getURLString(URL, True)
 
-                If IsNumeric(ExcelFormula) Then
-                    Return CDbl(ExcelFormula)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ExcelFormula
+                    Return replyText
                 End If
 
             Catch ex As Exception
@@ -119,12 +119,12 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim ExcelFormula As String = getURLString(URL, True)
+                Dim replyText As String = getURLString(URL, True)
 
-                If IsNumeric(ExcelFormula) Then
-                    Return CDbl(ExcelFormula)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ExcelFormula
+                    Return replyText
                 End If
 
             Catch ex As Exception
@@ -148,12 +148,12 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim ExcelFormula As String = getURLString(URL, True)
+                Dim replyText As String = getURLString(URL, True)
 
-                If IsNumeric(ExcelFormula) Then
-                    Return CDbl(ExcelFormula)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ExcelFormula
+                    Return replyText
                 End If
 
             Catch ex As Exception
@@ -177,12 +177,12 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim ExcelFormula As String = getURLString(URL, True)
+                Dim replyText As String = getURLString(URL, True)
 
-                If IsNumeric(ExcelFormula) Then
-                    Return CDbl(ExcelFormula)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ExcelFormula
+                    Return replyText
                 End If
 
             Catch ex As Exception
@@ -206,12 +206,12 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim ExcelFormula As String = getURLString(URL, True)
+                Dim replyText As String = getURLString(URL, True)
 
-                If IsNumeric(ExcelFormula) Then
-                    Return CDbl(ExcelFormula)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ExcelFormula
+                    Return replyText
                 End If
 
             Catch ex As Exception
@@ -236,12 +236,12 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim ExcelFormula As String = getURLString(URL, True)
+                Dim replyText As String = getURLString(URL, True)
 
-                If IsNumeric(ExcelFormula) Then
-                    Return CDbl(ExcelFormula)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ExcelFormula
+                    Return replyText
                 End If
 
             Catch ex As Exception
@@ -265,12 +265,12 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim ExcelFormula As String = getURLString(URL, True)
+                Dim replyText As String = getURLString(URL, True)
 
-                If IsNumeric(ExcelFormula) Then
-                    Return CDbl(ExcelFormula)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ExcelFormula
+                    Return replyText
                 End If
 
             Catch ex As Exception
@@ -294,12 +294,12 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim ExcelFormula As String = getURLString(URL, True)
+                Dim replyText As String = getURLString(URL, True)
 
-                If IsNumeric(ExcelFormula) Then
-                    Return CDbl(ExcelFormula)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ExcelFormula
+                    Return replyText
                 End If
 
             Catch ex As Exception
@@ -324,12 +324,12 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim ExcelFormula As String = getURLString(URL, True)
+                Dim replyText As String = getURLString(URL, True)
 
-                If IsNumeric(ExcelFormula) Then
-                    Return CDbl(ExcelFormula)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ExcelFormula
+                    Return replyText
                 End If
 
             Catch ex As Exception
@@ -354,12 +354,12 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim ExcelFormula As String = getURLString(URL, True)
+                Dim replyText As String = getURLString(URL, True)
 
-                If IsNumeric(ExcelFormula) Then
-                    Return CDbl(ExcelFormula)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ExcelFormula
+                    Return replyText
                 End If
 
             Catch ex As Exception
@@ -384,12 +384,12 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim ExcelFormula As String = getURLString(URL, True)
+                Dim replyText As String = getURLString(URL, True)
 
-                If IsNumeric(ExcelFormula) Then
-                    Return CDbl(ExcelFormula)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ExcelFormula
+                    Return replyText
                 End If
 
             Catch ex As Exception
@@ -413,12 +413,12 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim ExcelFormula As String = getURLString(URL, True)
+                Dim replyText As String = getURLString(URL, True)
 
-                If IsNumeric(ExcelFormula) Then
-                    Return CDbl(ExcelFormula)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ExcelFormula
+                    Return replyText
                 End If
 
             Catch ex As Exception
@@ -444,12 +444,12 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim ExcelFormula As String = getURLString(URL, True)
+                Dim replyText As String = getURLString(URL, True)
 
-                If IsNumeric(ExcelFormula) Then
-                    Return CDbl(ExcelFormula)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ExcelFormula
+                    Return replyText
                 End If
 
             Catch ex As Exception
@@ -473,12 +473,12 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim ExcelFormula As String = getURLString(URL, True)
+                Dim replyText As String = getURLString(URL, True)
 
-                If IsNumeric(ExcelFormula) Then
-                    Return CDbl(ExcelFormula)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ExcelFormula
+                    Return replyText
                 End If
 
             Catch ex As Exception
@@ -502,12 +502,12 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim ExcelFormula As String = getURLString(URL, True)
+                Dim replyText As String = getURLString(URL, True)
 
-                If IsNumeric(ExcelFormula) Then
-                    Return CDbl(ExcelFormula)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ExcelFormula
+                    Return replyText
                 End If
 
             Catch ex As Exception
@@ -531,12 +531,12 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim ExcelFormula As String = getURLString(URL, True)
+                Dim replyText As String = getURLString(URL, True)
 
-                If IsNumeric(ExcelFormula) Then
-                    Return CDbl(ExcelFormula)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ExcelFormula
+                    Return replyText
                 End If
 
             Catch ex As Exception
@@ -560,12 +560,12 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim ExcelFormula As String = getURLString(URL, True)
+                Dim replyText As String = getURLString(URL, True)
 
-                If IsNumeric(ExcelFormula) Then
-                    Return CDbl(ExcelFormula)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ExcelFormula
+                    Return replyText
                 End If
 
             Catch ex As Exception
@@ -590,12 +590,12 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim ExcelFormula As String = getURLString(URL, True)
+                Dim replyText As String = getURLString(URL, True)
 
-                If IsNumeric(ExcelFormula) Then
-                    Return CDbl(ExcelFormula)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ExcelFormula
+                    Return replyText
                 End If
 
             Catch ex As Exception
@@ -619,12 +619,12 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim ExcelFormula As String = getURLString(URL, True)
+                Dim replyText As String = getURLString(URL, True)
 
-                If IsNumeric(ExcelFormula) Then
-                    Return CDbl(ExcelFormula)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ExcelFormula
+                    Return replyText
                 End If
 
             Catch ex As Exception
@@ -648,12 +648,12 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim ExcelFormula As String = getURLString(URL, True)
+                Dim replyText As String = getURLString(URL, True)
 
-                If IsNumeric(ExcelFormula) Then
-                    Return CDbl(ExcelFormula)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ExcelFormula
+                    Return replyText
                 End If
 
             Catch ex As Exception

@@ -21,33 +21,33 @@ Partial Public Class XLLModule1
 
                 ' The field code is both the first argument to ToFindString and a path segment, so
                 ' changing it changes both lookups.
-                Dim userinput As String = "EVENT"
+                Dim fieldCode As String = "EVENT"
 
                 ' ToFindString gets the upper-cased symbol, but the URL below keeps Symbol exactly
                 ' as the caller typed it.
-                Dim sout2 As String = ToFindString(userinput, Symbol.ToUpper, quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim csvdataurl As String = ""
+                Dim requestUrl As String = ""
                 ' This runs after ToFindString, so that call still sees an empty quarter while the
                 ' URL gets "2". Moving this line up would change the last three characters taken
-                ' from sout2. An omitted argument arrives as "1" from the parameter default, so
+                ' from findString. An omitted argument arrives as "1" from the parameter default, so
                 ' "2" applies only when an empty string is passed in.
                 If quarter = "" Then quarter = "2"
-                ' The path order is symbol, field code, last three characters of sout2, year,
-                ' quarter. Right returns the whole string when sout2 is shorter than three
+                ' The path order is symbol, field code, last three characters of findString, year,
+                ' quarter. Right returns the whole string when findString is shorter than three
                 ' characters. year is not checked here, so whatever text the cell holds goes into
                 ' the path.
-                csvdataurl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & userinput & "/" & Right(sout2, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim sNewData1 As String = getURLString(csvdataurl, True)
+                Dim replyText As String = getURLString(requestUrl, True)
 
                 ' Numeric text becomes a Double so the cell holds a number, e.g. "1234.5" becomes
                 ' 1234.5. Anything else, including text the service sends instead of a value, goes
                 ' back as the string received.
-                If IsNumeric(sNewData1) Then
-                    Return CDbl(sNewData1)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return sNewData1
+                    Return replyText
                 End If
 
 
@@ -106,19 +106,19 @@ Partial Public Class XLLModule1
                     Return msg
                 End If
 
-                Dim userinput As String = "reportperiod"
+                Dim fieldCode As String = "reportperiod"
 
                 ' The quarter passed here is the caller's value, before the empty-string default
                 ' below.
-                Dim sout2 As String = ToFindString(userinput, Symbol.ToUpper, quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim csvdataurl As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                csvdataurl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & userinput & "/" & Right(sout2, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
 
                 ' There is no IsNumeric step here; the reply reaches the cell exactly as
                 ' getURLString returns it.
-                Return getURLString(csvdataurl, True)
+                Return getURLString(requestUrl, True)
 
             Catch ex As Exception
                 Return "NA"
@@ -135,16 +135,16 @@ Partial Public Class XLLModule1
                     Return msg
                 End If
 
-                Dim userinput As String = "calendardate"
+                Dim fieldCode As String = "calendardate"
 
-                Dim sout2 As String = ToFindString(userinput, Symbol.ToUpper, quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim csvdataurl As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                csvdataurl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & userinput & "/" & Right(sout2, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
 
                 ' The reply is returned as text, never converted to a Double.
-                Return getURLString(csvdataurl, True)
+                Return getURLString(requestUrl, True)
 
             Catch ex As Exception
                 Return "NA"
@@ -160,16 +160,16 @@ Partial Public Class XLLModule1
                     Return msg
                 End If
 
-                Dim userinput As String = "datekey"
+                Dim fieldCode As String = "datekey"
 
-                Dim sout2 As String = ToFindString(userinput, Symbol.ToUpper, quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim csvdataurl As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                csvdataurl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & userinput & "/" & Right(sout2, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
 
                 ' The reply is returned as text, even when it consists only of digits.
-                Return getURLString(csvdataurl, True)
+                Return getURLString(requestUrl, True)
 
             Catch ex As Exception
                 Return "NA"
@@ -186,16 +186,16 @@ Partial Public Class XLLModule1
                     Return msg
                 End If
 
-                Dim userinput As String = "lastupdated"
+                Dim fieldCode As String = "lastupdated"
 
-                Dim sout2 As String = ToFindString(userinput, Symbol.ToUpper, quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim csvdataurl As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                csvdataurl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & userinput & "/" & Right(sout2, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
 
                 ' The reply is returned as text, never converted to a Double.
-                Return getURLString(csvdataurl, True)
+                Return getURLString(requestUrl, True)
 
             Catch ex As Exception
                 Return "NA"
@@ -213,22 +213,22 @@ Partial Public Class XLLModule1
                     Return msg
                 End If
 
-                Dim userinput As String = "PRICE"
+                Dim fieldCode As String = "PRICE"
 
-                Dim sout2 As String = ToFindString(userinput, Symbol.ToUpper, quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim csvdataurl As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                csvdataurl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & userinput & "/" & Right(sout2, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim sNewData1 As String = getURLString(csvdataurl, True)
+                Dim replyText As String = getURLString(requestUrl, True)
 
                 ' Numeric replies become a Double so spreadsheet arithmetic works on the cell,
                 ' e.g. "52.10" becomes 52.1.
-                If IsNumeric(sNewData1) Then
-                    Return CDbl(sNewData1)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return sNewData1
+                    Return replyText
                 End If
 
 
@@ -246,22 +246,22 @@ Partial Public Class XLLModule1
                     Return msg
                 End If
 
-                Dim userinput As String = "SHAREFACTOR"
+                Dim fieldCode As String = "SHAREFACTOR"
 
-                Dim sout2 As String = ToFindString(userinput, Symbol.ToUpper, quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim csvdataurl As String = ""
+                Dim requestUrl As String = ""
                 ' The default applies only to an explicitly empty quarter, and only after
                 ' ToFindString has run.
                 If quarter = "" Then quarter = "2"
-                csvdataurl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & userinput & "/" & Right(sout2, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim sNewData1 As String = getURLString(csvdataurl, True)
+                Dim replyText As String = getURLString(requestUrl, True)
 
-                If IsNumeric(sNewData1) Then
-                    Return CDbl(sNewData1)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return sNewData1
+                    Return replyText
                 End If
 
 
@@ -281,22 +281,22 @@ Partial Public Class XLLModule1
                     Return msg
                 End If
 
-                Dim userinput As String = "SHARESBAS"
+                Dim fieldCode As String = "SHARESBAS"
 
-                Dim sout2 As String = ToFindString(userinput, Symbol.ToUpper, quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim csvdataurl As String = ""
+                Dim requestUrl As String = ""
                 ' An empty quarter becomes "2" only in the URL; ToFindString already received the
                 ' empty value.
                 If quarter = "" Then quarter = "2"
-                csvdataurl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & userinput & "/" & Right(sout2, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim sNewData1 As String = getURLString(csvdataurl, True)
+                Dim replyText As String = getURLString(requestUrl, True)
 
-                If IsNumeric(sNewData1) Then
-                    Return CDbl(sNewData1)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return sNewData1
+                    Return replyText
                 End If
 
 
@@ -315,20 +315,20 @@ Partial Public Class XLLModule1
                     Return msg
                 End If
 
-                Dim userinput As String = "OPEX"
+                Dim fieldCode As String = "OPEX"
 
-                Dim sout2 As String = ToFindString(userinput, Symbol.ToUpper, quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim csvdataurl As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                csvdataurl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & userinput & "/" & Right(sout2, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim sNewData1 As String = getURLString(csvdataurl, True)
+                Dim replyText As String = getURLString(requestUrl, True)
 
-                If IsNumeric(sNewData1) Then
-                    Return CDbl(sNewData1)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return sNewData1
+                    Return replyText
                 End If
 
 
@@ -346,20 +346,20 @@ Partial Public Class XLLModule1
                     Return msg
                 End If
 
-                Dim userinput As String = "OPINC"
+                Dim fieldCode As String = "OPINC"
 
-                Dim sout2 As String = ToFindString(userinput, Symbol.ToUpper, quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim csvdataurl As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                csvdataurl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & userinput & "/" & Right(sout2, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim sNewData1 As String = getURLString(csvdataurl, True)
+                Dim replyText As String = getURLString(requestUrl, True)
 
-                If IsNumeric(sNewData1) Then
-                    Return CDbl(sNewData1)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return sNewData1
+                    Return replyText
                 End If
 
 
@@ -377,20 +377,20 @@ Partial Public Class XLLModule1
                     Return msg
                 End If
 
-                Dim userinput As String = "CONSOLINC"
+                Dim fieldCode As String = "CONSOLINC"
 
-                Dim sout2 As String = ToFindString(userinput, Symbol.ToUpper, quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim csvdataurl As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                csvdataurl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & userinput & "/" & Right(sout2, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim sNewData1 As String = getURLString(csvdataurl, True)
+                Dim replyText As String = getURLString(requestUrl, True)
 
-                If IsNumeric(sNewData1) Then
-                    Return CDbl(sNewData1)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return sNewData1
+                    Return replyText
                 End If
 
 
@@ -408,20 +408,20 @@ Partial Public Class XLLModule1
                     Return msg
                 End If
 
-                Dim userinput As String = "NETINCNCI"
+                Dim fieldCode As String = "NETINCNCI"
 
-                Dim sout2 As String = ToFindString(userinput, Symbol.ToUpper, quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim csvdataurl As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                csvdataurl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & userinput & "/" & Right(sout2, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim sNewData1 As String = getURLString(csvdataurl, True)
+                Dim replyText As String = getURLString(requestUrl, True)
 
-                If IsNumeric(sNewData1) Then
-                    Return CDbl(sNewData1)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return sNewData1
+                    Return replyText
                 End If
 
 
@@ -439,20 +439,20 @@ Partial Public Class XLLModule1
                     Return msg
                 End If
 
-                Dim userinput As String = "SBCOMP"
+                Dim fieldCode As String = "SBCOMP"
 
-                Dim sout2 As String = ToFindString(userinput, Symbol.ToUpper, quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim csvdataurl As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                csvdataurl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & userinput & "/" & Right(sout2, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim sNewData1 As String = getURLString(csvdataurl, True)
+                Dim replyText As String = getURLString(requestUrl, True)
 
-                If IsNumeric(sNewData1) Then
-                    Return CDbl(sNewData1)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return sNewData1
+                    Return replyText
                 End If
 
 
@@ -470,20 +470,20 @@ Partial Public Class XLLModule1
                     Return msg
                 End If
 
-                Dim userinput As String = "NCFBUS"
+                Dim fieldCode As String = "NCFBUS"
 
-                Dim sout2 As String = ToFindString(userinput, Symbol.ToUpper, quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim csvdataurl As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                csvdataurl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & userinput & "/" & Right(sout2, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim sNewData1 As String = getURLString(csvdataurl, True)
+                Dim replyText As String = getURLString(requestUrl, True)
 
-                If IsNumeric(sNewData1) Then
-                    Return CDbl(sNewData1)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return sNewData1
+                    Return replyText
                 End If
 
 
@@ -501,20 +501,20 @@ Partial Public Class XLLModule1
                     Return msg
                 End If
 
-                Dim userinput As String = "NCFINV"
+                Dim fieldCode As String = "NCFINV"
 
-                Dim sout2 As String = ToFindString(userinput, Symbol.ToUpper, quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim csvdataurl As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                csvdataurl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & userinput & "/" & Right(sout2, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim sNewData1 As String = getURLString(csvdataurl, True)
+                Dim replyText As String = getURLString(requestUrl, True)
 
-                If IsNumeric(sNewData1) Then
-                    Return CDbl(sNewData1)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return sNewData1
+                    Return replyText
                 End If
 
 
@@ -532,20 +532,20 @@ Partial Public Class XLLModule1
                     Return msg
                 End If
 
-                Dim userinput As String = "DEBTC"
+                Dim fieldCode As String = "DEBTC"
 
-                Dim sout2 As String = ToFindString(userinput, Symbol.ToUpper, quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim csvdataurl As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                csvdataurl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & userinput & "/" & Right(sout2, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim sNewData1 As String = getURLString(csvdataurl, True)
+                Dim replyText As String = getURLString(requestUrl, True)
 
-                If IsNumeric(sNewData1) Then
-                    Return CDbl(sNewData1)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return sNewData1
+                    Return replyText
                 End If
 
 
@@ -563,20 +563,20 @@ Partial Public Class XLLModule1
                     Return msg
                 End If
 
-                Dim userinput As String = "DEBTNC"
+                Dim fieldCode As String = "DEBTNC"
 
-                Dim sout2 As String = ToFindString(userinput, Symbol.ToUpper, quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim csvdataurl As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                csvdataurl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & userinput & "/" & Right(sout2, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim sNewData1 As String = getURLString(csvdataurl, True)
+                Dim replyText As String = getURLString(requestUrl, True)
 
-                If IsNumeric(sNewData1) Then
-                    Return CDbl(sNewData1)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return sNewData1
+                    Return replyText
                 End If
 
 
@@ -594,20 +594,20 @@ Partial Public Class XLLModule1
                     Return msg
                 End If
 
-                Dim userinput As String = "DEFERREDREV"
+                Dim fieldCode As String = "DEFERREDREV"
 
-                Dim sout2 As String = ToFindString(userinput, Symbol.ToUpper, quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim csvdataurl As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                csvdataurl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & userinput & "/" & Right(sout2, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim sNewData1 As String = getURLString(csvdataurl, True)
+                Dim replyText As String = getURLString(requestUrl, True)
 
-                If IsNumeric(sNewData1) Then
-                    Return CDbl(sNewData1)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return sNewData1
+                    Return replyText
                 End If
 
 
@@ -625,20 +625,20 @@ Partial Public Class XLLModule1
                     Return msg
                 End If
 
-                Dim userinput As String = "DEPOSITS"
+                Dim fieldCode As String = "DEPOSITS"
 
-                Dim sout2 As String = ToFindString(userinput, Symbol.ToUpper, quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim csvdataurl As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                csvdataurl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & userinput & "/" & Right(sout2, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim sNewData1 As String = getURLString(csvdataurl, True)
+                Dim replyText As String = getURLString(requestUrl, True)
 
-                If IsNumeric(sNewData1) Then
-                    Return CDbl(sNewData1)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return sNewData1
+                    Return replyText
                 End If
 
 
@@ -656,20 +656,20 @@ Partial Public Class XLLModule1
                     Return msg
                 End If
 
-                Dim userinput As String = "PPNENET"
+                Dim fieldCode As String = "PPNENET"
 
-                Dim sout2 As String = ToFindString(userinput, Symbol.ToUpper, quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim csvdataurl As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                csvdataurl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & userinput & "/" & Right(sout2, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim sNewData1 As String = getURLString(csvdataurl, True)
+                Dim replyText As String = getURLString(requestUrl, True)
 
-                If IsNumeric(sNewData1) Then
-                    Return CDbl(sNewData1)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return sNewData1
+                    Return replyText
                 End If
 
 
@@ -688,22 +688,22 @@ Partial Public Class XLLModule1
                     Return msg
                 End If
 
-                Dim userinput As String = "TAXASSETS"
+                Dim fieldCode As String = "TAXASSETS"
 
-                Dim sout2 As String = ToFindString(userinput, Symbol.ToUpper, quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim csvdataurl As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                ' TTM reaches the path only through the last three characters of sout2, never as
+                ' TTM reaches the path only through the last three characters of findString, never as
                 ' its own segment.
-                csvdataurl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & userinput & "/" & Right(sout2, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim sNewData1 As String = getURLString(csvdataurl, True)
+                Dim replyText As String = getURLString(requestUrl, True)
 
-                If IsNumeric(sNewData1) Then
-                    Return CDbl(sNewData1)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return sNewData1
+                    Return replyText
                 End If
 
 
