@@ -24,32 +24,32 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim newtabname As String = "TAXLIABILITIES"
+                Dim fieldCode As String = "TAXLIABILITIES"
                 ' This must run before the empty-quarter default below. ToFindString receives the
                 ' quarter exactly as passed, including "", and the upper-cased symbol, while the
                 ' URL keeps the symbol's original casing.
-                Dim fString As String = ToFindString(newtabname, Symbol.ToUpper, quarter, TTM)
-                Dim addString As String = ""
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 ' An omitted quarter already defaults to "1". Only an explicitly empty string
                 ' becomes "2".
                 If quarter = "" Then
                     quarter = "2"
                 End If
                 ' The base setting is concatenated directly, so it must end with "/". Only the
-                ' last three characters of fString are used, and a shorter fString is used whole.
+                ' last three characters of findString are used, and a shorter findString is used whole.
                 ' Year is passed through unchecked. Example: Symbol "abc", year "2020" and quarter
-                ' "" give .../getFundamentalValue/abc/TAXLIABILITIES/<last 3 of fString>/2020/2.
-                addString = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & newtabname & "/" & Right(fString, 3) & "/" & year & "/" & quarter)
-                Dim s = getURLString(addString, True)
+                ' "" give .../getFundamentalValue/abc/TAXLIABILITIES/<last 3 of findString>/2020/2.
+                requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
+                Dim replyText = getURLString(requestUrl, True)
                 ' IsNumeric and CDbl both follow the current culture, so the same reply can parse
                 ' differently per locale. Under en-US, "1,234.5" becomes 1234.5. Returning a
                 ' Double lets Excel treat the cell as a number.
-                If IsNumeric(s) Then
-                    Return CDbl(s)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 End If
                 ' A non-numeric reply, such as text or a message from the service, reaches the
                 ' cell unchanged.
-                Return s
+                Return replyText
             Catch ex As Exception
                 ' Any failure inside the Try, from building the lookup string to the request
                 ' itself, shows as "NA" and cannot be told apart from a rejected symbol.
@@ -70,18 +70,18 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim newtabname As String = "DEPSCONTOP"
-                Dim fString As String = ToFindString(newtabname, Symbol.ToUpper, quarter, TTM)
-                Dim addString As String = ""
+                Dim fieldCode As String = "DEPSCONTOP"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                addString = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & newtabname & "/" & Right(fString, 3) & "/" & year & "/" & quarter)
-                Dim s = getURLString(addString, True)
-                If IsNumeric(s) Then
-                    Return CDbl(s)
+                requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 End If
-                Return s
+                Return replyText
             Catch ex As Exception
                 Return "NA"
             End Try
@@ -100,18 +100,18 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim newtabname As String = "INVADJ"
-                Dim fString As String = ToFindString(newtabname, Symbol.ToUpper, quarter, TTM)
-                Dim addString As String = ""
+                Dim fieldCode As String = "INVADJ"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                addString = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & newtabname & "/" & Right(fString, 3) & "/" & year & "/" & quarter)
-                Dim s = getURLString(addString, True)
-                If IsNumeric(s) Then
-                    Return CDbl(s)
+                requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 End If
-                Return s
+                Return replyText
             Catch ex As Exception
                 Return "NA"
             End Try
@@ -130,18 +130,18 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim newtabname As String = "NETINCCONTOP"
-                Dim fString As String = ToFindString(newtabname, Symbol.ToUpper, quarter, TTM)
-                Dim addString As String = ""
+                Dim fieldCode As String = "NETINCCONTOP"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                addString = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & newtabname & "/" & Right(fString, 3) & "/" & year & "/" & quarter)
-                Dim s = getURLString(addString, True)
-                If IsNumeric(s) Then
-                    Return CDbl(s)
+                requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 End If
-                Return s
+                Return replyText
             Catch ex As Exception
                 Return "NA"
             End Try
@@ -160,18 +160,18 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim newtabname As String = "INVVALMETHOD"
-                Dim fString As String = ToFindString(newtabname, Symbol.ToUpper, quarter, TTM)
-                Dim addString As String = ""
+                Dim fieldCode As String = "INVVALMETHOD"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                addString = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & newtabname & "/" & Right(fString, 3) & "/" & year & "/" & quarter)
-                Dim s = getURLString(addString, True)
-                If IsNumeric(s) Then
-                    Return CDbl(s)
+                requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 End If
-                Return s
+                Return replyText
             Catch ex As Exception
                 Return "NA"
             End Try
@@ -189,18 +189,18 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim newtabname As String = "EBT"
-                Dim fString As String = ToFindString(newtabname, Symbol.ToUpper, quarter, TTM)
-                Dim addString As String = ""
+                Dim fieldCode As String = "EBT"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                addString = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & newtabname & "/" & Right(fString, 3) & "/" & year & "/" & quarter)
-                Dim s = getURLString(addString, True)
-                If IsNumeric(s) Then
-                    Return CDbl(s)
+                requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 End If
-                Return s
+                Return replyText
             Catch ex As Exception
                 Return "NA"
             End Try
@@ -219,18 +219,18 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim newtabname As String = "PREFSH"
-                Dim fString As String = ToFindString(newtabname, Symbol.ToUpper, quarter, TTM)
-                Dim addString As String = ""
+                Dim fieldCode As String = "PREFSH"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                addString = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & newtabname & "/" & Right(fString, 3) & "/" & year & "/" & quarter)
-                Dim s = getURLString(addString, True)
-                If IsNumeric(s) Then
-                    Return CDbl(s)
+                requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 End If
-                Return s
+                Return replyText
             Catch ex As Exception
                 Return "NA"
             End Try
@@ -249,18 +249,18 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim newtabname As String = "DOMSALES"
-                Dim fString As String = ToFindString(newtabname, Symbol.ToUpper, quarter, TTM)
-                Dim addString As String = ""
+                Dim fieldCode As String = "DOMSALES"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                addString = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & newtabname & "/" & Right(fString, 3) & "/" & year & "/" & quarter)
-                Dim s = getURLString(addString, True)
-                If IsNumeric(s) Then
-                    Return CDbl(s)
+                requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 End If
-                Return s
+                Return replyText
             Catch ex As Exception
                 Return "NA"
             End Try
@@ -279,18 +279,18 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim newtabname As String = "GROSSFIXASS"
-                Dim fString As String = ToFindString(newtabname, Symbol.ToUpper, quarter, TTM)
-                Dim addString As String = ""
+                Dim fieldCode As String = "GROSSFIXASS"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                addString = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & newtabname & "/" & Right(fString, 3) & "/" & year & "/" & quarter)
-                Dim s = getURLString(addString, True)
-                If IsNumeric(s) Then
-                    Return CDbl(s)
+                requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 End If
-                Return s
+                Return replyText
             Catch ex As Exception
                 Return "NA"
             End Try
@@ -309,18 +309,18 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim newtabname As String = "FINGOODS"
-                Dim fString As String = ToFindString(newtabname, Symbol.ToUpper, quarter, TTM)
-                Dim addString As String = ""
+                Dim fieldCode As String = "FINGOODS"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                addString = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & newtabname & "/" & Right(fString, 3) & "/" & year & "/" & quarter)
-                Dim s = getURLString(addString, True)
-                If IsNumeric(s) Then
-                    Return CDbl(s)
+                requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 End If
-                Return s
+                Return replyText
             Catch ex As Exception
                 Return "NA"
             End Try
@@ -339,18 +339,18 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim newtabname As String = "BEPSCONTOP"
-                Dim fString As String = ToFindString(newtabname, Symbol.ToUpper, quarter, TTM)
-                Dim addString As String = ""
+                Dim fieldCode As String = "BEPSCONTOP"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                addString = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & newtabname & "/" & Right(fString, 3) & "/" & year & "/" & quarter)
-                Dim s = getURLString(addString, True)
-                If IsNumeric(s) Then
-                    Return CDbl(s)
+                requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 End If
-                Return s
+                Return replyText
             Catch ex As Exception
                 Return "NA"
             End Try
@@ -369,18 +369,18 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim newtabname As String = "GROSSPROF"
-                Dim fString As String = ToFindString(newtabname, Symbol.ToUpper, quarter, TTM)
-                Dim addString As String = ""
+                Dim fieldCode As String = "GROSSPROF"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                addString = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & newtabname & "/" & Right(fString, 3) & "/" & year & "/" & quarter)
-                Dim s = getURLString(addString, True)
-                If IsNumeric(s) Then
-                    Return CDbl(s)
+                requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 End If
-                Return s
+                Return replyText
             Catch ex As Exception
                 Return "NA"
             End Try
@@ -399,18 +399,18 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim newtabname As String = "REVPERCOMMEQ"
-                Dim fString As String = ToFindString(newtabname, Symbol.ToUpper, quarter, TTM)
-                Dim addString As String = ""
+                Dim fieldCode As String = "REVPERCOMMEQ"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                addString = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & newtabname & "/" & Right(fString, 3) & "/" & year & "/" & quarter)
-                Dim s = getURLString(addString, True)
-                If IsNumeric(s) Then
-                    Return CDbl(s)
+                requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 End If
-                Return s
+                Return replyText
             Catch ex As Exception
                 Return "NA"
             End Try
@@ -429,18 +429,18 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim newtabname As String = "BNORMNETINCPS"
-                Dim fString As String = ToFindString(newtabname, Symbol.ToUpper, quarter, TTM)
-                Dim addString As String = ""
+                Dim fieldCode As String = "BNORMNETINCPS"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                addString = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & newtabname & "/" & Right(fString, 3) & "/" & year & "/" & quarter)
-                Dim s = getURLString(addString, True)
-                If IsNumeric(s) Then
-                    Return CDbl(s)
+                requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 End If
-                Return s
+                Return replyText
             Catch ex As Exception
                 Return "NA"
             End Try
@@ -459,18 +459,18 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim newtabname As String = "LTDEBT"
-                Dim fString As String = ToFindString(newtabname, Symbol.ToUpper, quarter, TTM)
-                Dim addString As String = ""
+                Dim fieldCode As String = "LTDEBT"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                addString = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & newtabname & "/" & Right(fString, 3) & "/" & year & "/" & quarter)
-                Dim s = getURLString(addString, True)
-                If IsNumeric(s) Then
-                    Return CDbl(s)
+                requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 End If
-                Return s
+                Return replyText
             Catch ex As Exception
                 Return "NA"
             End Try
@@ -489,18 +489,18 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim newtabname As String = "OPGAIN"
-                Dim fString As String = ToFindString(newtabname, Symbol.ToUpper, quarter, TTM)
-                Dim addString As String = ""
+                Dim fieldCode As String = "OPGAIN"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                addString = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & newtabname & "/" & Right(fString, 3) & "/" & year & "/" & quarter)
-                Dim s = getURLString(addString, True)
-                If IsNumeric(s) Then
-                    Return CDbl(s)
+                requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 End If
-                Return s
+                Return replyText
             Catch ex As Exception
                 Return "NA"
             End Try
@@ -519,18 +519,18 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim newtabname As String = "PURCHASEDBITS"
-                Dim fString As String = ToFindString(newtabname, Symbol.ToUpper, quarter, TTM)
-                Dim addString As String = ""
+                Dim fieldCode As String = "PURCHASEDBITS"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                addString = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & newtabname & "/" & Right(fString, 3) & "/" & year & "/" & quarter)
-                Dim s = getURLString(addString, True)
-                If IsNumeric(s) Then
-                    Return CDbl(s)
+                requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 End If
-                Return s
+                Return replyText
             Catch ex As Exception
                 Return "NA"
             End Try
@@ -549,18 +549,18 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim newtabname As String = "EXTRAAGAIN"
-                Dim fString As String = ToFindString(newtabname, Symbol.ToUpper, quarter, TTM)
-                Dim addString As String = ""
+                Dim fieldCode As String = "EXTRAAGAIN"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                addString = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & newtabname & "/" & Right(fString, 3) & "/" & year & "/" & quarter)
-                Dim s = getURLString(addString, True)
-                If IsNumeric(s) Then
-                    Return CDbl(s)
+                requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 End If
-                Return s
+                Return replyText
             Catch ex As Exception
                 Return "NA"
             End Try
@@ -579,18 +579,18 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim newtabname As String = "OTHRECV"
-                Dim fString As String = ToFindString(newtabname, Symbol.ToUpper, quarter, TTM)
-                Dim addString As String = ""
+                Dim fieldCode As String = "OTHRECV"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                addString = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & newtabname & "/" & Right(fString, 3) & "/" & year & "/" & quarter)
-                Dim s = getURLString(addString, True)
-                If IsNumeric(s) Then
-                    Return CDbl(s)
+                requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 End If
-                Return s
+                Return replyText
             Catch ex As Exception
                 Return "NA"
             End Try
@@ -609,18 +609,18 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim newtabname As String = "NETCASHDISOP"
-                Dim fString As String = ToFindString(newtabname, Symbol.ToUpper, quarter, TTM)
-                Dim addString As String = ""
+                Dim fieldCode As String = "NETCASHDISOP"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                addString = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & newtabname & "/" & Right(fString, 3) & "/" & year & "/" & quarter)
-                Dim s = getURLString(addString, True)
-                If IsNumeric(s) Then
-                    Return CDbl(s)
+                requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 End If
-                Return s
+                Return replyText
             Catch ex As Exception
                 Return "NA"
             End Try
@@ -639,18 +639,18 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim newtabname As String = "TOTLIAEQ"
-                Dim fString As String = ToFindString(newtabname, Symbol.ToUpper, quarter, TTM)
-                Dim addString As String = ""
+                Dim fieldCode As String = "TOTLIAEQ"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                addString = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & newtabname & "/" & Right(fString, 3) & "/" & year & "/" & quarter)
-                Dim s = getURLString(addString, True)
-                If IsNumeric(s) Then
-                    Return CDbl(s)
+                requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 End If
-                Return s
+                Return replyText
             Catch ex As Exception
                 Return "NA"
             End Try

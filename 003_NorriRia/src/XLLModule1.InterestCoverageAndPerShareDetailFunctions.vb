@@ -23,29 +23,29 @@ Partial Public Class XLLModule1
                 ' The license is checked before any request is built, so an unlicensed cell never
                 ' reaches the service.
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then Return msg
-                Dim prpid = "INTCOVCONTOP"
+                Dim fieldCode = "INTCOVCONTOP"
                 ' ToFindString receives the quarter exactly as passed, before the blank-quarter
                 ' default below is applied. Moving that default above this call would change what
                 ' ToFindString sees. TTM reaches the URL only through this value.
-                Dim valuetypeid As String = ToFindString(prpid, [Symbol].ToUpper(), quarter, TTM)
-                Dim u As String = ""
+                Dim findString As String = ToFindString(fieldCode, [Symbol].ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 ' An omitted argument takes the declared default "1", but an explicitly empty
                 ' quarter becomes "2" for the URL. For example, =hf_...("X","2020") requests
                 ' quarter 1, while =hf_...("X","2020","") requests quarter 2.
                 If quarter = "" Then quarter = "2"
-                ' Only the last three characters of valuetypeid are sent. A shorter string is sent
+                ' Only the last three characters of findString are sent. A shorter string is sent
                 ' whole. Symbol is used here as typed, not upper-cased. The values are joined
                 ' without encoding, so each must form a single path segment. For example, symbol
                 ' X, year 2020 and quarter 2 give the path
-                ' getFundamentalValue/X/INTCOVCONTOP/<last 3 of valuetypeid>/2020/2.
-                u = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & prpid & "/" & Right(valuetypeid, 3) & "/" & year & "/" & quarter
-                Dim ct = getURLString(u, True)
+                ' getFundamentalValue/X/INTCOVCONTOP/<last 3 of findString>/2020/2.
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
+                Dim replyText = getURLString(requestUrl, True)
                 ' Numeric text is converted so that Excel can treat the cell as a number. Any
                 ' other reply, such as a service message, is passed to the cell unchanged.
-                If IsNumeric(ct) Then
-                    Return CDbl(ct)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ct
+                    Return replyText
                 End If
             Catch ex As Exception
                 ' Every failure inside the Try, including a null symbol at ToUpper, ends as "NA".
@@ -62,16 +62,16 @@ Partial Public Class XLLModule1
             If ExcelHelper.CheckSymbol([Symbol]) = False Then Return "NA"
             Try
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then Return msg
-                Dim prpid = "INCPEREMP"
-                Dim valuetypeid As String = ToFindString(prpid, [Symbol].ToUpper(), quarter, TTM)
-                Dim u As String = ""
+                Dim fieldCode = "INCPEREMP"
+                Dim findString As String = ToFindString(fieldCode, [Symbol].ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                u = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & prpid & "/" & Right(valuetypeid, 3) & "/" & year & "/" & quarter
-                Dim ct = getURLString(u, True)
-                If IsNumeric(ct) Then
-                    Return CDbl(ct)
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ct
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -85,16 +85,16 @@ Partial Public Class XLLModule1
             If ExcelHelper.CheckSymbol([Symbol]) = False Then Return "NA"
             Try
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then Return msg
-                Dim prpid = "NETINC"
-                Dim valuetypeid As String = ToFindString(prpid, [Symbol].ToUpper(), quarter, TTM)
-                Dim u As String = ""
+                Dim fieldCode = "NETINC"
+                Dim findString As String = ToFindString(fieldCode, [Symbol].ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                u = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & prpid & "/" & Right(valuetypeid, 3) & "/" & year & "/" & quarter
-                Dim ct = getURLString(u, True)
-                If IsNumeric(ct) Then
-                    Return CDbl(ct)
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ct
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -109,16 +109,16 @@ Partial Public Class XLLModule1
             If ExcelHelper.CheckSymbol([Symbol]) = False Then Return "NA"
             Try
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then Return msg
-                Dim prpid = "SALEPERINVEN"
-                Dim valuetypeid As String = ToFindString(prpid, [Symbol].ToUpper(), quarter, TTM)
-                Dim u As String = ""
+                Dim fieldCode = "SALEPERINVEN"
+                Dim findString As String = ToFindString(fieldCode, [Symbol].ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                u = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & prpid & "/" & Right(valuetypeid, 3) & "/" & year & "/" & quarter
-                Dim ct = getURLString(u, True)
-                If IsNumeric(ct) Then
-                    Return CDbl(ct)
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ct
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -133,16 +133,16 @@ Partial Public Class XLLModule1
             If ExcelHelper.CheckSymbol([Symbol]) = False Then Return "NA"
             Try
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then Return msg
-                Dim prpid = "CURRASSPS"
-                Dim valuetypeid As String = ToFindString(prpid, [Symbol].ToUpper(), quarter, TTM)
-                Dim u As String = ""
+                Dim fieldCode = "CURRASSPS"
+                Dim findString As String = ToFindString(fieldCode, [Symbol].ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                u = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & prpid & "/" & Right(valuetypeid, 3) & "/" & year & "/" & quarter
-                Dim ct = getURLString(u, True)
-                If IsNumeric(ct) Then
-                    Return CDbl(ct)
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ct
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -157,16 +157,16 @@ Partial Public Class XLLModule1
             If ExcelHelper.CheckSymbol([Symbol]) = False Then Return "NA"
             Try
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then Return msg
-                Dim prpid = "PREFSECSUB"
-                Dim valuetypeid As String = ToFindString(prpid, [Symbol].ToUpper(), quarter, TTM)
-                Dim u As String = ""
+                Dim fieldCode = "PREFSECSUB"
+                Dim findString As String = ToFindString(fieldCode, [Symbol].ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                u = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & prpid & "/" & Right(valuetypeid, 3) & "/" & year & "/" & quarter
-                Dim ct = getURLString(u, True)
-                If IsNumeric(ct) Then
-                    Return CDbl(ct)
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ct
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -181,16 +181,16 @@ Partial Public Class XLLModule1
             If ExcelHelper.CheckSymbol([Symbol]) = False Then Return "NA"
             Try
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then Return msg
-                Dim prpid = "LOWPE"
-                Dim valuetypeid As String = ToFindString(prpid, [Symbol].ToUpper(), quarter, TTM)
-                Dim u As String = ""
+                Dim fieldCode = "LOWPE"
+                Dim findString As String = ToFindString(fieldCode, [Symbol].ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                u = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & prpid & "/" & Right(valuetypeid, 3) & "/" & year & "/" & quarter
-                Dim ct = getURLString(u, True)
-                If IsNumeric(ct) Then
-                    Return CDbl(ct)
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ct
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -204,16 +204,16 @@ Partial Public Class XLLModule1
             If ExcelHelper.CheckSymbol([Symbol]) = False Then Return "NA"
             Try
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then Return msg
-                Dim prpid = "DECINV"
-                Dim valuetypeid As String = ToFindString(prpid, [Symbol].ToUpper(), quarter, TTM)
-                Dim u As String = ""
+                Dim fieldCode = "DECINV"
+                Dim findString As String = ToFindString(fieldCode, [Symbol].ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                u = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & prpid & "/" & Right(valuetypeid, 3) & "/" & year & "/" & quarter
-                Dim ct = getURLString(u, True)
-                If IsNumeric(ct) Then
-                    Return CDbl(ct)
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ct
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -228,16 +228,16 @@ Partial Public Class XLLModule1
             If ExcelHelper.CheckSymbol([Symbol]) = False Then Return "NA"
             Try
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then Return msg
-                Dim prpid = "ADVERT"
-                Dim valuetypeid As String = ToFindString(prpid, [Symbol].ToUpper(), quarter, TTM)
-                Dim u As String = ""
+                Dim fieldCode = "ADVERT"
+                Dim findString As String = ToFindString(fieldCode, [Symbol].ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                u = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & prpid & "/" & Right(valuetypeid, 3) & "/" & year & "/" & quarter
-                Dim ct = getURLString(u, True)
-                If IsNumeric(ct) Then
-                    Return CDbl(ct)
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ct
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -251,16 +251,16 @@ Partial Public Class XLLModule1
             If ExcelHelper.CheckSymbol([Symbol]) = False Then Return "NA"
             Try
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then Return msg
-                Dim prpid = "PRCIND"
-                Dim valuetypeid As String = ToFindString(prpid, [Symbol].ToUpper(), quarter, TTM)
-                Dim u As String = ""
+                Dim fieldCode = "PRCIND"
+                Dim findString As String = ToFindString(fieldCode, [Symbol].ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                u = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & prpid & "/" & Right(valuetypeid, 3) & "/" & year & "/" & quarter
-                Dim ct = getURLString(u, True)
-                If IsNumeric(ct) Then
-                    Return CDbl(ct)
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ct
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -274,16 +274,16 @@ Partial Public Class XLLModule1
             If ExcelHelper.CheckSymbol([Symbol]) = False Then Return "NA"
             Try
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then Return msg
-                Dim prpid = "REVPERINVCAP"
-                Dim valuetypeid As String = ToFindString(prpid, [Symbol].ToUpper(), quarter, TTM)
-                Dim u As String = ""
+                Dim fieldCode = "REVPERINVCAP"
+                Dim findString As String = ToFindString(fieldCode, [Symbol].ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                u = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & prpid & "/" & Right(valuetypeid, 3) & "/" & year & "/" & quarter
-                Dim ct = getURLString(u, True)
-                If IsNumeric(ct) Then
-                    Return CDbl(ct)
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ct
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -297,16 +297,16 @@ Partial Public Class XLLModule1
             If ExcelHelper.CheckSymbol([Symbol]) = False Then Return "NA"
             Try
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then Return msg
-                Dim prpid = "LTDEBTTOTCAP"
-                Dim valuetypeid As String = ToFindString(prpid, [Symbol].ToUpper(), quarter, TTM)
-                Dim u As String = ""
+                Dim fieldCode = "LTDEBTTOTCAP"
+                Dim findString As String = ToFindString(fieldCode, [Symbol].ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                u = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & prpid & "/" & Right(valuetypeid, 3) & "/" & year & "/" & quarter
-                Dim ct = getURLString(u, True)
-                If IsNumeric(ct) Then
-                    Return CDbl(ct)
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ct
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -320,16 +320,16 @@ Partial Public Class XLLModule1
             If ExcelHelper.CheckSymbol([Symbol]) = False Then Return "NA"
             Try
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then Return msg
-                Dim prpid = "CURRLIAPS"
-                Dim valuetypeid As String = ToFindString(prpid, [Symbol].ToUpper(), quarter, TTM)
-                Dim u As String = ""
+                Dim fieldCode = "CURRLIAPS"
+                Dim findString As String = ToFindString(fieldCode, [Symbol].ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                u = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & prpid & "/" & Right(valuetypeid, 3) & "/" & year & "/" & quarter
-                Dim ct = getURLString(u, True)
-                If IsNumeric(ct) Then
-                    Return CDbl(ct)
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ct
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -343,16 +343,16 @@ Partial Public Class XLLModule1
             If ExcelHelper.CheckSymbol([Symbol]) = False Then Return "NA"
             Try
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then Return msg
-                Dim prpid = "RAWMAT"
-                Dim valuetypeid As String = ToFindString(prpid, [Symbol].ToUpper(), quarter, TTM)
-                Dim u As String = ""
+                Dim fieldCode = "RAWMAT"
+                Dim findString As String = ToFindString(fieldCode, [Symbol].ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                u = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & prpid & "/" & Right(valuetypeid, 3) & "/" & year & "/" & quarter
-                Dim ct = getURLString(u, True)
-                If IsNumeric(ct) Then
-                    Return CDbl(ct)
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ct
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -366,16 +366,16 @@ Partial Public Class XLLModule1
             If ExcelHelper.CheckSymbol([Symbol]) = False Then Return "NA"
             Try
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then Return msg
-                Dim prpid = "CASHDISINV"
-                Dim valuetypeid As String = ToFindString(prpid, [Symbol].ToUpper(), quarter, TTM)
-                Dim u As String = ""
+                Dim fieldCode = "CASHDISINV"
+                Dim findString As String = ToFindString(fieldCode, [Symbol].ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                u = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & prpid & "/" & Right(valuetypeid, 3) & "/" & year & "/" & quarter
-                Dim ct = getURLString(u, True)
-                If IsNumeric(ct) Then
-                    Return CDbl(ct)
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ct
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -389,16 +389,16 @@ Partial Public Class XLLModule1
             If ExcelHelper.CheckSymbol([Symbol]) = False Then Return "NA"
             Try
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then Return msg
-                Dim prpid = "WORKINPROG"
-                Dim valuetypeid As String = ToFindString(prpid, [Symbol].ToUpper(), quarter, TTM)
-                Dim u As String = ""
+                Dim fieldCode = "WORKINPROG"
+                Dim findString As String = ToFindString(fieldCode, [Symbol].ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                u = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & prpid & "/" & Right(valuetypeid, 3) & "/" & year & "/" & quarter
-                Dim ct = getURLString(u, True)
-                If IsNumeric(ct) Then
-                    Return CDbl(ct)
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ct
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -412,16 +412,16 @@ Partial Public Class XLLModule1
             If ExcelHelper.CheckSymbol([Symbol]) = False Then Return "NA"
             Try
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then Return msg
-                Dim prpid = "PURLTINV"
-                Dim valuetypeid As String = ToFindString(prpid, [Symbol].ToUpper(), quarter, TTM)
-                Dim u As String = ""
+                Dim fieldCode = "PURLTINV"
+                Dim findString As String = ToFindString(fieldCode, [Symbol].ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                u = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & prpid & "/" & Right(valuetypeid, 3) & "/" & year & "/" & quarter
-                Dim ct = getURLString(u, True)
-                If IsNumeric(ct) Then
-                    Return CDbl(ct)
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ct
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -435,16 +435,16 @@ Partial Public Class XLLModule1
             If ExcelHelper.CheckSymbol([Symbol]) = False Then Return "NA"
             Try
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then Return msg
-                Dim prpid = "PREFEQOUTSTK"
-                Dim valuetypeid As String = ToFindString(prpid, [Symbol].ToUpper(), quarter, TTM)
-                Dim u As String = ""
+                Dim fieldCode = "PREFEQOUTSTK"
+                Dim findString As String = ToFindString(fieldCode, [Symbol].ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                u = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & prpid & "/" & Right(valuetypeid, 3) & "/" & year & "/" & quarter
-                Dim ct = getURLString(u, True)
-                If IsNumeric(ct) Then
-                    Return CDbl(ct)
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ct
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -458,16 +458,16 @@ Partial Public Class XLLModule1
             If ExcelHelper.CheckSymbol([Symbol]) = False Then Return "NA"
             Try
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then Return msg
-                Dim prpid = "DEPSDISOP"
-                Dim valuetypeid As String = ToFindString(prpid, [Symbol].ToUpper(), quarter, TTM)
-                Dim u As String = ""
+                Dim fieldCode = "DEPSDISOP"
+                Dim findString As String = ToFindString(fieldCode, [Symbol].ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                u = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & prpid & "/" & Right(valuetypeid, 3) & "/" & year & "/" & quarter
-                Dim ct = getURLString(u, True)
-                If IsNumeric(ct) Then
-                    Return CDbl(ct)
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ct
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -481,16 +481,16 @@ Partial Public Class XLLModule1
             If ExcelHelper.CheckSymbol([Symbol]) = False Then Return "NA"
             Try
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then Return msg
-                Dim prpid = "NORMRETSTOCK"
-                Dim valuetypeid As String = ToFindString(prpid, [Symbol].ToUpper(), quarter, TTM)
-                Dim u As String = ""
+                Dim fieldCode = "NORMRETSTOCK"
+                Dim findString As String = ToFindString(fieldCode, [Symbol].ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                u = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & prpid & "/" & Right(valuetypeid, 3) & "/" & year & "/" & quarter
-                Dim ct = getURLString(u, True)
-                If IsNumeric(ct) Then
-                    Return CDbl(ct)
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ct
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -506,16 +506,16 @@ Partial Public Class XLLModule1
             If ExcelHelper.CheckSymbol([Symbol]) = False Then Return "NA"
             Try
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then Return msg
-                Dim prpid = "NORMLOWPE"
-                Dim valuetypeid As String = ToFindString(prpid, [Symbol].ToUpper(), quarter, TTM)
-                Dim u As String = ""
+                Dim fieldCode = "NORMLOWPE"
+                Dim findString As String = ToFindString(fieldCode, [Symbol].ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                u = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & prpid & "/" & Right(valuetypeid, 3) & "/" & year & "/" & quarter
-                Dim ct = getURLString(u, True)
-                If IsNumeric(ct) Then
-                    Return CDbl(ct)
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
+                Dim replyText = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return ct
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"

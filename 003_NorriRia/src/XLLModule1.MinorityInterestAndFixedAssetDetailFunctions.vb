@@ -37,12 +37,12 @@ Partial Public Class XLLModule1
                 End If
                 ' Field code sent to the service, which must match the service's name for this
                 ' figure exactly.
-                Const val As String = "MINORINT"
+                Const fieldCode As String = "MINORINT"
 
                 ' The key is built from quarter before the blank-quarter default below is applied.
                 ' A blank cell therefore gives ToFindString "" while the URL carries "2". Moving
                 ' the default above this line would change the key that is sent.
-                Dim order = ToFindString(val, Symbol.ToUpper(), quarter, TTM)
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
                 Dim URL As String
                 ' When the argument is omitted it arrives as "1", but a blank cell passes "",
@@ -55,8 +55,8 @@ Partial Public Class XLLModule1
                 ' so it has to end with "/". Symbol keeps the caller's case here even though the
                 ' key used the upper-cased form. year goes in as typed. For Symbol "abc", year
                 ' "2020" and a blank quarter, the path ends in "getFundamentalValue/abc/MINORINT/"
-                ' & Right(order, 3) & "/2020/2".
-                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & val & "/" & Right(order, 3) & "/" & year & "/" & quarter
+                ' & Right(findString, 3) & "/2020/2".
+                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
                 Dim res As String = getURLString(URL, True)
                 ' IsNumeric and CDbl both follow the current culture, so under a culture that uses
                 ' "," as the group separator a reply of "1,234.5" becomes 1234.5. Any other reply,
@@ -77,15 +77,15 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Const val As String = "EARNIND"
+                Const fieldCode As String = "EARNIND"
 
-                Dim order = ToFindString(val, Symbol.ToUpper(), quarter, TTM)
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
                 Dim URL As String
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & val & "/" & Right(order, 3) & "/" & year & "/" & quarter
+                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
                 Dim res As String = getURLString(URL, True)
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res
@@ -102,15 +102,15 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Const val As String = "INCRESTRUCT"
+                Const fieldCode As String = "INCRESTRUCT"
 
-                Dim order = ToFindString(val, Symbol.ToUpper(), quarter, TTM)
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
                 Dim URL As String
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & val & "/" & Right(order, 3) & "/" & year & "/" & quarter
+                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
                 Dim res As String = getURLString(URL, True)
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res
@@ -127,15 +127,15 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Const val As String = "LOANRECV"
+                Const fieldCode As String = "LOANRECV"
 
-                Dim order = ToFindString(val, Symbol.ToUpper(), quarter, TTM)
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
                 Dim URL As String
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & val & "/" & Right(order, 3) & "/" & year & "/" & quarter
+                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
                 Dim res As String = getURLString(URL, True)
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res
@@ -152,15 +152,15 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Const val As String = "ISSUEDEBT"
+                Const fieldCode As String = "ISSUEDEBT"
 
-                Dim order = ToFindString(val, Symbol.ToUpper(), quarter, TTM)
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
                 Dim URL As String
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & val & "/" & Right(order, 3) & "/" & year & "/" & quarter
+                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
                 Dim res As String = getURLString(URL, True)
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res
@@ -177,15 +177,15 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Const val As String = "LAND"
+                Const fieldCode As String = "LAND"
 
-                Dim order = ToFindString(val, Symbol.ToUpper(), quarter, TTM)
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
                 Dim URL As String
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & val & "/" & Right(order, 3) & "/" & year & "/" & quarter
+                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
                 Dim res As String = getURLString(URL, True)
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res
@@ -203,15 +203,15 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Const val As String = "DECOTHWORKCAP"
+                Const fieldCode As String = "DECOTHWORKCAP"
 
-                Dim order = ToFindString(val, Symbol.ToUpper(), quarter, TTM)
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
                 Dim URL As String
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & val & "/" & Right(order, 3) & "/" & year & "/" & quarter
+                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
                 Dim res As String = getURLString(URL, True)
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res
@@ -228,15 +228,15 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Const val As String = "CUMTRANSADJ"
+                Const fieldCode As String = "CUMTRANSADJ"
 
-                Dim order = ToFindString(val, Symbol.ToUpper(), quarter, TTM)
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
                 Dim URL As String
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & val & "/" & Right(order, 3) & "/" & year & "/" & quarter
+                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
                 Dim res As String = getURLString(URL, True)
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res
@@ -253,15 +253,15 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Const val As String = "COSTINXS"
+                Const fieldCode As String = "COSTINXS"
 
-                Dim order = ToFindString(val, Symbol.ToUpper(), quarter, TTM)
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
                 Dim URL As String
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & val & "/" & Right(order, 3) & "/" & year & "/" & quarter
+                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
                 Dim res As String = getURLString(URL, True)
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res
@@ -279,15 +279,15 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Const val As String = "COMMSHOS"
+                Const fieldCode As String = "COMMSHOS"
 
-                Dim order = ToFindString(val, Symbol.ToUpper(), quarter, TTM)
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
                 Dim URL As String
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & val & "/" & Right(order, 3) & "/" & year & "/" & quarter
+                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
                 Dim res As String = getURLString(URL, True)
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res
@@ -304,15 +304,15 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Const val As String = "DEPSEXTRAINC"
+                Const fieldCode As String = "DEPSEXTRAINC"
 
-                Dim order = ToFindString(val, Symbol.ToUpper(), quarter, TTM)
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
                 Dim URL As String
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & val & "/" & Right(order, 3) & "/" & year & "/" & quarter
+                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
                 Dim res As String = getURLString(URL, True)
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res
@@ -330,15 +330,15 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Const val As String = "CASHPCTREV"
+                Const fieldCode As String = "CASHPCTREV"
 
-                Dim order = ToFindString(val, Symbol.ToUpper(), quarter, TTM)
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
                 Dim URL As String
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & val & "/" & Right(order, 3) & "/" & year & "/" & quarter
+                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
                 Dim res As String = getURLString(URL, True)
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res
@@ -355,15 +355,15 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Const val As String = "ACCRUEXP"
+                Const fieldCode As String = "ACCRUEXP"
 
-                Dim order = ToFindString(val, Symbol.ToUpper(), quarter, TTM)
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
                 Dim URL As String
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & val & "/" & Right(order, 3) & "/" & year & "/" & quarter
+                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
                 Dim res As String = getURLString(URL, True)
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res
@@ -381,15 +381,15 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Const val As String = "YTDEPSTOTOP"
+                Const fieldCode As String = "YTDEPSTOTOP"
 
-                Dim order = ToFindString(val, Symbol.ToUpper(), quarter, TTM)
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
                 Dim URL As String
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & val & "/" & Right(order, 3) & "/" & year & "/" & quarter
+                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
                 Dim res As String = getURLString(URL, True)
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res
@@ -406,15 +406,15 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Const val As String = "CFAMORTINTANG"
+                Const fieldCode As String = "CFAMORTINTANG"
 
-                Dim order = ToFindString(val, Symbol.ToUpper(), quarter, TTM)
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
                 Dim URL As String
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & val & "/" & Right(order, 3) & "/" & year & "/" & quarter
+                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
                 Dim res As String = getURLString(URL, True)
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res
@@ -431,15 +431,15 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Const val As String = "BSLCURRDEFTAX"
+                Const fieldCode As String = "BSLCURRDEFTAX"
 
-                Dim order = ToFindString(val, Symbol.ToUpper(), quarter, TTM)
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
                 Dim URL As String
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & val & "/" & Right(order, 3) & "/" & year & "/" & quarter
+                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
                 Dim res As String = getURLString(URL, True)
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res
@@ -457,15 +457,15 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Const val As String = "INVENPCTREV"
+                Const fieldCode As String = "INVENPCTREV"
 
-                Dim order = ToFindString(val, Symbol.ToUpper(), quarter, TTM)
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
                 Dim URL As String
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & val & "/" & Right(order, 3) & "/" & year & "/" & quarter
+                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
                 Dim res As String = getURLString(URL, True)
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res
@@ -482,15 +482,15 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Const val As String = "BUILDING"
+                Const fieldCode As String = "BUILDING"
 
-                Dim order = ToFindString(val, Symbol.ToUpper(), quarter, TTM)
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
                 Dim URL As String
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & val & "/" & Right(order, 3) & "/" & year & "/" & quarter
+                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
                 Dim res As String = getURLString(URL, True)
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res
@@ -507,15 +507,15 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Const val As String = "NETCASHCONTOP"
+                Const fieldCode As String = "NETCASHCONTOP"
 
-                Dim order = ToFindString(val, Symbol.ToUpper(), quarter, TTM)
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
                 Dim URL As String
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & val & "/" & Right(order, 3) & "/" & year & "/" & quarter
+                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
                 Dim res As String = getURLString(URL, True)
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res
@@ -532,15 +532,15 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Const val As String = "CONSINPROG"
+                Const fieldCode As String = "CONSINPROG"
 
-                Dim order = ToFindString(val, Symbol.ToUpper(), quarter, TTM)
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
                 Dim URL As String
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & val & "/" & Right(order, 3) & "/" & year & "/" & quarter
+                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
                 Dim res As String = getURLString(URL, True)
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res
@@ -558,15 +558,15 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Const val As String = "LTDEBTPCTINVCAP"
+                Const fieldCode As String = "LTDEBTPCTINVCAP"
 
-                Dim order = ToFindString(val, Symbol.ToUpper(), quarter, TTM)
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
                 Dim URL As String
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & val & "/" & Right(order, 3) & "/" & year & "/" & quarter
+                URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
                 Dim res As String = getURLString(URL, True)
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res

@@ -66,29 +66,29 @@ Partial Public Class XLLModule1
                 ' ToFindString gets the symbol upper-cased and the quarter exactly as passed,
                 ' before the empty-quarter default below is applied. The request path uses the
                 ' symbol as typed.
-                Dim t As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
-                Dim str21 As String = ""
+                Dim findString As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
 
                 ' An omitted quarter takes the Optional default "1", but an explicitly empty one
                 ' becomes "2". So a call with only symbol and year asks for quarter 1, while the
                 ' same call with "" as the quarter asks for quarter 2.
                 If quarter = "" Then quarter = "2"
-                ' The path order is symbol, acronym, code, year, quarter. Right(t, 3) takes the
-                ' last three characters of t; a shorter t goes in whole, and Nothing gives an
+                ' The path order is symbol, acronym, code, year, quarter. Right(findString, 3) takes the
+                ' last three characters of findString; a shorter findString goes in whole, and Nothing gives an
                 ' empty segment. For example, symbol "msft", year "2020" and quarter "" give a
-                ' path ending in "/msft/PRCFREECASHIND/<last 3 of t>/2020/2".
-                str21 = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(t, 3) & "/" & year & "/" & quarter
+                ' path ending in "/msft/PRCFREECASHIND/<last 3 of findString>/2020/2".
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
                 ' Any exception from the request or from building the URL ends in the Catch below,
                 ' so the cell shows "NA" rather than an Excel error.
-                Dim str22 As String = getURLString(str21, True)
+                Dim replyText As String = getURLString(requestUrl, True)
                 ' IsNumeric and CDbl both follow the current culture, so any text accepted here
                 ' converts below. Returning a Double lets Excel use the value in formulas. An
                 ' empty or non-numeric answer is returned as text unchanged.
-                If IsNumeric(str22) Then
-                    Return CDbl(str22)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return str22
+                    Return replyText
                 End If
             Catch ex As Exception
                 ' Every failure inside the Try, including the license check itself, collapses to
@@ -113,17 +113,17 @@ Partial Public Class XLLModule1
 
                 Dim acronym As String = "BEPSTOTOP"
 
-                Dim t As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
-                Dim str21 As String = ""
+                Dim findString As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
 
                 If quarter = "" Then quarter = "2"
-                str21 = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(t, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim str22 As String = getURLString(str21, True)
-                If IsNumeric(str22) Then
-                    Return CDbl(str22)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return str22
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -145,17 +145,17 @@ Partial Public Class XLLModule1
 
                 Dim acronym As String = "NORMNETPROF"
 
-                Dim t As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
-                Dim str21 As String = ""
+                Dim findString As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
 
                 If quarter = "" Then quarter = "2"
-                str21 = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(t, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim str22 As String = getURLString(str21, True)
-                If IsNumeric(str22) Then
-                    Return CDbl(str22)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return str22
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -177,17 +177,17 @@ Partial Public Class XLLModule1
 
                 Dim acronym As String = "DECPAY"
 
-                Dim t As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
-                Dim str21 As String = ""
+                Dim findString As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
 
                 If quarter = "" Then quarter = "2"
-                str21 = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(t, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim str22 As String = getURLString(str21, True)
-                If IsNumeric(str22) Then
-                    Return CDbl(str22)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return str22
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -209,17 +209,17 @@ Partial Public Class XLLModule1
 
                 Dim acronym As String = "REPSTOCK"
 
-                Dim t As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
-                Dim str21 As String = ""
+                Dim findString As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
 
                 If quarter = "" Then quarter = "2"
-                str21 = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(t, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim str22 As String = getURLString(str21, True)
-                If IsNumeric(str22) Then
-                    Return CDbl(str22)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return str22
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -241,17 +241,17 @@ Partial Public Class XLLModule1
 
                 Dim acronym As String = "PRETAXPROF"
 
-                Dim t As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
-                Dim str21 As String = ""
+                Dim findString As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
 
                 If quarter = "" Then quarter = "2"
-                str21 = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(t, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim str22 As String = getURLString(str21, True)
-                If IsNumeric(str22) Then
-                    Return CDbl(str22)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return str22
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -273,17 +273,17 @@ Partial Public Class XLLModule1
 
                 Dim acronym As String = "OTHFIXASS"
 
-                Dim t As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
-                Dim str21 As String = ""
+                Dim findString As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
 
                 If quarter = "" Then quarter = "2"
-                str21 = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(t, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim str22 As String = getURLString(str21, True)
-                If IsNumeric(str22) Then
-                    Return CDbl(str22)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return str22
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -305,17 +305,17 @@ Partial Public Class XLLModule1
 
                 Dim acronym As String = "DEPSOTHERGAINS"
 
-                Dim t As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
-                Dim str21 As String = ""
+                Dim findString As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
 
                 If quarter = "" Then quarter = "2"
-                str21 = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(t, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim str22 As String = getURLString(str21, True)
-                If IsNumeric(str22) Then
-                    Return CDbl(str22)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return str22
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -337,17 +337,17 @@ Partial Public Class XLLModule1
 
                 Dim acronym As String = "DECOTHCURRASS"
 
-                Dim t As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
-                Dim str21 As String = ""
+                Dim findString As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
 
                 If quarter = "" Then quarter = "2"
-                str21 = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(t, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim str22 As String = getURLString(str21, True)
-                If IsNumeric(str22) Then
-                    Return CDbl(str22)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return str22
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -369,17 +369,17 @@ Partial Public Class XLLModule1
 
                 Dim acronym As String = "RESCASH"
 
-                Dim t As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
-                Dim str21 As String = ""
+                Dim findString As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
 
                 If quarter = "" Then quarter = "2"
-                str21 = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(t, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim str22 As String = getURLString(str21, True)
-                If IsNumeric(str22) Then
-                    Return CDbl(str22)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return str22
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -401,17 +401,17 @@ Partial Public Class XLLModule1
 
                 Dim acronym As String = "SALEPROP"
 
-                Dim t As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
-                Dim str21 As String = ""
+                Dim findString As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
 
                 If quarter = "" Then quarter = "2"
-                str21 = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(t, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim str22 As String = getURLString(str21, True)
-                If IsNumeric(str22) Then
-                    Return CDbl(str22)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return str22
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -433,17 +433,17 @@ Partial Public Class XLLModule1
 
                 Dim acronym As String = "SPECIALINC"
 
-                Dim t As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
-                Dim str21 As String = ""
+                Dim findString As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
 
                 If quarter = "" Then quarter = "2"
-                str21 = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(t, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim str22 As String = getURLString(str21, True)
-                If IsNumeric(str22) Then
-                    Return CDbl(str22)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return str22
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -465,17 +465,17 @@ Partial Public Class XLLModule1
 
                 Dim acronym As String = "YTDDIVPAIDPS"
 
-                Dim t As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
-                Dim str21 As String = ""
+                Dim findString As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
 
                 If quarter = "" Then quarter = "2"
-                str21 = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(t, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim str22 As String = getURLString(str21, True)
-                If IsNumeric(str22) Then
-                    Return CDbl(str22)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return str22
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -497,17 +497,17 @@ Partial Public Class XLLModule1
 
                 Dim acronym As String = "QUICKRAT"
 
-                Dim t As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
-                Dim str21 As String = ""
+                Dim findString As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
 
                 If quarter = "" Then quarter = "2"
-                str21 = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(t, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim str22 As String = getURLString(str21, True)
-                If IsNumeric(str22) Then
-                    Return CDbl(str22)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return str22
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -529,17 +529,17 @@ Partial Public Class XLLModule1
 
                 Dim acronym As String = "CLOSEPE"
 
-                Dim t As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
-                Dim str21 As String = ""
+                Dim findString As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
 
                 If quarter = "" Then quarter = "2"
-                str21 = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(t, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim str22 As String = getURLString(str21, True)
-                If IsNumeric(str22) Then
-                    Return CDbl(str22)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return str22
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -561,17 +561,17 @@ Partial Public Class XLLModule1
 
                 Dim acronym As String = "OTHCURRASS"
 
-                Dim t As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
-                Dim str21 As String = ""
+                Dim findString As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
 
                 If quarter = "" Then quarter = "2"
-                str21 = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(t, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim str22 As String = getURLString(str21, True)
-                If IsNumeric(str22) Then
-                    Return CDbl(str22)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return str22
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -593,17 +593,17 @@ Partial Public Class XLLModule1
 
                 Dim acronym As String = "BEPSEXTRAINC"
 
-                Dim t As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
-                Dim str21 As String = ""
+                Dim findString As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
 
                 If quarter = "" Then quarter = "2"
-                str21 = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(t, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim str22 As String = getURLString(str21, True)
-                If IsNumeric(str22) Then
-                    Return CDbl(str22)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return str22
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -625,17 +625,17 @@ Partial Public Class XLLModule1
 
                 Dim acronym As String = "PREPAIDEXP"
 
-                Dim t As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
-                Dim str21 As String = ""
+                Dim findString As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
 
                 If quarter = "" Then quarter = "2"
-                str21 = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(t, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim str22 As String = getURLString(str21, True)
-                If IsNumeric(str22) Then
-                    Return CDbl(str22)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return str22
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -657,17 +657,17 @@ Partial Public Class XLLModule1
 
                 Dim acronym As String = "EQUIP"
 
-                Dim t As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
-                Dim str21 As String = ""
+                Dim findString As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
 
                 If quarter = "" Then quarter = "2"
-                str21 = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(t, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim str22 As String = getURLString(str21, True)
-                If IsNumeric(str22) Then
-                    Return CDbl(str22)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return str22
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -689,17 +689,17 @@ Partial Public Class XLLModule1
 
                 Dim acronym As String = "OTHERGAINS"
 
-                Dim t As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
-                Dim str21 As String = ""
+                Dim findString As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
 
                 If quarter = "" Then quarter = "2"
-                str21 = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(t, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim str22 As String = getURLString(str21, True)
-                If IsNumeric(str22) Then
-                    Return CDbl(str22)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return str22
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -721,17 +721,17 @@ Partial Public Class XLLModule1
 
                 Dim acronym As String = "DECRECV"
 
-                Dim t As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
-                Dim str21 As String = ""
+                Dim findString As String = ToFindString(acronym, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
 
                 If quarter = "" Then quarter = "2"
-                str21 = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(t, 3) & "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim str22 As String = getURLString(str21, True)
-                If IsNumeric(str22) Then
-                    Return CDbl(str22)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return str22
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
