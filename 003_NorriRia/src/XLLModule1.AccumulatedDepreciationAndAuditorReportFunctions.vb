@@ -24,35 +24,35 @@ Partial Public Class XLLModule1
                     hf_Accumulated_Depreciation_and_Depletion = msg
                     Exit Function
                 End If
-                Dim cacheitem As String = "ACCDEP"
+                Dim fieldCode As String = "ACCDEP"
                 ' The key is built from quarter exactly as passed, before the empty-quarter
                 ' default below is applied. Moving this line after that default would change the
                 ' key for blank quarters. Symbol is upper-cased for this key only.
-                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim ws As String = ""
+                Dim requestUrl As String = ""
                 ' An omitted quarter argument arrives as "1", but a quarter passed as an empty
-                ' string becomes "2". That default reaches only the request path; finditem was
+                ' string becomes "2". That default reaches only the request path; findString was
                 ' already built from the empty value.
                 If quarter = "" Then quarter = "2"
                 ' Symbol goes into the path as typed, not upper-cased, and year is inserted
                 ' unchecked, so a blank year leaves an empty path segment. Right keeps the last
-                ' three characters of finditem, or the whole string when it is shorter. TTM
+                ' three characters of findString, or the whole string when it is shorter. TTM
                 ' reaches the request only through those characters. For Symbol "msft", year
                 ' "2020" and a blank quarter, the path is "getFundamentalValue/msft/ACCDEP/", then
                 ' those three characters, then "/2020/2".
-                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
-                Dim ty As String = getURLString(ws, True)
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
+                Dim replyText As String = getURLString(requestUrl, True)
                 ' IsNumeric and CDbl both follow the current culture's number format, so they read
                 ' the reply the same way. Returning a Double lets Excel treat the cell as a
                 ' number: a reply of "1234.5" becomes 1234.5, not text.
-                If IsNumeric(ty) Then
-                    hf_Accumulated_Depreciation_and_Depletion = CDbl(ty)
+                If IsNumeric(replyText) Then
+                    hf_Accumulated_Depreciation_and_Depletion = CDbl(replyText)
                     Exit Function
                 End If
                 ' A non-numeric reply is passed to the cell unchanged as text, not replaced by
                 ' "NA".
-                hf_Accumulated_Depreciation_and_Depletion = ty
+                hf_Accumulated_Depreciation_and_Depletion = replyText
 
             Catch ex As Exception
                 ' A failure in the licence check, key building or request also shows "NA", the
@@ -64,7 +64,7 @@ Partial Public Class XLLModule1
         End Function
 
         ''' <summary>
-        ''' Same steps as the first function, with cacheitem "REVPERCASH". The cacheitem string
+        ''' Same steps as the first function, with fieldCode "REVPERCASH". The fieldCode string
         ''' alone selects which figure the service returns.
         ''' </summary>
         Public Shared Function hf_Revenue_per_Dollar_Cash(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
@@ -78,18 +78,18 @@ Partial Public Class XLLModule1
                     hf_Revenue_per_Dollar_Cash = msg
                     Exit Function
                 End If
-                Dim cacheitem As String = "REVPERCASH"
-                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+                Dim fieldCode As String = "REVPERCASH"
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim ws As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
-                Dim ty As String = getURLString(ws, True)
-                If IsNumeric(ty) Then
-                    hf_Revenue_per_Dollar_Cash = CDbl(ty)
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    hf_Revenue_per_Dollar_Cash = CDbl(replyText)
                     Exit Function
                 End If
-                hf_Revenue_per_Dollar_Cash = ty
+                hf_Revenue_per_Dollar_Cash = replyText
 
             Catch ex As Exception
                 hf_Revenue_per_Dollar_Cash = "NA"
@@ -98,8 +98,8 @@ Partial Public Class XLLModule1
         End Function
 
         ''' <summary>
-        ''' Same steps as the first function, with cacheitem "RETEQIND". A blank quarter becomes "2"
-        ''' in the path only after finditem is built.
+        ''' Same steps as the first function, with fieldCode "RETEQIND". A blank quarter becomes "2"
+        ''' in the path only after findString is built.
         ''' </summary>
         Public Shared Function hf_Return_Equity_Indicator(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
 
@@ -112,18 +112,18 @@ Partial Public Class XLLModule1
                     hf_Return_Equity_Indicator = msg
                     Exit Function
                 End If
-                Dim cacheitem As String = "RETEQIND"
-                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+                Dim fieldCode As String = "RETEQIND"
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim ws As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
-                Dim ty As String = getURLString(ws, True)
-                If IsNumeric(ty) Then
-                    hf_Return_Equity_Indicator = CDbl(ty)
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    hf_Return_Equity_Indicator = CDbl(replyText)
                     Exit Function
                 End If
-                hf_Return_Equity_Indicator = ty
+                hf_Return_Equity_Indicator = replyText
 
             Catch ex As Exception
                 hf_Return_Equity_Indicator = "NA"
@@ -132,7 +132,7 @@ Partial Public Class XLLModule1
         End Function
 
         ''' <summary>
-        ''' Same steps as the first function, with cacheitem "BEPSCUMEFF". A numeric reply is
+        ''' Same steps as the first function, with fieldCode "BEPSCUMEFF". A numeric reply is
         ''' returned as a Double; anything else is returned as text.
         ''' </summary>
         Public Shared Function hf_Basic_EPS_from_Cumulative_Effect_of_Accounting_chg(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
@@ -146,18 +146,18 @@ Partial Public Class XLLModule1
                     hf_Basic_EPS_from_Cumulative_Effect_of_Accounting_chg = msg
                     Exit Function
                 End If
-                Dim cacheitem As String = "BEPSCUMEFF"
-                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+                Dim fieldCode As String = "BEPSCUMEFF"
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim ws As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
-                Dim ty As String = getURLString(ws, True)
-                If IsNumeric(ty) Then
-                    hf_Basic_EPS_from_Cumulative_Effect_of_Accounting_chg = CDbl(ty)
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    hf_Basic_EPS_from_Cumulative_Effect_of_Accounting_chg = CDbl(replyText)
                     Exit Function
                 End If
-                hf_Basic_EPS_from_Cumulative_Effect_of_Accounting_chg = ty
+                hf_Basic_EPS_from_Cumulative_Effect_of_Accounting_chg = replyText
 
             Catch ex As Exception
                 hf_Basic_EPS_from_Cumulative_Effect_of_Accounting_chg = "NA"
@@ -166,7 +166,7 @@ Partial Public Class XLLModule1
         End Function
 
         ''' <summary>
-        ''' Same steps as the first function, with cacheitem "AUDREP". A non-numeric reply is
+        ''' Same steps as the first function, with fieldCode "AUDREP". A non-numeric reply is
         ''' returned as text rather than "NA", so the cell shows whatever the service sends.
         ''' </summary>
         Public Shared Function hf_Auditors_Report_Aud_Name_and_Aud_Op(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
@@ -180,18 +180,18 @@ Partial Public Class XLLModule1
                     hf_Auditors_Report_Aud_Name_and_Aud_Op = msg
                     Exit Function
                 End If
-                Dim cacheitem As String = "AUDREP"
-                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+                Dim fieldCode As String = "AUDREP"
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim ws As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
-                Dim ty As String = getURLString(ws, True)
-                If IsNumeric(ty) Then
-                    hf_Auditors_Report_Aud_Name_and_Aud_Op = CDbl(ty)
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    hf_Auditors_Report_Aud_Name_and_Aud_Op = CDbl(replyText)
                     Exit Function
                 End If
-                hf_Auditors_Report_Aud_Name_and_Aud_Op = ty
+                hf_Auditors_Report_Aud_Name_and_Aud_Op = replyText
 
             Catch ex As Exception
                 hf_Auditors_Report_Aud_Name_and_Aud_Op = "NA"
@@ -200,7 +200,7 @@ Partial Public Class XLLModule1
         End Function
 
         ''' <summary>
-        ''' Same steps as the first function, with cacheitem "PRCCASHFLOW". Only the cacheitem
+        ''' Same steps as the first function, with fieldCode "PRCCASHFLOW". Only the fieldCode
         ''' string distinguishes this request from the others.
         ''' </summary>
         Public Shared Function hf_Price_Cash_Flow_Ratio(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
@@ -214,18 +214,18 @@ Partial Public Class XLLModule1
                     hf_Price_Cash_Flow_Ratio = msg
                     Exit Function
                 End If
-                Dim cacheitem As String = "PRCCASHFLOW"
-                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+                Dim fieldCode As String = "PRCCASHFLOW"
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim ws As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
-                Dim ty As String = getURLString(ws, True)
-                If IsNumeric(ty) Then
-                    hf_Price_Cash_Flow_Ratio = CDbl(ty)
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    hf_Price_Cash_Flow_Ratio = CDbl(replyText)
                     Exit Function
                 End If
-                hf_Price_Cash_Flow_Ratio = ty
+                hf_Price_Cash_Flow_Ratio = replyText
 
             Catch ex As Exception
                 hf_Price_Cash_Flow_Ratio = "NA"
@@ -234,7 +234,7 @@ Partial Public Class XLLModule1
         End Function
 
         ''' <summary>
-        ''' Same steps as the first function, with cacheitem "NETCHANGEINCASH". Invalid symbols and
+        ''' Same steps as the first function, with fieldCode "NETCHANGEINCASH". Invalid symbols and
         ''' any exception inside the Try both give "NA".
         ''' </summary>
         Public Shared Function hf_Net_Change_in_Cash_and_Cash_Equivalents(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
@@ -248,18 +248,18 @@ Partial Public Class XLLModule1
                     hf_Net_Change_in_Cash_and_Cash_Equivalents = msg
                     Exit Function
                 End If
-                Dim cacheitem As String = "NETCHANGEINCASH"
-                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+                Dim fieldCode As String = "NETCHANGEINCASH"
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim ws As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
-                Dim ty As String = getURLString(ws, True)
-                If IsNumeric(ty) Then
-                    hf_Net_Change_in_Cash_and_Cash_Equivalents = CDbl(ty)
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    hf_Net_Change_in_Cash_and_Cash_Equivalents = CDbl(replyText)
                     Exit Function
                 End If
-                hf_Net_Change_in_Cash_and_Cash_Equivalents = ty
+                hf_Net_Change_in_Cash_and_Cash_Equivalents = replyText
 
             Catch ex As Exception
                 hf_Net_Change_in_Cash_and_Cash_Equivalents = "NA"
@@ -268,7 +268,7 @@ Partial Public Class XLLModule1
         End Function
 
         ''' <summary>
-        ''' Same steps as the first function, with cacheitem "YTDREV". The quarter default of "2"
+        ''' Same steps as the first function, with fieldCode "YTDREV". The quarter default of "2"
         ''' applies only when an empty string is passed explicitly.
         ''' </summary>
         Public Shared Function hf_Revenues_Year_to_Date(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
@@ -282,18 +282,18 @@ Partial Public Class XLLModule1
                     hf_Revenues_Year_to_Date = msg
                     Exit Function
                 End If
-                Dim cacheitem As String = "YTDREV"
-                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+                Dim fieldCode As String = "YTDREV"
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim ws As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
-                Dim ty As String = getURLString(ws, True)
-                If IsNumeric(ty) Then
-                    hf_Revenues_Year_to_Date = CDbl(ty)
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    hf_Revenues_Year_to_Date = CDbl(replyText)
                     Exit Function
                 End If
-                hf_Revenues_Year_to_Date = ty
+                hf_Revenues_Year_to_Date = replyText
 
             Catch ex As Exception
                 hf_Revenues_Year_to_Date = "NA"
@@ -302,7 +302,7 @@ Partial Public Class XLLModule1
         End Function
 
         ''' <summary>
-        ''' Same steps as the first function, with cacheitem "INTANGPCTBOOK". The figure is returned
+        ''' Same steps as the first function, with fieldCode "INTANGPCTBOOK". The figure is returned
         ''' exactly as the service computes it; no scaling is done here.
         ''' </summary>
         Public Shared Function hf_Intangibles_as_Percentage_Book_Value(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
@@ -316,18 +316,18 @@ Partial Public Class XLLModule1
                     hf_Intangibles_as_Percentage_Book_Value = msg
                     Exit Function
                 End If
-                Dim cacheitem As String = "INTANGPCTBOOK"
-                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+                Dim fieldCode As String = "INTANGPCTBOOK"
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim ws As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
-                Dim ty As String = getURLString(ws, True)
-                If IsNumeric(ty) Then
-                    hf_Intangibles_as_Percentage_Book_Value = CDbl(ty)
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    hf_Intangibles_as_Percentage_Book_Value = CDbl(replyText)
                     Exit Function
                 End If
-                hf_Intangibles_as_Percentage_Book_Value = ty
+                hf_Intangibles_as_Percentage_Book_Value = replyText
 
             Catch ex As Exception
                 hf_Intangibles_as_Percentage_Book_Value = "NA"
@@ -336,7 +336,7 @@ Partial Public Class XLLModule1
         End Function
 
         ''' <summary>
-        ''' Same steps as the first function, with cacheitem "PRCCASHIND". It requires the same
+        ''' Same steps as the first function, with fieldCode "PRCCASHIND". It requires the same
         ''' Type4 licence as every other function in this class.
         ''' </summary>
         Public Shared Function hf_Price_Cash_Indicator(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
@@ -350,18 +350,18 @@ Partial Public Class XLLModule1
                     hf_Price_Cash_Indicator = msg
                     Exit Function
                 End If
-                Dim cacheitem As String = "PRCCASHIND"
-                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+                Dim fieldCode As String = "PRCCASHIND"
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim ws As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
-                Dim ty As String = getURLString(ws, True)
-                If IsNumeric(ty) Then
-                    hf_Price_Cash_Indicator = CDbl(ty)
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    hf_Price_Cash_Indicator = CDbl(replyText)
                     Exit Function
                 End If
-                hf_Price_Cash_Indicator = ty
+                hf_Price_Cash_Indicator = replyText
 
             Catch ex As Exception
                 hf_Price_Cash_Indicator = "NA"
@@ -370,7 +370,7 @@ Partial Public Class XLLModule1
         End Function
 
         ''' <summary>
-        ''' Same steps as the first function, with cacheitem "ADJTOREV". Symbol goes into the path
+        ''' Same steps as the first function, with fieldCode "ADJTOREV". Symbol goes into the path
         ''' as typed, not upper-cased.
         ''' </summary>
         Public Shared Function hf_Adjustments_to_Revenue(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
@@ -384,18 +384,18 @@ Partial Public Class XLLModule1
                     hf_Adjustments_to_Revenue = msg
                     Exit Function
                 End If
-                Dim cacheitem As String = "ADJTOREV"
-                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+                Dim fieldCode As String = "ADJTOREV"
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim ws As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
-                Dim ty As String = getURLString(ws, True)
-                If IsNumeric(ty) Then
-                    hf_Adjustments_to_Revenue = CDbl(ty)
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    hf_Adjustments_to_Revenue = CDbl(replyText)
                     Exit Function
                 End If
-                hf_Adjustments_to_Revenue = ty
+                hf_Adjustments_to_Revenue = replyText
 
             Catch ex As Exception
                 hf_Adjustments_to_Revenue = "NA"
@@ -404,7 +404,7 @@ Partial Public Class XLLModule1
         End Function
 
         ''' <summary>
-        ''' Same steps as the first function, with cacheitem "RNDEXPPCTREV". The cacheitem string
+        ''' Same steps as the first function, with fieldCode "RNDEXPPCTREV". The fieldCode string
         ''' alone decides which figure comes back.
         ''' </summary>
         Public Shared Function hf_RandD_Expense_as_Percentage_of_Revenue(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
@@ -418,18 +418,18 @@ Partial Public Class XLLModule1
                     hf_RandD_Expense_as_Percentage_of_Revenue = msg
                     Exit Function
                 End If
-                Dim cacheitem As String = "RNDEXPPCTREV"
-                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+                Dim fieldCode As String = "RNDEXPPCTREV"
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim ws As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
-                Dim ty As String = getURLString(ws, True)
-                If IsNumeric(ty) Then
-                    hf_RandD_Expense_as_Percentage_of_Revenue = CDbl(ty)
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    hf_RandD_Expense_as_Percentage_of_Revenue = CDbl(replyText)
                     Exit Function
                 End If
-                hf_RandD_Expense_as_Percentage_of_Revenue = ty
+                hf_RandD_Expense_as_Percentage_of_Revenue = replyText
 
             Catch ex As Exception
                 hf_RandD_Expense_as_Percentage_of_Revenue = "NA"
@@ -438,8 +438,8 @@ Partial Public Class XLLModule1
         End Function
 
         ''' <summary>
-        ''' Same steps as the first function, with cacheitem "OTHINV". TTM affects the request only
-        ''' through the last three characters of finditem.
+        ''' Same steps as the first function, with fieldCode "OTHINV". TTM affects the request only
+        ''' through the last three characters of findString.
         ''' </summary>
         Public Shared Function hf_Other_Inventories(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
 
@@ -452,18 +452,18 @@ Partial Public Class XLLModule1
                     hf_Other_Inventories = msg
                     Exit Function
                 End If
-                Dim cacheitem As String = "OTHINV"
-                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+                Dim fieldCode As String = "OTHINV"
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim ws As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
-                Dim ty As String = getURLString(ws, True)
-                If IsNumeric(ty) Then
-                    hf_Other_Inventories = CDbl(ty)
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    hf_Other_Inventories = CDbl(replyText)
                     Exit Function
                 End If
-                hf_Other_Inventories = ty
+                hf_Other_Inventories = replyText
 
             Catch ex As Exception
                 hf_Other_Inventories = "NA"
@@ -472,7 +472,7 @@ Partial Public Class XLLModule1
         End Function
 
         ''' <summary>
-        ''' Same steps as the first function, with cacheitem "LEVRATIND". A failed licence check
+        ''' Same steps as the first function, with fieldCode "LEVRATIND". A failed licence check
         ''' returns the shared msg text instead of "NA".
         ''' </summary>
         Public Shared Function hf_Level_Rate_Indicator(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
@@ -486,18 +486,18 @@ Partial Public Class XLLModule1
                     hf_Level_Rate_Indicator = msg
                     Exit Function
                 End If
-                Dim cacheitem As String = "LEVRATIND"
-                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+                Dim fieldCode As String = "LEVRATIND"
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim ws As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
-                Dim ty As String = getURLString(ws, True)
-                If IsNumeric(ty) Then
-                    hf_Level_Rate_Indicator = CDbl(ty)
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    hf_Level_Rate_Indicator = CDbl(replyText)
                     Exit Function
                 End If
-                hf_Level_Rate_Indicator = ty
+                hf_Level_Rate_Indicator = replyText
 
             Catch ex As Exception
                 hf_Level_Rate_Indicator = "NA"
@@ -506,7 +506,7 @@ Partial Public Class XLLModule1
         End Function
 
         ''' <summary>
-        ''' Same steps as the first function, with cacheitem "TOTDEBTPCTASS". The figure is returned
+        ''' Same steps as the first function, with fieldCode "TOTDEBTPCTASS". The figure is returned
         ''' exactly as the service sends it.
         ''' </summary>
         Public Shared Function hf_Total_Liabilities_as_a_Percentage_of_Total_Assets(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
@@ -520,18 +520,18 @@ Partial Public Class XLLModule1
                     hf_Total_Liabilities_as_a_Percentage_of_Total_Assets = msg
                     Exit Function
                 End If
-                Dim cacheitem As String = "TOTDEBTPCTASS"
-                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+                Dim fieldCode As String = "TOTDEBTPCTASS"
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim ws As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
-                Dim ty As String = getURLString(ws, True)
-                If IsNumeric(ty) Then
-                    hf_Total_Liabilities_as_a_Percentage_of_Total_Assets = CDbl(ty)
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    hf_Total_Liabilities_as_a_Percentage_of_Total_Assets = CDbl(replyText)
                     Exit Function
                 End If
-                hf_Total_Liabilities_as_a_Percentage_of_Total_Assets = ty
+                hf_Total_Liabilities_as_a_Percentage_of_Total_Assets = replyText
 
             Catch ex As Exception
                 hf_Total_Liabilities_as_a_Percentage_of_Total_Assets = "NA"
@@ -540,7 +540,7 @@ Partial Public Class XLLModule1
         End Function
 
         ''' <summary>
-        ''' Same steps as the first function, with cacheitem "FORSALES". year is inserted into the
+        ''' Same steps as the first function, with fieldCode "FORSALES". year is inserted into the
         ''' path unchecked.
         ''' </summary>
         Public Shared Function hf_Foreign_Sales(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
@@ -554,18 +554,18 @@ Partial Public Class XLLModule1
                     hf_Foreign_Sales = msg
                     Exit Function
                 End If
-                Dim cacheitem As String = "FORSALES"
-                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+                Dim fieldCode As String = "FORSALES"
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim ws As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
-                Dim ty As String = getURLString(ws, True)
-                If IsNumeric(ty) Then
-                    hf_Foreign_Sales = CDbl(ty)
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    hf_Foreign_Sales = CDbl(replyText)
                     Exit Function
                 End If
-                hf_Foreign_Sales = ty
+                hf_Foreign_Sales = replyText
 
             Catch ex As Exception
                 hf_Foreign_Sales = "NA"
@@ -574,7 +574,7 @@ Partial Public Class XLLModule1
         End Function
 
         ''' <summary>
-        ''' Same steps as the first function, with cacheitem "INTERESTINC". A numeric reply is
+        ''' Same steps as the first function, with fieldCode "INTERESTINC". A numeric reply is
         ''' converted with CDbl under the current culture.
         ''' </summary>
         Public Shared Function hf_Interest_Income(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
@@ -588,18 +588,18 @@ Partial Public Class XLLModule1
                     hf_Interest_Income = msg
                     Exit Function
                 End If
-                Dim cacheitem As String = "INTERESTINC"
-                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+                Dim fieldCode As String = "INTERESTINC"
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim ws As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
-                Dim ty As String = getURLString(ws, True)
-                If IsNumeric(ty) Then
-                    hf_Interest_Income = CDbl(ty)
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    hf_Interest_Income = CDbl(replyText)
                     Exit Function
                 End If
-                hf_Interest_Income = ty
+                hf_Interest_Income = replyText
 
             Catch ex As Exception
                 hf_Interest_Income = "NA"
@@ -608,7 +608,7 @@ Partial Public Class XLLModule1
         End Function
 
         ''' <summary>
-        ''' Same steps as the first function, with cacheitem "ISSUESTOCK". An exception from the
+        ''' Same steps as the first function, with fieldCode "ISSUESTOCK". An exception from the
         ''' request shows as "NA".
         ''' </summary>
         Public Shared Function hf_Issuance_of_Capital_Stock(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
@@ -622,18 +622,18 @@ Partial Public Class XLLModule1
                     hf_Issuance_of_Capital_Stock = msg
                     Exit Function
                 End If
-                Dim cacheitem As String = "ISSUESTOCK"
-                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+                Dim fieldCode As String = "ISSUESTOCK"
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim ws As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
-                Dim ty As String = getURLString(ws, True)
-                If IsNumeric(ty) Then
-                    hf_Issuance_of_Capital_Stock = CDbl(ty)
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    hf_Issuance_of_Capital_Stock = CDbl(replyText)
                     Exit Function
                 End If
-                hf_Issuance_of_Capital_Stock = ty
+                hf_Issuance_of_Capital_Stock = replyText
 
             Catch ex As Exception
                 hf_Issuance_of_Capital_Stock = "NA"
@@ -642,7 +642,7 @@ Partial Public Class XLLModule1
         End Function
 
         ''' <summary>
-        ''' Same steps as the first function, with cacheitem "DEPUNRECON". The key is built before
+        ''' Same steps as the first function, with fieldCode "DEPUNRECON". The key is built before
         ''' the blank-quarter default is applied.
         ''' </summary>
         Public Shared Function hf_Depreciation_Unreconciled(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
@@ -656,18 +656,18 @@ Partial Public Class XLLModule1
                     hf_Depreciation_Unreconciled = msg
                     Exit Function
                 End If
-                Dim cacheitem As String = "DEPUNRECON"
-                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+                Dim fieldCode As String = "DEPUNRECON"
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim ws As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
-                Dim ty As String = getURLString(ws, True)
-                If IsNumeric(ty) Then
-                    hf_Depreciation_Unreconciled = CDbl(ty)
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    hf_Depreciation_Unreconciled = CDbl(replyText)
                     Exit Function
                 End If
-                hf_Depreciation_Unreconciled = ty
+                hf_Depreciation_Unreconciled = replyText
 
             Catch ex As Exception
                 hf_Depreciation_Unreconciled = "NA"
@@ -676,7 +676,7 @@ Partial Public Class XLLModule1
         End Function
 
         ''' <summary>
-        ''' Same steps as the first function, with cacheitem "LTDEBTPCTDEBT". The figure is returned
+        ''' Same steps as the first function, with fieldCode "LTDEBTPCTDEBT". The figure is returned
         ''' exactly as the service sends it.
         ''' </summary>
         Public Shared Function hf_Long_Term_Debt_as_Percentage_of_Total_Liabilities(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
@@ -690,18 +690,18 @@ Partial Public Class XLLModule1
                     hf_Long_Term_Debt_as_Percentage_of_Total_Liabilities = msg
                     Exit Function
                 End If
-                Dim cacheitem As String = "LTDEBTPCTDEBT"
-                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+                Dim fieldCode As String = "LTDEBTPCTDEBT"
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim ws As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
-                Dim ty As String = getURLString(ws, True)
-                If IsNumeric(ty) Then
-                    hf_Long_Term_Debt_as_Percentage_of_Total_Liabilities = CDbl(ty)
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    hf_Long_Term_Debt_as_Percentage_of_Total_Liabilities = CDbl(replyText)
                     Exit Function
                 End If
-                hf_Long_Term_Debt_as_Percentage_of_Total_Liabilities = ty
+                hf_Long_Term_Debt_as_Percentage_of_Total_Liabilities = replyText
 
             Catch ex As Exception
                 hf_Long_Term_Debt_as_Percentage_of_Total_Liabilities = "NA"
@@ -710,7 +710,7 @@ Partial Public Class XLLModule1
         End Function
 
         ''' <summary>
-        ''' Same steps as the first function, with cacheitem "NETPROFIND". A non-numeric reply is
+        ''' Same steps as the first function, with fieldCode "NETPROFIND". A non-numeric reply is
         ''' returned to the cell as text.
         ''' </summary>
         Public Shared Function hf_Net_Profit_Indicator(ByVal Symbol As String, ByVal year As String, Optional ByVal quarter As String = "1", Optional ByVal TTM As String = "") As Object
@@ -724,18 +724,18 @@ Partial Public Class XLLModule1
                     hf_Net_Profit_Indicator = msg
                     Exit Function
                 End If
-                Dim cacheitem As String = "NETPROFIND"
-                Dim finditem = ToFindString(cacheitem, Symbol.ToUpper, quarter, TTM)
+                Dim fieldCode As String = "NETPROFIND"
+                Dim findString = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim ws As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                ws = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + cacheitem + "/" + Right(finditem, 3) + "/" + year + "/" + quarter
-                Dim ty As String = getURLString(ws, True)
-                If IsNumeric(ty) Then
-                    hf_Net_Profit_Indicator = CDbl(ty)
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    hf_Net_Profit_Indicator = CDbl(replyText)
                     Exit Function
                 End If
-                hf_Net_Profit_Indicator = ty
+                hf_Net_Profit_Indicator = replyText
 
             Catch ex As Exception
                 hf_Net_Profit_Indicator = "NA"

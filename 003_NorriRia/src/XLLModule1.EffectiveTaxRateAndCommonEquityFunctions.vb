@@ -68,13 +68,13 @@ Partial Public Class XLLModule1
 
                 ' The field code is used twice, as ToFindString's first argument and as a path
                 ' segment, and both uses must stay in step.
-                Dim funname = "EFFTAXRATE"
+                Dim fieldCode = "EFFTAXRATE"
 
                 ' ToFindString gets the upper-cased symbol, but the URL below uses Symbol with
                 ' its original casing. TTM reaches the request only through this string.
-                Dim str As String = ToFindString(funname, Symbol.ToUpper(), quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
-                Dim strUrl As String = ""
+                Dim requestUrl As String = ""
 
                 ' The blank-quarter default is applied only after ToFindString has run, so
                 ' ToFindString sees the caller's raw quarter while the URL gets "2". An
@@ -83,27 +83,27 @@ Partial Public Class XLLModule1
                 ' what ToFindString receives.
                 If quarter = "" Then quarter = "2"
 
-                ' Only the last three characters of str go into the path; if str is shorter,
-                ' Right returns all of it. For example, with year "2020", quarter "2" and str
+                ' Only the last three characters of findString go into the path; if findString is shorter,
+                ' Right returns all of it. For example, with year "2020", quarter "2" and findString
                 ' ending in "XYZ", the path ends
                 ' getFundamentalValue/<Symbol>/EFFTAXRATE/XYZ/2020/2. Symbol, year and quarter
                 ' are joined as given, with no encoding, so a "/" or space in them lands in
                 ' the path as is.
-                strUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + funname + "/" & Microsoft.VisualBasic.Right(str, 3) & "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" + year + "/" + quarter
 
 
                 ' If getURLString throws, the Catch below returns "NA".
-                Dim JSonResult As String = getURLString(strUrl, True)
+                Dim replyText As String = getURLString(requestUrl, True)
                 ' IsNumeric and CDbl both follow the current culture. Under a culture with ","
                 ' as the thousands separator, a reply of "1,234.5" passes and is returned as
                 ' 1234.5.
-                If (IsNumeric(JSonResult)) Then
+                If (IsNumeric(replyText)) Then
                     ' Returning a Double gives the worksheet a number it can calculate with,
                     ' not a numeric-looking string.
-                    Return CDbl(JSonResult)
+                    Return CDbl(replyText)
                 Else
                     ' Any non-numeric reply reaches the cell unchanged as text.
-                    Return JSonResult
+                    Return replyText
 
                 End If
 
@@ -132,24 +132,24 @@ Partial Public Class XLLModule1
 
                 End If
 
-                Dim funname = "SALESPEREMP"
+                Dim fieldCode = "SALESPEREMP"
 
-                Dim str As String = ToFindString(funname, Symbol.ToUpper(), quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
-                Dim strUrl As String = ""
+                Dim requestUrl As String = ""
 
                 ' As in every function here, this default is applied after ToFindString, so
                 ' only the URL sees "2".
                 If quarter = "" Then quarter = "2"
 
-                strUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + funname + "/" & Microsoft.VisualBasic.Right(str, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim JSonResult As String = getURLString(strUrl, True)
-                If (IsNumeric(JSonResult)) Then
-                    Return CDbl(JSonResult)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If (IsNumeric(replyText)) Then
+                    Return CDbl(replyText)
                 Else
-                    Return JSonResult
+                    Return replyText
 
                 End If
 
@@ -174,22 +174,22 @@ Partial Public Class XLLModule1
 
                 End If
 
-                Dim funname = "OTHFINCHRGS"
+                Dim fieldCode = "OTHFINCHRGS"
 
-                Dim str As String = ToFindString(funname, Symbol.ToUpper(), quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
-                Dim strUrl As String = ""
+                Dim requestUrl As String = ""
 
                 If quarter = "" Then quarter = "2"
 
-                strUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + funname + "/" & Microsoft.VisualBasic.Right(str, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim JSonResult As String = getURLString(strUrl, True)
-                If (IsNumeric(JSonResult)) Then
-                    Return CDbl(JSonResult)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If (IsNumeric(replyText)) Then
+                    Return CDbl(replyText)
                 Else
-                    Return JSonResult
+                    Return replyText
 
                 End If
 
@@ -213,22 +213,22 @@ Partial Public Class XLLModule1
 
                 End If
 
-                Dim funname = "CASHPS"
+                Dim fieldCode = "CASHPS"
 
-                Dim str As String = ToFindString(funname, Symbol.ToUpper(), quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
-                Dim strUrl As String = ""
+                Dim requestUrl As String = ""
 
                 If quarter = "" Then quarter = "2"
 
-                strUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + funname + "/" & Microsoft.VisualBasic.Right(str, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim JSonResult As String = getURLString(strUrl, True)
-                If (IsNumeric(JSonResult)) Then
-                    Return CDbl(JSonResult)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If (IsNumeric(replyText)) Then
+                    Return CDbl(replyText)
                 Else
-                    Return JSonResult
+                    Return replyText
 
                 End If
 
@@ -251,22 +251,22 @@ Partial Public Class XLLModule1
 
                 End If
 
-                Dim funname = "DEPSTOTOP"
+                Dim fieldCode = "DEPSTOTOP"
 
-                Dim str As String = ToFindString(funname, Symbol.ToUpper(), quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
-                Dim strUrl As String = ""
+                Dim requestUrl As String = ""
 
                 If quarter = "" Then quarter = "2"
 
-                strUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + funname + "/" & Microsoft.VisualBasic.Right(str, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim JSonResult As String = getURLString(strUrl, True)
-                If (IsNumeric(JSonResult)) Then
-                    Return CDbl(JSonResult)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If (IsNumeric(replyText)) Then
+                    Return CDbl(replyText)
                 Else
-                    Return JSonResult
+                    Return replyText
 
                 End If
 
@@ -290,22 +290,22 @@ Partial Public Class XLLModule1
 
                 End If
 
-                Dim funname = "OTHINVCHGS"
+                Dim fieldCode = "OTHINVCHGS"
 
-                Dim str As String = ToFindString(funname, Symbol.ToUpper(), quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
-                Dim strUrl As String = ""
+                Dim requestUrl As String = ""
 
                 If quarter = "" Then quarter = "2"
 
-                strUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + funname + "/" & Microsoft.VisualBasic.Right(str, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim JSonResult As String = getURLString(strUrl, True)
-                If (IsNumeric(JSonResult)) Then
-                    Return CDbl(JSonResult)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If (IsNumeric(replyText)) Then
+                    Return CDbl(replyText)
                 Else
-                    Return JSonResult
+                    Return replyText
 
                 End If
 
@@ -329,22 +329,22 @@ Partial Public Class XLLModule1
 
                 End If
 
-                Dim funname = "AUDNAME"
+                Dim fieldCode = "AUDNAME"
 
-                Dim str As String = ToFindString(funname, Symbol.ToUpper(), quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
-                Dim strUrl As String = ""
+                Dim requestUrl As String = ""
 
                 If quarter = "" Then quarter = "2"
 
-                strUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + funname + "/" & Microsoft.VisualBasic.Right(str, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim JSonResult As String = getURLString(strUrl, True)
-                If (IsNumeric(JSonResult)) Then
-                    Return CDbl(JSonResult)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If (IsNumeric(replyText)) Then
+                    Return CDbl(replyText)
                 Else
-                    Return JSonResult
+                    Return replyText
 
                 End If
 
@@ -368,22 +368,22 @@ Partial Public Class XLLModule1
 
                 End If
 
-                Dim funname = "SALESTINV"
+                Dim fieldCode = "SALESTINV"
 
-                Dim str As String = ToFindString(funname, Symbol.ToUpper(), quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
-                Dim strUrl As String = ""
+                Dim requestUrl As String = ""
 
                 If quarter = "" Then quarter = "2"
 
-                strUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + funname + "/" & Microsoft.VisualBasic.Right(str, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim JSonResult As String = getURLString(strUrl, True)
-                If (IsNumeric(JSonResult)) Then
-                    Return CDbl(JSonResult)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If (IsNumeric(replyText)) Then
+                    Return CDbl(replyText)
                 Else
-                    Return JSonResult
+                    Return replyText
 
                 End If
 
@@ -407,22 +407,22 @@ Partial Public Class XLLModule1
 
                 End If
 
-                Dim funname = "ADDPAIDCAP"
+                Dim fieldCode = "ADDPAIDCAP"
 
-                Dim str As String = ToFindString(funname, Symbol.ToUpper(), quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
-                Dim strUrl As String = ""
+                Dim requestUrl As String = ""
 
                 If quarter = "" Then quarter = "2"
 
-                strUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + funname + "/" & Microsoft.VisualBasic.Right(str, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim JSonResult As String = getURLString(strUrl, True)
-                If (IsNumeric(JSonResult)) Then
-                    Return CDbl(JSonResult)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If (IsNumeric(replyText)) Then
+                    Return CDbl(replyText)
                 Else
-                    Return JSonResult
+                    Return replyText
 
                 End If
 
@@ -445,22 +445,22 @@ Partial Public Class XLLModule1
 
                 End If
 
-                Dim funname = "ACCRULIA"
+                Dim fieldCode = "ACCRULIA"
 
-                Dim str As String = ToFindString(funname, Symbol.ToUpper(), quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
-                Dim strUrl As String = ""
+                Dim requestUrl As String = ""
 
                 If quarter = "" Then quarter = "2"
 
-                strUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + funname + "/" & Microsoft.VisualBasic.Right(str, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim JSonResult As String = getURLString(strUrl, True)
-                If (IsNumeric(JSonResult)) Then
-                    Return CDbl(JSonResult)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If (IsNumeric(replyText)) Then
+                    Return CDbl(replyText)
                 Else
-                    Return JSonResult
+                    Return replyText
 
                 End If
 
@@ -484,22 +484,22 @@ Partial Public Class XLLModule1
 
                 End If
 
-                Dim funname = "RECVPCTREV"
+                Dim fieldCode = "RECVPCTREV"
 
-                Dim str As String = ToFindString(funname, Symbol.ToUpper(), quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
-                Dim strUrl As String = ""
+                Dim requestUrl As String = ""
 
                 If quarter = "" Then quarter = "2"
 
-                strUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + funname + "/" & Microsoft.VisualBasic.Right(str, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim JSonResult As String = getURLString(strUrl, True)
-                If (IsNumeric(JSonResult)) Then
-                    Return CDbl(JSonResult)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If (IsNumeric(replyText)) Then
+                    Return CDbl(replyText)
                 Else
-                    Return JSonResult
+                    Return replyText
 
                 End If
 
@@ -523,22 +523,22 @@ Partial Public Class XLLModule1
 
                 End If
 
-                Dim funname = "OTHERINC"
+                Dim fieldCode = "OTHERINC"
 
-                Dim str As String = ToFindString(funname, Symbol.ToUpper(), quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
-                Dim strUrl As String = ""
+                Dim requestUrl As String = ""
 
                 If quarter = "" Then quarter = "2"
 
-                strUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + funname + "/" & Microsoft.VisualBasic.Right(str, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim JSonResult As String = getURLString(strUrl, True)
-                If (IsNumeric(JSonResult)) Then
-                    Return CDbl(JSonResult)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If (IsNumeric(replyText)) Then
+                    Return CDbl(replyText)
                 Else
-                    Return JSonResult
+                    Return replyText
 
                 End If
 
@@ -562,22 +562,22 @@ Partial Public Class XLLModule1
 
                 End If
 
-                Dim funname = "OTHSPECIALCHG"
+                Dim fieldCode = "OTHSPECIALCHG"
 
-                Dim str As String = ToFindString(funname, Symbol.ToUpper(), quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
-                Dim strUrl As String = ""
+                Dim requestUrl As String = ""
 
                 If quarter = "" Then quarter = "2"
 
-                strUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + funname + "/" & Microsoft.VisualBasic.Right(str, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim JSonResult As String = getURLString(strUrl, True)
-                If (IsNumeric(JSonResult)) Then
-                    Return CDbl(JSonResult)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If (IsNumeric(replyText)) Then
+                    Return CDbl(replyText)
                 Else
-                    Return JSonResult
+                    Return replyText
 
                 End If
 
@@ -601,22 +601,22 @@ Partial Public Class XLLModule1
 
                 End If
 
-                Dim funname = "PRCBOOKIND"
+                Dim fieldCode = "PRCBOOKIND"
 
-                Dim str As String = ToFindString(funname, Symbol.ToUpper(), quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
-                Dim strUrl As String = ""
+                Dim requestUrl As String = ""
 
                 If quarter = "" Then quarter = "2"
 
-                strUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + funname + "/" & Microsoft.VisualBasic.Right(str, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim JSonResult As String = getURLString(strUrl, True)
-                If (IsNumeric(JSonResult)) Then
-                    Return CDbl(JSonResult)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If (IsNumeric(replyText)) Then
+                    Return CDbl(replyText)
                 Else
-                    Return JSonResult
+                    Return replyText
 
                 End If
 
@@ -640,22 +640,22 @@ Partial Public Class XLLModule1
 
                 End If
 
-                Dim funname = "HIGHPE"
+                Dim fieldCode = "HIGHPE"
 
-                Dim str As String = ToFindString(funname, Symbol.ToUpper(), quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
-                Dim strUrl As String = ""
+                Dim requestUrl As String = ""
 
                 If quarter = "" Then quarter = "2"
 
-                strUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + funname + "/" & Microsoft.VisualBasic.Right(str, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim JSonResult As String = getURLString(strUrl, True)
-                If (IsNumeric(JSonResult)) Then
-                    Return CDbl(JSonResult)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If (IsNumeric(replyText)) Then
+                    Return CDbl(replyText)
                 Else
-                    Return JSonResult
+                    Return replyText
 
                 End If
 
@@ -678,22 +678,22 @@ Partial Public Class XLLModule1
 
                 End If
 
-                Dim funname = "EARNEQINT"
+                Dim fieldCode = "EARNEQINT"
 
-                Dim str As String = ToFindString(funname, Symbol.ToUpper(), quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
-                Dim strUrl As String = ""
+                Dim requestUrl As String = ""
 
                 If quarter = "" Then quarter = "2"
 
-                strUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + funname + "/" & Microsoft.VisualBasic.Right(str, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim JSonResult As String = getURLString(strUrl, True)
-                If (IsNumeric(JSonResult)) Then
-                    Return CDbl(JSonResult)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If (IsNumeric(replyText)) Then
+                    Return CDbl(replyText)
                 Else
-                    Return JSonResult
+                    Return replyText
 
                 End If
 
@@ -717,22 +717,22 @@ Partial Public Class XLLModule1
 
                 End If
 
-                Dim funname = "INCCUMEFF"
+                Dim fieldCode = "INCCUMEFF"
 
-                Dim str As String = ToFindString(funname, Symbol.ToUpper(), quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
-                Dim strUrl As String = ""
+                Dim requestUrl As String = ""
 
                 If quarter = "" Then quarter = "2"
 
-                strUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + funname + "/" & Microsoft.VisualBasic.Right(str, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim JSonResult As String = getURLString(strUrl, True)
-                If (IsNumeric(JSonResult)) Then
-                    Return CDbl(JSonResult)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If (IsNumeric(replyText)) Then
+                    Return CDbl(replyText)
                 Else
-                    Return JSonResult
+                    Return replyText
 
                 End If
 
@@ -756,22 +756,22 @@ Partial Public Class XLLModule1
 
                 End If
 
-                Dim funname = "DEPSCUMEFF"
+                Dim fieldCode = "DEPSCUMEFF"
 
-                Dim str As String = ToFindString(funname, Symbol.ToUpper(), quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
-                Dim strUrl As String = ""
+                Dim requestUrl As String = ""
 
                 If quarter = "" Then quarter = "2"
 
-                strUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + funname + "/" & Microsoft.VisualBasic.Right(str, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim JSonResult As String = getURLString(strUrl, True)
-                If (IsNumeric(JSonResult)) Then
-                    Return CDbl(JSonResult)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If (IsNumeric(replyText)) Then
+                    Return CDbl(replyText)
                 Else
-                    Return JSonResult
+                    Return replyText
 
                 End If
 
@@ -795,22 +795,22 @@ Partial Public Class XLLModule1
 
                 End If
 
-                Dim funname = "PRCFREECASHFLOW"
+                Dim fieldCode = "PRCFREECASHFLOW"
 
-                Dim str As String = ToFindString(funname, Symbol.ToUpper(), quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
-                Dim strUrl As String = ""
+                Dim requestUrl As String = ""
 
                 If quarter = "" Then quarter = "2"
 
-                strUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + funname + "/" & Microsoft.VisualBasic.Right(str, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim JSonResult As String = getURLString(strUrl, True)
-                If (IsNumeric(JSonResult)) Then
-                    Return CDbl(JSonResult)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If (IsNumeric(replyText)) Then
+                    Return CDbl(replyText)
                 Else
-                    Return JSonResult
+                    Return replyText
 
                 End If
 
@@ -834,22 +834,22 @@ Partial Public Class XLLModule1
 
                 End If
 
-                Dim funname = "TOTCOMMSHOS"
+                Dim fieldCode = "TOTCOMMSHOS"
 
-                Dim str As String = ToFindString(funname, Symbol.ToUpper(), quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
-                Dim strUrl As String = ""
+                Dim requestUrl As String = ""
 
                 If quarter = "" Then quarter = "2"
 
-                strUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + funname + "/" & Microsoft.VisualBasic.Right(str, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim JSonResult As String = getURLString(strUrl, True)
-                If (IsNumeric(JSonResult)) Then
-                    Return CDbl(JSonResult)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If (IsNumeric(replyText)) Then
+                    Return CDbl(replyText)
                 Else
-                    Return JSonResult
+                    Return replyText
 
                 End If
 
@@ -873,22 +873,22 @@ Partial Public Class XLLModule1
 
                 End If
 
-                Dim funname = "COMMSTOCKEQ"
+                Dim fieldCode = "COMMSTOCKEQ"
 
-                Dim str As String = ToFindString(funname, Symbol.ToUpper(), quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
 
-                Dim strUrl As String = ""
+                Dim requestUrl As String = ""
 
                 If quarter = "" Then quarter = "2"
 
-                strUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + funname + "/" & Microsoft.VisualBasic.Right(str, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim JSonResult As String = getURLString(strUrl, True)
-                If (IsNumeric(JSonResult)) Then
-                    Return CDbl(JSonResult)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If (IsNumeric(replyText)) Then
+                    Return CDbl(replyText)
                 Else
-                    Return JSonResult
+                    Return replyText
 
                 End If
 

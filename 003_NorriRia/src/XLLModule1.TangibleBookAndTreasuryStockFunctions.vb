@@ -13,7 +13,7 @@ Partial Public Class XLLModule1
         ''' Worksheet function for the PRCTANGBOOKRAT value. No return type is declared, so it
         ''' returns Object. That is a Double when the service answers with a number, and otherwise a
         ''' String: "NA", msg or the service's own text. The functions below repeat these steps
-        ''' exactly and differ only in the nickname.
+        ''' exactly and differ only in the fieldCode.
         ''' </summary>
         Public Shared Function hf_Price_to_Tangible_Book_Ratio(Symbol As String, year As String, Optional quarter As String = "1", Optional TTM As String = "")
             ' This runs before the Try, so an exception raised by the symbol check is not turned
@@ -26,37 +26,37 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                ' The nickname feeds both ToFindString and a URL path segment, so changing it
+                ' The fieldCode feeds both ToFindString and a URL path segment, so changing it
                 ' changes both the lookup string and the request.
-                Dim nickname As String = "PRCTANGBOOKRAT"
+                Dim fieldCode As String = "PRCTANGBOOKRAT"
                 ' ToFindString gets the upper-cased symbol and the quarter as passed in, before an
                 ' empty quarter is replaced below. Moving that replacement above this line would
                 ' change what ToFindString receives.
-                Dim hfString As String = ToFindString(nickname, Symbol.ToUpper, quarter, TTM)
-                Dim url1 As String = ""
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 ' The declared default is "1", so this branch applies only when an empty string is
                 ' passed explicitly. The URL then carries "2" for the quarter.
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                ' Path layout is base, getFundamentalValue, Symbol, nickname, the last three
-                ' characters of hfString, year, quarter. Symbol goes in as typed, not upper-cased.
-                ' Example: Symbol "msft", year "2020", quarter "" and hfString ending "ABC" give
+                ' Path layout is base, getFundamentalValue, Symbol, fieldCode, the last three
+                ' characters of findString, year, quarter. Symbol goes in as typed, not upper-cased.
+                ' Example: Symbol "msft", year "2020", quarter "" and findString ending "ABC" give
                 ' ".../getFundamentalValue/msft/PRCTANGBOOKRAT/ABC/2020/2". Right returns the
-                ' whole string when hfString has fewer than three characters.
-                url1 = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + nickname + "/" + Right(hfString, 3) + "/" & year & "/" & quarter
+                ' whole string when findString has fewer than three characters.
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim objectresult As String = getURLString(url1, True)
+                Dim replyText As String = getURLString(requestUrl, True)
 
                 ' IsNumeric and CDbl both parse with the current culture. For example, "1234.5"
                 ' becomes the number 1234.5 where "." is the decimal separator. Returning a Double
                 ' gives Excel a numeric cell it can calculate with.
-                If IsNumeric(objectresult) Then
-                    Return CDbl(objectresult)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
                     ' Any reply that does not parse as a number reaches the cell unchanged as
                     ' text, including an empty reply.
-                    Return objectresult
+                    Return replyText
                 End If
             Catch ex As Exception
                 ' Any exception inside the Try, whether from ToFindString, the request or the
@@ -76,20 +76,20 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim nickname As String = "PURSTINV"
-                Dim hfString As String = ToFindString(nickname, Symbol.ToUpper, quarter, TTM)
-                Dim url1 As String = ""
+                Dim fieldCode As String = "PURSTINV"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                url1 = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + nickname + "/" + Right(hfString, 3) + "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim objectresult As String = getURLString(url1, True)
+                Dim replyText As String = getURLString(requestUrl, True)
 
-                If IsNumeric(objectresult) Then
-                    Return CDbl(objectresult)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return objectresult
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -106,20 +106,20 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim nickname As String = "NUMDAYSCOSTGOOD"
-                Dim hfString As String = ToFindString(nickname, Symbol.ToUpper, quarter, TTM)
-                Dim url1 As String = ""
+                Dim fieldCode As String = "NUMDAYSCOSTGOOD"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                url1 = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + nickname + "/" + Right(hfString, 3) + "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim objectresult As String = getURLString(url1, True)
+                Dim replyText As String = getURLString(requestUrl, True)
 
-                If IsNumeric(objectresult) Then
-                    Return CDbl(objectresult)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return objectresult
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -136,20 +136,20 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim nickname As String = "DECPREPEXP"
-                Dim hfString As String = ToFindString(nickname, Symbol.ToUpper, quarter, TTM)
-                Dim url1 As String = ""
+                Dim fieldCode As String = "DECPREPEXP"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                url1 = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + nickname + "/" + Right(hfString, 3) + "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim objectresult As String = getURLString(url1, True)
+                Dim replyText As String = getURLString(requestUrl, True)
 
-                If IsNumeric(objectresult) Then
-                    Return CDbl(objectresult)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return objectresult
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -166,20 +166,20 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim nickname As String = "RNDEXPPCTREV"
-                Dim hfString As String = ToFindString(nickname, Symbol.ToUpper, quarter, TTM)
-                Dim url1 As String = ""
+                Dim fieldCode As String = "RNDEXPPCTREV"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                url1 = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + nickname + "/" + Right(hfString, 3) + "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim objectresult As String = getURLString(url1, True)
+                Dim replyText As String = getURLString(requestUrl, True)
 
-                If IsNumeric(objectresult) Then
-                    Return CDbl(objectresult)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return objectresult
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -196,20 +196,20 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim nickname As String = "NORMRETASS"
-                Dim hfString As String = ToFindString(nickname, Symbol.ToUpper, quarter, TTM)
-                Dim url1 As String = ""
+                Dim fieldCode As String = "NORMRETASS"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                url1 = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + nickname + "/" + Right(hfString, 3) + "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim objectresult As String = getURLString(url1, True)
+                Dim replyText As String = getURLString(requestUrl, True)
 
-                If IsNumeric(objectresult) Then
-                    Return CDbl(objectresult)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return objectresult
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -226,20 +226,20 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim nickname As String = "TOTORDSH"
-                Dim hfString As String = ToFindString(nickname, Symbol.ToUpper, quarter, TTM)
-                Dim url1 As String = ""
+                Dim fieldCode As String = "TOTORDSH"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                url1 = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + nickname + "/" + Right(hfString, 3) + "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim objectresult As String = getURLString(url1, True)
+                Dim replyText As String = getURLString(requestUrl, True)
 
-                If IsNumeric(objectresult) Then
-                    Return CDbl(objectresult)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return objectresult
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -255,20 +255,20 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim nickname As String = "BEPSDISOP"
-                Dim hfString As String = ToFindString(nickname, Symbol.ToUpper, quarter, TTM)
-                Dim url1 As String = ""
+                Dim fieldCode As String = "BEPSDISOP"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                url1 = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + nickname + "/" + Right(hfString, 3) + "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim objectresult As String = getURLString(url1, True)
+                Dim replyText As String = getURLString(requestUrl, True)
 
-                If IsNumeric(objectresult) Then
-                    Return CDbl(objectresult)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return objectresult
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -285,20 +285,20 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim nickname As String = "POSTTAXPROFIND"
-                Dim hfString As String = ToFindString(nickname, Symbol.ToUpper, quarter, TTM)
-                Dim url1 As String = ""
+                Dim fieldCode As String = "POSTTAXPROFIND"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                url1 = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + nickname + "/" + Right(hfString, 3) + "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim objectresult As String = getURLString(url1, True)
+                Dim replyText As String = getURLString(requestUrl, True)
 
-                If IsNumeric(objectresult) Then
-                    Return CDbl(objectresult)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return objectresult
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -315,20 +315,20 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim nickname As String = "CASHDISFINACT"
-                Dim hfString As String = ToFindString(nickname, Symbol.ToUpper, quarter, TTM)
-                Dim url1 As String = ""
+                Dim fieldCode As String = "CASHDISFINACT"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                url1 = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + nickname + "/" + Right(hfString, 3) + "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim objectresult As String = getURLString(url1, True)
+                Dim replyText As String = getURLString(requestUrl, True)
 
-                If IsNumeric(objectresult) Then
-                    Return CDbl(objectresult)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return objectresult
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -345,20 +345,20 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim nickname As String = "OTHNONCURRASS"
-                Dim hfString As String = ToFindString(nickname, Symbol.ToUpper, quarter, TTM)
-                Dim url1 As String = ""
+                Dim fieldCode As String = "OTHNONCURRASS"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                url1 = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + nickname + "/" + Right(hfString, 3) + "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim objectresult As String = getURLString(url1, True)
+                Dim replyText As String = getURLString(requestUrl, True)
 
-                If IsNumeric(objectresult) Then
-                    Return CDbl(objectresult)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return objectresult
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -375,20 +375,20 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim nickname As String = "SALESIND"
-                Dim hfString As String = ToFindString(nickname, Symbol.ToUpper, quarter, TTM)
-                Dim url1 As String = ""
+                Dim fieldCode As String = "SALESIND"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                url1 = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + nickname + "/" + Right(hfString, 3) + "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim objectresult As String = getURLString(url1, True)
+                Dim replyText As String = getURLString(requestUrl, True)
 
-                If IsNumeric(objectresult) Then
-                    Return CDbl(objectresult)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return objectresult
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -405,20 +405,20 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim nickname As String = "CASHEND"
-                Dim hfString As String = ToFindString(nickname, Symbol.ToUpper, quarter, TTM)
-                Dim url1 As String = ""
+                Dim fieldCode As String = "CASHEND"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                url1 = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + nickname + "/" + Right(hfString, 3) + "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim objectresult As String = getURLString(url1, True)
+                Dim replyText As String = getURLString(requestUrl, True)
 
-                If IsNumeric(objectresult) Then
-                    Return CDbl(objectresult)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return objectresult
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -435,20 +435,20 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim nickname As String = "ACCRECV"
-                Dim hfString As String = ToFindString(nickname, Symbol.ToUpper, quarter, TTM)
-                Dim url1 As String = ""
+                Dim fieldCode As String = "ACCRECV"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                url1 = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + nickname + "/" + Right(hfString, 3) + "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim objectresult As String = getURLString(url1, True)
+                Dim replyText As String = getURLString(requestUrl, True)
 
-                If IsNumeric(objectresult) Then
-                    Return CDbl(objectresult)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return objectresult
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -465,20 +465,20 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim nickname As String = "LTDEBTEQRAT"
-                Dim hfString As String = ToFindString(nickname, Symbol.ToUpper, quarter, TTM)
-                Dim url1 As String = ""
+                Dim fieldCode As String = "LTDEBTEQRAT"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                url1 = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + nickname + "/" + Right(hfString, 3) + "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim objectresult As String = getURLString(url1, True)
+                Dim replyText As String = getURLString(requestUrl, True)
 
-                If IsNumeric(objectresult) Then
-                    Return CDbl(objectresult)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return objectresult
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -495,20 +495,20 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim nickname As String = "PRCSALESIND"
-                Dim hfString As String = ToFindString(nickname, Symbol.ToUpper, quarter, TTM)
-                Dim url1 As String = ""
+                Dim fieldCode As String = "PRCSALESIND"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                url1 = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + nickname + "/" + Right(hfString, 3) + "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim objectresult As String = getURLString(url1, True)
+                Dim replyText As String = getURLString(requestUrl, True)
 
-                If IsNumeric(objectresult) Then
-                    Return CDbl(objectresult)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return objectresult
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -524,20 +524,20 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim nickname As String = "TRESSTOCK"
-                Dim hfString As String = ToFindString(nickname, Symbol.ToUpper, quarter, TTM)
-                Dim url1 As String = ""
+                Dim fieldCode As String = "TRESSTOCK"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                url1 = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + nickname + "/" + Right(hfString, 3) + "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim objectresult As String = getURLString(url1, True)
+                Dim replyText As String = getURLString(requestUrl, True)
 
-                If IsNumeric(objectresult) Then
-                    Return CDbl(objectresult)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return objectresult
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -545,8 +545,8 @@ Partial Public Class XLLModule1
         End Function
 
         ''' <summary>
-        ''' Returns the WRKCAPPS value. The last three characters of hfString still select the path
-        ''' segment after the nickname.
+        ''' Returns the WRKCAPPS value. The last three characters of findString still select the path
+        ''' segment after the fieldCode.
         ''' </summary>
         Public Shared Function hf_Working_Capital_per_Share(Symbol As String, year As String, Optional quarter As String = "1", Optional TTM As String = "")
             If Not ExcelHelper.CheckSymbol(Symbol) Then Return "NA"
@@ -554,20 +554,20 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim nickname As String = "WRKCAPPS"
-                Dim hfString As String = ToFindString(nickname, Symbol.ToUpper, quarter, TTM)
-                Dim url1 As String = ""
+                Dim fieldCode As String = "WRKCAPPS"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                url1 = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + nickname + "/" + Right(hfString, 3) + "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim objectresult As String = getURLString(url1, True)
+                Dim replyText As String = getURLString(requestUrl, True)
 
-                If IsNumeric(objectresult) Then
-                    Return CDbl(objectresult)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return objectresult
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -583,20 +583,20 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim nickname As String = "SGAEXPPCTREV"
-                Dim hfString As String = ToFindString(nickname, Symbol.ToUpper, quarter, TTM)
-                Dim url1 As String = ""
+                Dim fieldCode As String = "SGAEXPPCTREV"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                url1 = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + nickname + "/" + Right(hfString, 3) + "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim objectresult As String = getURLString(url1, True)
+                Dim replyText As String = getURLString(requestUrl, True)
 
-                If IsNumeric(objectresult) Then
-                    Return CDbl(objectresult)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return objectresult
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -613,20 +613,20 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim nickname As String = "EXTRAINCLOSS"
-                Dim hfString As String = ToFindString(nickname, Symbol.ToUpper, quarter, TTM)
-                Dim url1 As String = ""
+                Dim fieldCode As String = "EXTRAINCLOSS"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                url1 = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + nickname + "/" + Right(hfString, 3) + "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim objectresult As String = getURLString(url1, True)
+                Dim replyText As String = getURLString(requestUrl, True)
 
-                If IsNumeric(objectresult) Then
-                    Return CDbl(objectresult)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return objectresult
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"
@@ -635,7 +635,7 @@ Partial Public Class XLLModule1
 
         ''' <summary>
         ''' Returns the CASHFLOW value. TTM affects only ToFindString and so reaches the URL only
-        ''' through the last three characters of hfString.
+        ''' through the last three characters of findString.
         ''' </summary>
         Public Shared Function hf_Cash_Flow(Symbol As String, year As String, Optional quarter As String = "1", Optional TTM As String = "")
             If Not ExcelHelper.CheckSymbol(Symbol) Then Return "NA"
@@ -643,20 +643,20 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim nickname As String = "CASHFLOW"
-                Dim hfString As String = ToFindString(nickname, Symbol.ToUpper, quarter, TTM)
-                Dim url1 As String = ""
+                Dim fieldCode As String = "CASHFLOW"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                url1 = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + nickname + "/" + Right(hfString, 3) + "/" & year & "/" & quarter
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim objectresult As String = getURLString(url1, True)
+                Dim replyText As String = getURLString(requestUrl, True)
 
-                If IsNumeric(objectresult) Then
-                    Return CDbl(objectresult)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return objectresult
+                    Return replyText
                 End If
             Catch ex As Exception
                 Return "NA"

@@ -10,7 +10,7 @@ Partial Public Class XLLModule1
         ''' Excel worksheet function for the INCPRORND figure. Returns Object so one cell can hold
         ''' either a Double or text: "NA" for a rejected symbol or any failure, the license text, or
         ''' whatever non-numeric text the service sends back. Every hf_ function below follows these
-        ''' same steps and differs only in the code assigned to ric.
+        ''' same steps and differs only in the code assigned to fieldCode.
         ''' </summary>
         Public Shared Function hf_Income_Acquired_in_Process_RandD(Symbol As String, year As String, Optional quarter As String = "1", Optional TTM As String = "") As Object
             ' This check sits outside the Try, so an exception thrown by CheckSymbol reaches Excel
@@ -25,32 +25,32 @@ Partial Public Class XLLModule1
                     Return msg
                 End If
                 ' This code is sent as-is as the field segment of the request path.
-                Dim ric As String = "INCPRORND"
+                Dim fieldCode As String = "INCPRORND"
                 ' ToFindString gets the upper-cased symbol, but the URL below uses Symbol exactly
                 ' as typed. It also gets quarter before the empty-to-"2" substitution, so it can
                 ' see an empty quarter.
-                Dim selectedStatement As String = ToFindString(ric, Symbol.ToUpper(), quarter, TTM)
-                Dim stUrl As String = ""
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 ' This only changes an explicitly empty argument. An omitted quarter still arrives
                 ' as "1". Because it runs after ToFindString, only the URL gets the "2".
                 If quarter = "" Then quarter = "2"
-                ' Only the last three characters of selectedStatement are used. If
-                ' selectedStatement is "ABCDEF", "DEF" goes into the path, and a string shorter
+                ' Only the last three characters of findString are used. If
+                ' findString is "ABCDEF", "DEF" goes into the path, and a string shorter
                 ' than three characters is used whole. The path is base +
                 ' "getFundamentalValue/<Symbol>/INCPRORND/DEF/<year>/<quarter>", with no encoding
                 ' of the parts.
-                stUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + ric + "/" + Right(selectedStatement, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim textValue As String = getURLString(stUrl, True)
+                Dim replyText As String = getURLString(requestUrl, True)
                 ' IsNumeric and CDbl both follow the current culture, so a service reply like
                 ' "1234.5" becomes the Double 1234.5 and Excel treats it as a number. An empty
                 ' reply fails IsNumeric and is returned as empty text.
-                If IsNumeric(textValue) Then
-                    Return CDbl(textValue)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
                     ' Non-numeric service text goes to the cell unchanged, so callers can see the
                     ' service's own message.
-                    Return textValue
+                    Return replyText
                 End If
 
 
@@ -71,17 +71,17 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim ric As String = "SALEPERRECV"
-                Dim selectedStatement As String = ToFindString(ric, Symbol.ToUpper(), quarter, TTM)
-                Dim stUrl As String = ""
+                Dim fieldCode As String = "SALEPERRECV"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                stUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + ric + "/" + Right(selectedStatement, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim textValue As String = getURLString(stUrl, True)
-                If IsNumeric(textValue) Then
-                    Return CDbl(textValue)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return textValue
+                    Return replyText
                 End If
 
 
@@ -100,17 +100,17 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim ric As String = "DEFINCTAXOP"
-                Dim selectedStatement As String = ToFindString(ric, Symbol.ToUpper(), quarter, TTM)
-                Dim stUrl As String = ""
+                Dim fieldCode As String = "DEFINCTAXOP"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                stUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + ric + "/" + Right(selectedStatement, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim textValue As String = getURLString(stUrl, True)
-                If IsNumeric(textValue) Then
-                    Return CDbl(textValue)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return textValue
+                    Return replyText
                 End If
 
 
@@ -129,17 +129,17 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim ric As String = "BEPSOTHERGAINS"
-                Dim selectedStatement As String = ToFindString(ric, Symbol.ToUpper(), quarter, TTM)
-                Dim stUrl As String = ""
+                Dim fieldCode As String = "BEPSOTHERGAINS"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                stUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + ric + "/" + Right(selectedStatement, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim textValue As String = getURLString(stUrl, True)
-                If IsNumeric(textValue) Then
-                    Return CDbl(textValue)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return textValue
+                    Return replyText
                 End If
 
 
@@ -158,17 +158,17 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim ric As String = "SALELTINV"
-                Dim selectedStatement As String = ToFindString(ric, Symbol.ToUpper(), quarter, TTM)
-                Dim stUrl As String = ""
+                Dim fieldCode As String = "SALELTINV"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                stUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + ric + "/" + Right(selectedStatement, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim textValue As String = getURLString(stUrl, True)
-                If IsNumeric(textValue) Then
-                    Return CDbl(textValue)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return textValue
+                    Return replyText
                 End If
 
 
@@ -187,17 +187,17 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim ric As String = "PREFSTOCKEQ"
-                Dim selectedStatement As String = ToFindString(ric, Symbol.ToUpper(), quarter, TTM)
-                Dim stUrl As String = ""
+                Dim fieldCode As String = "PREFSTOCKEQ"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                stUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + ric + "/" + Right(selectedStatement, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim textValue As String = getURLString(stUrl, True)
-                If IsNumeric(textValue) Then
-                    Return CDbl(textValue)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return textValue
+                    Return replyText
                 End If
 
 
@@ -216,17 +216,17 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim ric As String = "STDEBT"
-                Dim selectedStatement As String = ToFindString(ric, Symbol.ToUpper(), quarter, TTM)
-                Dim stUrl As String = ""
+                Dim fieldCode As String = "STDEBT"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                stUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + ric + "/" + Right(selectedStatement, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim textValue As String = getURLString(stUrl, True)
-                If IsNumeric(textValue) Then
-                    Return CDbl(textValue)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return textValue
+                    Return replyText
                 End If
 
 
@@ -245,17 +245,17 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim ric As String = "OTHNONCASH"
-                Dim selectedStatement As String = ToFindString(ric, Symbol.ToUpper(), quarter, TTM)
-                Dim stUrl As String = ""
+                Dim fieldCode As String = "OTHNONCASH"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                stUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + ric + "/" + Right(selectedStatement, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim textValue As String = getURLString(stUrl, True)
-                If IsNumeric(textValue) Then
-                    Return CDbl(textValue)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return textValue
+                    Return replyText
                 End If
 
 
@@ -274,17 +274,17 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim ric As String = "BEPSTAXLOSSCF"
-                Dim selectedStatement As String = ToFindString(ric, Symbol.ToUpper(), quarter, TTM)
-                Dim stUrl As String = ""
+                Dim fieldCode As String = "BEPSTAXLOSSCF"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                stUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + ric + "/" + Right(selectedStatement, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim textValue As String = getURLString(stUrl, True)
-                If IsNumeric(textValue) Then
-                    Return CDbl(textValue)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return textValue
+                    Return replyText
                 End If
 
 
@@ -303,17 +303,17 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim ric As String = "CAPLEASE"
-                Dim selectedStatement As String = ToFindString(ric, Symbol.ToUpper(), quarter, TTM)
-                Dim stUrl As String = ""
+                Dim fieldCode As String = "CAPLEASE"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                stUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + ric + "/" + Right(selectedStatement, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim textValue As String = getURLString(stUrl, True)
-                If IsNumeric(textValue) Then
-                    Return CDbl(textValue)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return textValue
+                    Return replyText
                 End If
 
 
@@ -332,17 +332,17 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim ric As String = "WRKCAPPCTPRC"
-                Dim selectedStatement As String = ToFindString(ric, Symbol.ToUpper(), quarter, TTM)
-                Dim stUrl As String = ""
+                Dim fieldCode As String = "WRKCAPPCTPRC"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                stUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + ric + "/" + Right(selectedStatement, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim textValue As String = getURLString(stUrl, True)
-                If IsNumeric(textValue) Then
-                    Return CDbl(textValue)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return textValue
+                    Return replyText
                 End If
 
 
@@ -361,17 +361,17 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim ric As String = "CURRRATIND"
-                Dim selectedStatement As String = ToFindString(ric, Symbol.ToUpper(), quarter, TTM)
-                Dim stUrl As String = ""
+                Dim fieldCode As String = "CURRRATIND"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                stUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + ric + "/" + Right(selectedStatement, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim textValue As String = getURLString(stUrl, True)
-                If IsNumeric(textValue) Then
-                    Return CDbl(textValue)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return textValue
+                    Return replyText
                 End If
 
 
@@ -390,17 +390,17 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim ric As String = "CFAMORT"
-                Dim selectedStatement As String = ToFindString(ric, Symbol.ToUpper(), quarter, TTM)
-                Dim stUrl As String = ""
+                Dim fieldCode As String = "CFAMORT"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                stUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + ric + "/" + Right(selectedStatement, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim textValue As String = getURLString(stUrl, True)
-                If IsNumeric(textValue) Then
-                    Return CDbl(textValue)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return textValue
+                    Return replyText
                 End If
 
 
@@ -419,17 +419,17 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim ric As String = "REVPERPLANT"
-                Dim selectedStatement As String = ToFindString(ric, Symbol.ToUpper(), quarter, TTM)
-                Dim stUrl As String = ""
+                Dim fieldCode As String = "REVPERPLANT"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                stUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + ric + "/" + Right(selectedStatement, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim textValue As String = getURLString(stUrl, True)
-                If IsNumeric(textValue) Then
-                    Return CDbl(textValue)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return textValue
+                    Return replyText
                 End If
 
 
@@ -448,17 +448,17 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim ric As String = "COMMPAR"
-                Dim selectedStatement As String = ToFindString(ric, Symbol.ToUpper(), quarter, TTM)
-                Dim stUrl As String = ""
+                Dim fieldCode As String = "COMMPAR"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                stUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + ric + "/" + Right(selectedStatement, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim textValue As String = getURLString(stUrl, True)
-                If IsNumeric(textValue) Then
-                    Return CDbl(textValue)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return textValue
+                    Return replyText
                 End If
 
 
@@ -477,17 +477,17 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim ric As String = "NETINCTOTOP"
-                Dim selectedStatement As String = ToFindString(ric, Symbol.ToUpper(), quarter, TTM)
-                Dim stUrl As String = ""
+                Dim fieldCode As String = "NETINCTOTOP"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                stUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + ric + "/" + Right(selectedStatement, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim textValue As String = getURLString(stUrl, True)
-                If IsNumeric(textValue) Then
-                    Return CDbl(textValue)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return textValue
+                    Return replyText
                 End If
 
 
@@ -506,17 +506,17 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim ric As String = "DEPSTOTAL"
-                Dim selectedStatement As String = ToFindString(ric, Symbol.ToUpper(), quarter, TTM)
-                Dim stUrl As String = ""
+                Dim fieldCode As String = "DEPSTOTAL"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                stUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + ric + "/" + Right(selectedStatement, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim textValue As String = getURLString(stUrl, True)
-                If IsNumeric(textValue) Then
-                    Return CDbl(textValue)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return textValue
+                    Return replyText
                 End If
 
 
@@ -535,17 +535,17 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim ric As String = "RECVTURNOVR"
-                Dim selectedStatement As String = ToFindString(ric, Symbol.ToUpper(), quarter, TTM)
-                Dim stUrl As String = ""
+                Dim fieldCode As String = "RECVTURNOVR"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                stUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + ric + "/" + Right(selectedStatement, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim textValue As String = getURLString(stUrl, True)
-                If IsNumeric(textValue) Then
-                    Return CDbl(textValue)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return textValue
+                    Return replyText
                 End If
 
 
@@ -564,17 +564,17 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim ric As String = "TOTASSPS"
-                Dim selectedStatement As String = ToFindString(ric, Symbol.ToUpper(), quarter, TTM)
-                Dim stUrl As String = ""
+                Dim fieldCode As String = "TOTASSPS"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                stUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + ric + "/" + Right(selectedStatement, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim textValue As String = getURLString(stUrl, True)
-                If IsNumeric(textValue) Then
-                    Return CDbl(textValue)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return textValue
+                    Return replyText
                 End If
 
 
@@ -593,17 +593,17 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim ric As String = "COSTOFSALES"
-                Dim selectedStatement As String = ToFindString(ric, Symbol.ToUpper(), quarter, TTM)
-                Dim stUrl As String = ""
+                Dim fieldCode As String = "COSTOFSALES"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                stUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + ric + "/" + Right(selectedStatement, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim textValue As String = getURLString(stUrl, True)
-                If IsNumeric(textValue) Then
-                    Return CDbl(textValue)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return textValue
+                    Return replyText
                 End If
 
 
@@ -622,17 +622,17 @@ Partial Public Class XLLModule1
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then
                     Return msg
                 End If
-                Dim ric As String = "INVTRNOVR"
-                Dim selectedStatement As String = ToFindString(ric, Symbol.ToUpper(), quarter, TTM)
-                Dim stUrl As String = ""
+                Dim fieldCode As String = "INVTRNOVR"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper(), quarter, TTM)
+                Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
-                stUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + ric + "/" + Right(selectedStatement, 3) + "/" + year + "/" + quarter
+                requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim textValue As String = getURLString(stUrl, True)
-                If IsNumeric(textValue) Then
-                    Return CDbl(textValue)
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return textValue
+                    Return replyText
                 End If
 
 
