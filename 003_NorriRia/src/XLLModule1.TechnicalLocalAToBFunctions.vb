@@ -29,12 +29,12 @@ Partial Public Class XLLModule1
                 ' Fundamentals require the Type4 subscription, while the technical functions below
                 ' accept any valid license.
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then Return msg
-                Dim fv As String = "EXCISETAX"
+                Dim fieldCode As String = "EXCISETAX"
                 ' ToFindString receives the quarter before it is defaulted, so an empty quarter
                 ' reaches it as "" while the URL below uses "2".
-                Dim formurl As String = ToFindString(fv, Symbol.ToUpper, quarter, TTM)
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim newsurl As String = ""
+                Dim requestUrl As String = ""
                 ' A cell passing an empty string bypasses the Optional default of "1", so the
                 ' empty case is mapped to "2" here instead.
                 If quarter = "" Then
@@ -43,14 +43,14 @@ Partial Public Class XLLModule1
                 ' Only the last three characters of the ToFindString result go into the path.
                 ' Symbol is inserted as typed, and only the ToFindString lookup gets the
                 ' upper-cased form.
-                newsurl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fv & "/" & Microsoft.VisualBasic.Right(formurl, 3) & "/" & year & "/" & quarter
-                Dim Tempdata As String = getURLString(newsurl, True)
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
+                Dim replyText As String = getURLString(requestUrl, True)
                 ' Numeric replies become Double so the worksheet can calculate with them. Any
                 ' other reply text, such as a service message, is shown in the cell unchanged.
-                If IsNumeric(Tempdata) Then
-                    Return CDbl(Tempdata)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return Tempdata
+                    Return replyText
                 End If
             Catch Err As Exception
                 ' Any failure while building the URL or fetching the value shows as "NA" rather
@@ -66,19 +66,19 @@ Partial Public Class XLLModule1
             End If
             Try
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then Return msg
-                Dim fv As String = "POSTTAXPROF"
-                Dim formurl As String = ToFindString(fv, Symbol.ToUpper, quarter, TTM)
+                Dim fieldCode As String = "POSTTAXPROF"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim newsurl As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                newsurl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fv & "/" & Microsoft.VisualBasic.Right(formurl, 3) & "/" & year & "/" & quarter
-                Dim Tempdata As String = getURLString(newsurl, True)
-                If IsNumeric(Tempdata) Then
-                    Return CDbl(Tempdata)
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return Tempdata
+                    Return replyText
                 End If
             Catch Err As Exception
                 Return "NA"
@@ -92,19 +92,19 @@ Partial Public Class XLLModule1
             End If
             Try
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then Return msg
-                Dim fv As String = "DECOTHCURRLIA"
-                Dim formurl As String = ToFindString(fv, Symbol.ToUpper, quarter, TTM)
+                Dim fieldCode As String = "DECOTHCURRLIA"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim newsurl As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                newsurl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fv & "/" & Microsoft.VisualBasic.Right(formurl, 3) & "/" & year & "/" & quarter
-                Dim Tempdata As String = getURLString(newsurl, True)
-                If IsNumeric(Tempdata) Then
-                    Return CDbl(Tempdata)
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return Tempdata
+                    Return replyText
                 End If
             Catch Err As Exception
                 Return "NA"
@@ -118,19 +118,19 @@ Partial Public Class XLLModule1
             End If
             Try
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then Return msg
-                Dim fv As String = "GROSSPROFIND"
-                Dim formurl As String = ToFindString(fv, Symbol.ToUpper, quarter, TTM)
+                Dim fieldCode As String = "GROSSPROFIND"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim newsurl As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                newsurl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fv & "/" & Microsoft.VisualBasic.Right(formurl, 3) & "/" & year & "/" & quarter
-                Dim Tempdata As String = getURLString(newsurl, True)
-                If IsNumeric(Tempdata) Then
-                    Return CDbl(Tempdata)
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return Tempdata
+                    Return replyText
                 End If
             Catch Err As Exception
                 Return "NA"
@@ -144,19 +144,19 @@ Partial Public Class XLLModule1
             End If
             Try
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then Return msg
-                Dim fv As String = "EMP"
-                Dim formurl As String = ToFindString(fv, Symbol.ToUpper, quarter, TTM)
+                Dim fieldCode As String = "EMP"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim newsurl As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                newsurl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fv & "/" & Microsoft.VisualBasic.Right(formurl, 3) & "/" & year & "/" & quarter
-                Dim Tempdata As String = getURLString(newsurl, True)
-                If IsNumeric(Tempdata) Then
-                    Return CDbl(Tempdata)
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return Tempdata
+                    Return replyText
                 End If
             Catch Err As Exception
                 Return "NA"
@@ -170,19 +170,19 @@ Partial Public Class XLLModule1
             End If
             Try
                 If Licensing.IsLicenseNotValid(Licensing.SubscribedLicenseType.Type4) Then Return msg
-                Dim fv As String = "EPSIND"
-                Dim formurl As String = ToFindString(fv, Symbol.ToUpper, quarter, TTM)
+                Dim fieldCode As String = "EPSIND"
+                Dim findString As String = ToFindString(fieldCode, Symbol.ToUpper, quarter, TTM)
 
-                Dim newsurl As String = ""
+                Dim requestUrl As String = ""
                 If quarter = "" Then
                     quarter = "2"
                 End If
-                newsurl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fv & "/" & Microsoft.VisualBasic.Right(formurl, 3) & "/" & year & "/" & quarter
-                Dim Tempdata As String = getURLString(newsurl, True)
-                If IsNumeric(Tempdata) Then
-                    Return CDbl(Tempdata)
+                requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
+                Dim replyText As String = getURLString(requestUrl, True)
+                If IsNumeric(replyText) Then
+                    Return CDbl(replyText)
                 Else
-                    Return Tempdata
+                    Return replyText
                 End If
             Catch Err As Exception
                 Return "NA"
