@@ -52,9 +52,7 @@ Partial Public Class XLLModule1
                 ' SelectToken returns Nothing for a missing field, so ToString throws and the cell
                 ' shows "NA" rather than a blank. Unlike the other fields, the expiration type is
                 ' returned as stored, without FormatResult.
-                Dim ET = jsonO.SelectToken("expirationType").ToString()
-
-                Return ET
+                Return jsonO.SelectToken("expirationType").ToString()
 
             Catch ex As Exception
                 Return "NA"
@@ -86,8 +84,7 @@ Partial Public Class XLLModule1
                 Dim VO = jsonO.SelectToken("volatility").ToString()
                 ' FormatResult only receives text for a field that was found, because a missing
                 ' field has already thrown on the line above.
-                Dim res = FormatResult(VO)
-                Return res
+                Return FormatResult(VO)
 
             Catch ex As Exception
                 Return "NA"
@@ -112,8 +109,7 @@ Partial Public Class XLLModule1
                 Dim jsonO As JObject = JObject.Parse(resultjson)
 
                 Dim VO = jsonO.SelectToken("delta").ToString()
-                Dim res = FormatResult(VO)
-                Return res
+                Return FormatResult(VO)
 
             Catch ex As Exception
                 Return "NA"
@@ -138,8 +134,7 @@ Partial Public Class XLLModule1
                 Dim jsonO As JObject = JObject.Parse(resultjson)
 
                 Dim VO = jsonO.SelectToken("gamma").ToString()
-                Dim res = FormatResult(VO)
-                Return res
+                Return FormatResult(VO)
 
             Catch ex As Exception
                 Return "NA"
@@ -164,8 +159,7 @@ Partial Public Class XLLModule1
                 Dim jsonO As JObject = JObject.Parse(resultjson)
 
                 Dim VO = jsonO.SelectToken("theta").ToString()
-                Dim res = FormatResult(VO)
-                Return res
+                Return FormatResult(VO)
 
             Catch ex As Exception
                 Return "NA"
@@ -190,8 +184,7 @@ Partial Public Class XLLModule1
                 Dim jsonO As JObject = JObject.Parse(resultjson)
 
                 Dim VO = jsonO.SelectToken("vega").ToString()
-                Dim res = FormatResult(VO)
-                Return res
+                Return FormatResult(VO)
 
             Catch ex As Exception
                 Return "NA"
@@ -216,8 +209,7 @@ Partial Public Class XLLModule1
                 Dim jsonO As JObject = JObject.Parse(resultjson)
 
                 Dim VO = jsonO.SelectToken("rho").ToString()
-                Dim res = FormatResult(VO)
-                Return res
+                Return FormatResult(VO)
 
             Catch ex As Exception
                 Return "NA"
@@ -242,8 +234,7 @@ Partial Public Class XLLModule1
                 Dim jsonO As JObject = JObject.Parse(resultjson)
 
                 Dim VO = jsonO.SelectToken("bid").ToString()
-                Dim res = FormatResult(VO)
-                Return res
+                Return FormatResult(VO)
 
             Catch ex As Exception
                 Return "NA"
@@ -268,8 +259,7 @@ Partial Public Class XLLModule1
                 Dim jsonO As JObject = JObject.Parse(resultjson)
 
                 Dim VO = jsonO.SelectToken("bidSize").ToString()
-                Dim res = FormatResult(VO)
-                Return res
+                Return FormatResult(VO)
 
             Catch ex As Exception
                 Return "NA"
@@ -294,8 +284,7 @@ Partial Public Class XLLModule1
                 Dim jsonO As JObject = JObject.Parse(resultjson)
 
                 Dim VO = jsonO.SelectToken("bidDate").ToString()
-                Dim res = FormatResult(VO)
-                Return res
+                Return FormatResult(VO)
 
             Catch ex As Exception
                 Return "NA"
@@ -320,8 +309,7 @@ Partial Public Class XLLModule1
                 Dim jsonO As JObject = JObject.Parse(resultjson)
 
                 Dim VO = jsonO.SelectToken("ask").ToString()
-                Dim res = FormatResult(VO)
-                Return res
+                Return FormatResult(VO)
 
             Catch ex As Exception
                 Return "NA"
@@ -346,8 +334,7 @@ Partial Public Class XLLModule1
                 Dim jsonO As JObject = JObject.Parse(resultjson)
 
                 Dim VO = jsonO.SelectToken("askSize").ToString()
-                Dim res = FormatResult(VO)
-                Return res
+                Return FormatResult(VO)
 
             Catch ex As Exception
                 Return "NA"
@@ -372,8 +359,7 @@ Partial Public Class XLLModule1
                 Dim jsonO As JObject = JObject.Parse(resultjson)
 
                 Dim VO = jsonO.SelectToken("askDate").ToString()
-                Dim res = FormatResult(VO)
-                Return res
+                Return FormatResult(VO)
 
             Catch ex As Exception
                 Return "NA"
@@ -399,8 +385,7 @@ Partial Public Class XLLModule1
                 Dim jsonO As JObject = JObject.Parse(resultjson)
 
                 Dim VO = jsonO.SelectToken("high").ToString()
-                Dim res = FormatResult(VO)
-                Return res
+                Return FormatResult(VO)
 
             Catch ex As Exception
                 Return "NA"
@@ -425,8 +410,7 @@ Partial Public Class XLLModule1
                 Dim jsonO As JObject = JObject.Parse(resultjson)
 
                 Dim VO = jsonO.SelectToken("low").ToString()
-                Dim res = FormatResult(VO)
-                Return res
+                Return FormatResult(VO)
 
             Catch ex As Exception
                 Return "NA"
@@ -451,8 +435,7 @@ Partial Public Class XLLModule1
                 Dim jsonO As JObject = JObject.Parse(resultjson)
 
                 Dim VO = jsonO.SelectToken("last").ToString()
-                Dim res = FormatResult(VO)
-                Return res
+                Return FormatResult(VO)
 
             Catch ex As Exception
                 Return "NA"
@@ -478,8 +461,7 @@ Partial Public Class XLLModule1
                 Dim jsonO As JObject = JObject.Parse(resultjson)
 
                 Dim VO = jsonO.SelectToken("change").ToString()
-                Dim res = FormatResult(VO)
-                Return res
+                Return FormatResult(VO)
 
             Catch ex As Exception
                 Return "NA"
@@ -504,8 +486,7 @@ Partial Public Class XLLModule1
                 Dim jsonO As JObject = JObject.Parse(resultjson)
 
                 Dim VO = jsonO.SelectToken("percentChange").ToString()
-                Dim res = FormatResult(VO)
-                Return res
+                Return FormatResult(VO)
 
             Catch ex As Exception
                 Return "NA"
@@ -530,8 +511,7 @@ Partial Public Class XLLModule1
                 Dim jsonO As JObject = JObject.Parse(resultjson)
 
                 Dim VO = jsonO.SelectToken("premium").ToString()
-                Dim res = FormatResult(VO)
-                Return res
+                Return FormatResult(VO)
 
             Catch ex As Exception
                 Return "NA"
@@ -557,8 +537,7 @@ Partial Public Class XLLModule1
                 Dim jsonO As JObject = JObject.Parse(resultjson)
 
                 Dim VO = jsonO.SelectToken("settlement").ToString()
-                Dim res = FormatResult(VO)
-                Return res
+                Return FormatResult(VO)
 
             Catch ex As Exception
                 Return "NA"
@@ -584,8 +563,7 @@ Partial Public Class XLLModule1
                 Dim jsonO As JObject = JObject.Parse(resultjson)
 
                 Dim VO = jsonO.SelectToken("lastTradeDate").ToString()
-                Dim res = FormatResult(VO)
-                Return res
+                Return FormatResult(VO)
 
             Catch ex As Exception
                 Return "NA"
@@ -610,8 +588,7 @@ Partial Public Class XLLModule1
                 Dim jsonO As JObject = JObject.Parse(resultjson)
 
                 Dim VO = jsonO.SelectToken("volume").ToString()
-                Dim res = FormatResult(VO)
-                Return res
+                Return FormatResult(VO)
 
             Catch ex As Exception
                 Return "NA"
@@ -637,8 +614,7 @@ Partial Public Class XLLModule1
                 Dim jsonO As JObject = JObject.Parse(resultjson)
 
                 Dim VO = jsonO.SelectToken("openInterest").ToString()
-                Dim res = FormatResult(VO)
-                Return res
+                Return FormatResult(VO)
 
             Catch ex As Exception
                 Return "NA"
