@@ -24,7 +24,7 @@ build() {
   fi
 }
 
-build host/NorriRia.Host.vbproj "$host" 00*/src stubs host
+build host/NorriRia.Host.vbproj "$host" NorriRia NorriRia.*/ stubs host
 if [ -f stubs/DataServer/DataServer.vbproj ]; then
   build stubs/DataServer/DataServer.vbproj "$server" stubs/DataServer
   mono "$server" "$port" </dev/null >&2 &

@@ -3,7 +3,7 @@ Imports System.Text
 Imports NorriRia.Common
 Imports Xunit
 
-' The jobs of 004 that run locally: CSV reading, compression, the options file, the table and
+' The jobs of NorriRia.Common that run locally: CSV reading, compression, the options file, the table and
 ' string helpers, and the consistency checker.
 Public Class CommonTests
 

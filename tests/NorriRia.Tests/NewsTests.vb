@@ -1,7 +1,7 @@
 Imports NorriRia.Common
 Imports Xunit
 
-' 002's forms where the add-in opens them: the news form, as the ribbon's news button opens it, with
+' NorriRia.Forms' forms where the add-in opens them: the news form, as the ribbon's news button opens it, with
 ' the Benzinga provider that the add-in's NewsFactory makes from the saved options, reading the news
 ' the backend serves; the help hub from the ribbon's Functions Help button, with the common questions
 ' and the server status that it reads from the data stand-in.

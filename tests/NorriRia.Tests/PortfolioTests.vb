@@ -21,7 +21,7 @@ Public Class PortfolioTests
         Dim database = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".db")
         Using connection As New SQLiteConnection("Data Source=" & database)
             connection.Open()
-            Using command As New SQLiteCommand(File.ReadAllText(Path.Combine(folder.FullName, "003_NorriRia", "src", "portfolio.sql")) &
+            Using command As New SQLiteCommand(File.ReadAllText(Path.Combine(folder.FullName, "NorriRia", "portfolio.sql")) &
                                                "INSERT INTO p_user_portfolio_detail (user_id, portfolio_name) VALUES (1, 'O''Neil Growth');", connection)
                 command.ExecuteNonQuery()
             End Using

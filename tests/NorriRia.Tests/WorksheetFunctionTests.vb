@@ -64,7 +64,7 @@ Public Class WorksheetFunctionTests
         Assert.Equal("YF", _host.CallFunction("RecogniseOptionSymbolFormat", {"AAPL261218P00002500"}))
         Assert.Equal(New NorriRia.Common.NotLicensedException().Message, _host.CallFunction("OptionSymbolConvert", {"AAPL  261218C00250000", "tw", "qm"}))
 
-        ' Behind the check: 003's formats, and 001's presenters for a broker they alone know.
+        ' Behind the check: the add-in's formats, and NorriRia.Utilities' presenters for a broker they alone know.
         Assert.Equal("@AAPL  261218C00250000", NorriRia.OptionSymbolFormats.Convert("AAPL  261218C00250000", "tw", "qm"))
         ' A six-letter root fills the OCC root's columns, with no space after it.
         Assert.Equal("@ABCDEF261218C00250000", NorriRia.OptionSymbolFormats.Convert("ABCDEF261218C00250000", "occ", "qm"))
