@@ -9,26 +9,26 @@ Partial Public Class TechnicalIndicatorFunctions
     ''' as open, high, low and close.
     ''' </summary>
     Public Shared Function AbondonedBaby(ByVal Data As Object, _penetration As Double)
-        Dim headerRow_ As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
-        Dim open(0 To headerRow_.GetUpperBound(0)) As Double
+        Dim ohlc As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
+        Dim open(0 To ohlc.GetUpperBound(0)) As Double
         Dim i As Integer
-        For i = 0 To UBound(headerRow_, 1)
-            open(i) = headerRow_(i, 0)
+        For i = 0 To UBound(ohlc, 1)
+            open(i) = ohlc(i, 0)
         Next i
         Dim high() As Double
-        ReDim high(0 To headerRow_.GetUpperBound(0))
-        For i = 0 To UBound(headerRow_, 1)
-            high(i) = headerRow_(i, 1)
+        ReDim high(0 To ohlc.GetUpperBound(0))
+        For i = 0 To UBound(ohlc, 1)
+            high(i) = ohlc(i, 1)
         Next i
         Dim low() As Double
-        ReDim low(0 To headerRow_.GetUpperBound(0))
-        For i = 0 To UBound(headerRow_, 1)
-            low(i) = headerRow_(i, 2)
+        ReDim low(0 To ohlc.GetUpperBound(0))
+        For i = 0 To UBound(ohlc, 1)
+            low(i) = ohlc(i, 2)
         Next i
         Dim close() As Double
-        ReDim close(0 To headerRow_.GetUpperBound(0))
-        For i = 0 To UBound(headerRow_, 1)
-            close(i) = headerRow_(i, 3)
+        ReDim close(0 To ohlc.GetUpperBound(0))
+        For i = 0 To UBound(ohlc, 1)
+            close(i) = ohlc(i, 3)
         Next i
 
         ' TA-Lib treats index 0 as the oldest bar, so every input column is flipped before the
@@ -52,8 +52,8 @@ Partial Public Class TechnicalIndicatorFunctions
         ' TA-Lib writes only the bars after the lookback, starting at output index 0. The output
         ' therefore holds n - lookback entries. With 20 rows and a lookback of 13, it holds 7
         ' entries (indexes 0 to 6), and the oldest 13 rows get no value.
-        Dim outReal(0 To UBound(headerRow_, 1) - TA.CdlAbandonedBabyLookback(penetration)) As Integer
-        Dim retCode As Core.RetCode = TA.CdlAbandonedBaby(0, UBound(headerRow_, 1), open, high, low, close, penetration, outBegIdx, outNBElement, outReal)
+        Dim outReal(0 To UBound(ohlc, 1) - TA.CdlAbandonedBabyLookback(penetration)) As Integer
+        Dim retCode As Core.RetCode = TA.CdlAbandonedBaby(0, UBound(ohlc, 1), open, high, low, close, penetration, outBegIdx, outNBElement, outReal)
         ' After this flip, the last lookback rows of the sheet have no entry, because the
         ' shortened output ends that many rows early.
         Array.Reverse(outReal)
@@ -73,11 +73,11 @@ Partial Public Class TechnicalIndicatorFunctions
             close_raw(i) = protoHeader(i, 0)
         Next i
         Array.Reverse(close_raw)
-        Dim headerRow_ As Array = TechnicalCommonMethods.VolumeDoubleData(_volume)
+        Dim ohlc As Array = TechnicalCommonMethods.VolumeDoubleData(_volume)
 
-        Dim Volume_raw(0 To headerRow_.GetUpperBound(0)) As Double
-        For i = 0 To UBound(headerRow_, 1)
-            Volume_raw(i) = headerRow_(i, 0)
+        Dim Volume_raw(0 To ohlc.GetUpperBound(0)) As Double
+        For i = 0 To UBound(ohlc, 1)
+            Volume_raw(i) = ohlc(i, 0)
         Next i
         Array.Reverse(Volume_raw)
 
@@ -96,21 +96,21 @@ Partial Public Class TechnicalIndicatorFunctions
     ''' Reads columns 0, 1 and 2 and passes them to TypPrice in that order. Column 3 is not read.
     ''' </summary>
     Public Shared Function TypicalPrice(ByVal Data As Object)
-        Dim headerRow_ As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
-        Dim open(0 To headerRow_.GetUpperBound(0)) As Double
+        Dim ohlc As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
+        Dim open(0 To ohlc.GetUpperBound(0)) As Double
         Dim i As Integer
-        For i = 0 To UBound(headerRow_, 1)
-            open(i) = headerRow_(i, 0)
+        For i = 0 To UBound(ohlc, 1)
+            open(i) = ohlc(i, 0)
         Next i
         Dim high() As Double
-        ReDim high(0 To headerRow_.GetUpperBound(0))
-        For i = 0 To UBound(headerRow_, 1)
-            high(i) = headerRow_(i, 1)
+        ReDim high(0 To ohlc.GetUpperBound(0))
+        For i = 0 To UBound(ohlc, 1)
+            high(i) = ohlc(i, 1)
         Next i
         Dim low() As Double
-        ReDim low(0 To headerRow_.GetUpperBound(0))
-        For i = 0 To UBound(headerRow_, 1)
-            low(i) = headerRow_(i, 2)
+        ReDim low(0 To ohlc.GetUpperBound(0))
+        For i = 0 To UBound(ohlc, 1)
+            low(i) = ohlc(i, 2)
         Next i
         Array.Reverse(low)
         Array.Reverse(open)
@@ -119,33 +119,33 @@ Partial Public Class TechnicalIndicatorFunctions
         Dim outBegIdx As Integer
         Dim outNBElement As Integer
 
-        Dim outReal(0 To UBound(headerRow_, 1) - TA.TypPriceLookback()) As Double
-        Dim retCode As Core.RetCode = TA.TypPrice(0, UBound(headerRow_, 1), open, high, low, outBegIdx, outNBElement, outReal)
+        Dim outReal(0 To UBound(ohlc, 1) - TA.TypPriceLookback()) As Double
+        Dim retCode As Core.RetCode = TA.TypPrice(0, UBound(ohlc, 1), open, high, low, outBegIdx, outNBElement, outReal)
         Array.Reverse(outReal)
         Return outReal
     End Function
     Public Shared Function AvgPrice(ByVal Data As Object)
 
-        Dim headerRow_ As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
-        Dim open(0 To headerRow_.GetUpperBound(0)) As Double
+        Dim ohlc As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
+        Dim open(0 To ohlc.GetUpperBound(0)) As Double
         Dim i As Integer
-        For i = 0 To UBound(headerRow_, 1)
-            open(i) = headerRow_(i, 0)
+        For i = 0 To UBound(ohlc, 1)
+            open(i) = ohlc(i, 0)
         Next i
         Dim high() As Double
-        ReDim high(0 To headerRow_.GetUpperBound(0))
-        For i = 0 To UBound(headerRow_, 1)
-            high(i) = headerRow_(i, 1)
+        ReDim high(0 To ohlc.GetUpperBound(0))
+        For i = 0 To UBound(ohlc, 1)
+            high(i) = ohlc(i, 1)
         Next i
         Dim low() As Double
-        ReDim low(0 To headerRow_.GetUpperBound(0))
-        For i = 0 To UBound(headerRow_, 1)
-            low(i) = headerRow_(i, 2)
+        ReDim low(0 To ohlc.GetUpperBound(0))
+        For i = 0 To UBound(ohlc, 1)
+            low(i) = ohlc(i, 2)
         Next i
         Dim close() As Double
-        ReDim close(0 To headerRow_.GetUpperBound(0))
-        For i = 0 To UBound(headerRow_, 1)
-            close(i) = headerRow_(i, 3)
+        ReDim close(0 To ohlc.GetUpperBound(0))
+        For i = 0 To UBound(ohlc, 1)
+            close(i) = ohlc(i, 3)
         Next i
 
 
@@ -157,8 +157,8 @@ Partial Public Class TechnicalIndicatorFunctions
         Dim outBegIdx As Integer
         Dim outNBElement As Integer
 
-        Dim outReal(0 To UBound(headerRow_, 1) - TA.AvgPriceLookback()) As Double
-        Dim retCode As Core.RetCode = TA.AvgPrice(0, UBound(headerRow_, 1), open, high, low, close, outBegIdx, outNBElement, outReal)
+        Dim outReal(0 To UBound(ohlc, 1) - TA.AvgPriceLookback()) As Double
+        Dim retCode As Core.RetCode = TA.AvgPrice(0, UBound(ohlc, 1), open, high, low, close, outBegIdx, outNBElement, outReal)
 
         Array.Reverse(outReal)
         Return outReal
@@ -167,18 +167,18 @@ Partial Public Class TechnicalIndicatorFunctions
     ''' Reads only columns 1 and 2 as high and low. Column 0 is ignored.
     ''' </summary>
     Public Shared Function MidpointP1(ByVal Data As Object, ByVal days As Integer)
-        Dim headerRow_ As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
+        Dim ohlc As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
 
         Dim i As Integer
         Dim high() As Double
-        ReDim high(0 To headerRow_.GetUpperBound(0))
-        For i = 0 To UBound(headerRow_, 1)
-            high(i) = headerRow_(i, 1)
+        ReDim high(0 To ohlc.GetUpperBound(0))
+        For i = 0 To UBound(ohlc, 1)
+            high(i) = ohlc(i, 1)
         Next i
         Dim low() As Double
-        ReDim low(0 To headerRow_.GetUpperBound(0))
-        For i = 0 To UBound(headerRow_, 1)
-            low(i) = headerRow_(i, 2)
+        ReDim low(0 To ohlc.GetUpperBound(0))
+        For i = 0 To UBound(ohlc, 1)
+            low(i) = ohlc(i, 2)
         Next i
 
         Array.Reverse(high)
@@ -194,8 +194,8 @@ Partial Public Class TechnicalIndicatorFunctions
         Dim outBegIdx As Integer
         Dim outNBElement As Integer
 
-        Dim outReal(0 To UBound(headerRow_, 1) - TA.MidPriceLookback(timePeriod)) As Double
-        Dim retCode As Core.RetCode = TA.MidPrice(0, UBound(headerRow_, 1), high, low, timePeriod, outBegIdx, outNBElement, outReal)
+        Dim outReal(0 To UBound(ohlc, 1) - TA.MidPriceLookback(timePeriod)) As Double
+        Dim retCode As Core.RetCode = TA.MidPrice(0, UBound(ohlc, 1), high, low, timePeriod, outBegIdx, outNBElement, outReal)
 
         Array.Reverse(outReal)
         Return outReal
@@ -206,18 +206,18 @@ Partial Public Class TechnicalIndicatorFunctions
     ''' </summary>
     Public Shared Function SAREXT1(ByVal Data As Object, ByVal StartValue As Double, ByVal OffsetOnReverse As Double, ByVal AccelerationInitLong As Double, ByVal AccelerationLong As Double, ByVal AccelerationMaxLong As Double, ByVal AccelerationInitShort As Double, ByVal AccelerationShort As Double, ByVal AccelerationMaxShort As Double)
 
-        Dim headerRow_ As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
+        Dim ohlc As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
 
         Dim i As Integer
         Dim high() As Double
-        ReDim high(0 To headerRow_.GetUpperBound(0))
-        For i = 0 To UBound(headerRow_, 1)
-            high(i) = headerRow_(i, 0)
+        ReDim high(0 To ohlc.GetUpperBound(0))
+        For i = 0 To UBound(ohlc, 1)
+            high(i) = ohlc(i, 0)
         Next i
         Dim low() As Double
-        ReDim low(0 To headerRow_.GetUpperBound(0))
-        For i = 0 To UBound(headerRow_, 1)
-            low(i) = headerRow_(i, 1)
+        ReDim low(0 To ohlc.GetUpperBound(0))
+        For i = 0 To UBound(ohlc, 1)
+            low(i) = ohlc(i, 1)
         Next i
 
         Array.Reverse(high)
@@ -248,8 +248,8 @@ Partial Public Class TechnicalIndicatorFunctions
 
         ' The same parameter set must go to SarExtLookback and to SarExt, or the output array size
         ' would not match the number of values written.
-        Dim outReal(0 To UBound(headerRow_, 1) - TA.SarExtLookback(StartValue, OffsetOnReverse, AccelerationInitLong, AccelerationLong, AccelerationMaxLong, AccelerationInitShort, AccelerationShort, AccelerationMaxShort)) As Double
-        Dim retCode As Core.RetCode = TA.SarExt(0, UBound(headerRow_, 1), high, low, StartValue, OffsetOnReverse, AccelerationInitLong, AccelerationLong, AccelerationMaxLong, AccelerationInitShort, AccelerationShort, AccelerationMaxShort, outBegIdx, outNBElement, outReal)
+        Dim outReal(0 To UBound(ohlc, 1) - TA.SarExtLookback(StartValue, OffsetOnReverse, AccelerationInitLong, AccelerationLong, AccelerationMaxLong, AccelerationInitShort, AccelerationShort, AccelerationMaxShort)) As Double
+        Dim retCode As Core.RetCode = TA.SarExt(0, UBound(ohlc, 1), high, low, StartValue, OffsetOnReverse, AccelerationInitLong, AccelerationLong, AccelerationMaxLong, AccelerationInitShort, AccelerationShort, AccelerationMaxShort, outBegIdx, outNBElement, outReal)
 
         Array.Reverse(outReal)
         Return outReal
@@ -259,18 +259,18 @@ Partial Public Class TechnicalIndicatorFunctions
     ''' </summary>
     Public Shared Function SAR1(ByVal Data As Object, ByVal Acceleration As Double, ByVal Maximum As Double)
 
-        Dim headerRow_ As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
+        Dim ohlc As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
 
         Dim i As Integer
         Dim high() As Double
-        ReDim high(0 To headerRow_.GetUpperBound(0))
-        For i = 0 To UBound(headerRow_, 1)
-            high(i) = headerRow_(i, 0)
+        ReDim high(0 To ohlc.GetUpperBound(0))
+        For i = 0 To UBound(ohlc, 1)
+            high(i) = ohlc(i, 0)
         Next i
         Dim low() As Double
-        ReDim low(0 To headerRow_.GetUpperBound(0))
-        For i = 0 To UBound(headerRow_, 1)
-            low(i) = headerRow_(i, 1)
+        ReDim low(0 To ohlc.GetUpperBound(0))
+        For i = 0 To UBound(ohlc, 1)
+            low(i) = ohlc(i, 1)
         Next i
 
         Array.Reverse(high)
@@ -287,8 +287,8 @@ Partial Public Class TechnicalIndicatorFunctions
 
         ' The lookback is computed from the same acceleration and maximum values that are passed
         ' to Sar.
-        Dim outReal(0 To UBound(headerRow_, 1) - TA.SarLookback(Acceleration, Maximum)) As Double
-        Dim retCode As Core.RetCode = TA.Sar(0, UBound(headerRow_, 1), high, low, Acceleration, Maximum, outBegIdx, outNBElement, outReal)
+        Dim outReal(0 To UBound(ohlc, 1) - TA.SarLookback(Acceleration, Maximum)) As Double
+        Dim retCode As Core.RetCode = TA.Sar(0, UBound(ohlc, 1), high, low, Acceleration, Maximum, outBegIdx, outNBElement, outReal)
 
         Array.Reverse(outReal)
         Return outReal
@@ -299,23 +299,23 @@ Partial Public Class TechnicalIndicatorFunctions
     ''' </summary>
     Public Shared Function stochfast(ByVal Data As Object, ByVal FastKPeriod As Integer, ByVal FastDPeriod As Integer, ByVal FastDMAType As Integer)
 
-        Dim headerRow_ As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
+        Dim ohlc As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
 
         Dim i As Integer
         Dim high() As Double
-        ReDim high(0 To headerRow_.GetUpperBound(0))
-        For i = 0 To UBound(headerRow_, 1)
-            high(i) = headerRow_(i, 0)
+        ReDim high(0 To ohlc.GetUpperBound(0))
+        For i = 0 To UBound(ohlc, 1)
+            high(i) = ohlc(i, 0)
         Next i
         Dim low() As Double
-        ReDim low(0 To headerRow_.GetUpperBound(0))
-        For i = 0 To UBound(headerRow_, 1)
-            low(i) = headerRow_(i, 1)
+        ReDim low(0 To ohlc.GetUpperBound(0))
+        For i = 0 To UBound(ohlc, 1)
+            low(i) = ohlc(i, 1)
         Next i
         Dim close() As Double
-        ReDim close(0 To headerRow_.GetUpperBound(0))
-        For i = 0 To UBound(headerRow_, 1)
-            close(i) = headerRow_(i, 2)
+        ReDim close(0 To ohlc.GetUpperBound(0))
+        For i = 0 To UBound(ohlc, 1)
+            close(i) = ohlc(i, 2)
         Next i
 
         Array.Reverse(close)
@@ -333,9 +333,9 @@ Partial Public Class TechnicalIndicatorFunctions
         Dim outBegIdx As Integer
         Dim outNBElement As Integer
         ' Both outputs share one lookback, so they have the same length and the same starting bar.
-        Dim outFastK(0 To UBound(headerRow_, 1) - TA.StochFLookback(FastKPeriod, FastDPeriod, FastDMAType)) As Double
-        Dim outFastD(0 To UBound(headerRow_, 1) - TA.StochFLookback(FastKPeriod, FastDPeriod, FastDMAType)) As Double
-        Dim retCode As Core.RetCode = TA.StochF(0, UBound(headerRow_, 1), high, low, close, FastKPeriod, FastDPeriod, FastDMAType, outBegIdx, outNBElement, outFastK, outFastD)
+        Dim outFastK(0 To UBound(ohlc, 1) - TA.StochFLookback(FastKPeriod, FastDPeriod, FastDMAType)) As Double
+        Dim outFastD(0 To UBound(ohlc, 1) - TA.StochFLookback(FastKPeriod, FastDPeriod, FastDMAType)) As Double
+        Dim retCode As Core.RetCode = TA.StochF(0, UBound(ohlc, 1), high, low, close, FastKPeriod, FastDPeriod, FastDMAType, outBegIdx, outNBElement, outFastK, outFastD)
 
         Array.Reverse(outFastK)
         Array.Reverse(outFastD)
@@ -344,12 +344,12 @@ Partial Public Class TechnicalIndicatorFunctions
     Public Shared Function StandardDeviation(ByVal data As Object, ByVal days As Integer, ByVal NbDev As Integer)
         ' The input is used as given, without conversion, and is accessed late-bound. It must be a
         ' two-dimensional array whose first column holds the values.
-        Dim headerRow_ As Object = data
+        Dim ohlc As Object = data
         Dim asset_data As Double()
-        ReDim asset_data(0 To headerRow_.GetUpperBound(0))
+        ReDim asset_data(0 To ohlc.GetUpperBound(0))
 
-        For i As Integer = 0 To UBound(headerRow_, 1)
-            asset_data(i) = headerRow_(i, 0)
+        For i As Integer = 0 To UBound(ohlc, 1)
+            asset_data(i) = ohlc(i, 0)
         Next i
 
         Array.Reverse(asset_data)
@@ -373,8 +373,8 @@ Partial Public Class TechnicalIndicatorFunctions
         Dim outNBElement As Integer
         ' The lookback depends on the period, so it must be computed after the default setting has
         ' been applied.
-        Dim StdDev(0 To UBound(headerRow_, 1) - TA.StdDevLookback(timePeriod, NbDev)) As Double
-        Dim retCode As Core.RetCode = TA.StdDev(0, UBound(headerRow_, 1), asset_data, timePeriod, NbDev, outBegIdx, outNBElement, StdDev)
+        Dim StdDev(0 To UBound(ohlc, 1) - TA.StdDevLookback(timePeriod, NbDev)) As Double
+        Dim retCode As Core.RetCode = TA.StdDev(0, UBound(ohlc, 1), asset_data, timePeriod, NbDev, outBegIdx, outNBElement, StdDev)
 
         Array.Reverse(StdDev)
 
@@ -384,12 +384,12 @@ Partial Public Class TechnicalIndicatorFunctions
     Public Shared Function Variance(ByVal data As Object, ByVal days As Integer, ByVal NbDev As Integer)
         ' The input is used as given and is accessed late-bound. It must be a two-dimensional
         ' array whose first column holds the values.
-        Dim headerRow_ As Object = data
+        Dim ohlc As Object = data
         Dim asset_data As Double()
-        ReDim asset_data(0 To headerRow_.GetUpperBound(0))
+        ReDim asset_data(0 To ohlc.GetUpperBound(0))
 
-        For i As Integer = 0 To UBound(headerRow_, 1)
-            asset_data(i) = headerRow_(i, 0)
+        For i As Integer = 0 To UBound(ohlc, 1)
+            asset_data(i) = ohlc(i, 0)
         Next i
 
         Array.Reverse(asset_data)
@@ -411,8 +411,8 @@ Partial Public Class TechnicalIndicatorFunctions
         Dim outNBElement As Integer
         ' The lookback depends on the period, so it must be computed after the default setting has
         ' been applied.
-        Dim VarianceV(0 To UBound(headerRow_, 1) - TA.VarianceLookback(timePeriod, NbDev)) As Double
-        Dim retCode As Core.RetCode = TA.Variance(0, UBound(headerRow_, 1), asset_data, timePeriod, NbDev, outBegIdx, outNBElement, VarianceV)
+        Dim VarianceV(0 To UBound(ohlc, 1) - TA.VarianceLookback(timePeriod, NbDev)) As Double
+        Dim retCode As Core.RetCode = TA.Variance(0, UBound(ohlc, 1), asset_data, timePeriod, NbDev, outBegIdx, outNBElement, VarianceV)
 
         Array.Reverse(VarianceV)
 
@@ -424,22 +424,22 @@ Partial Public Class TechnicalIndicatorFunctions
     ''' Columns 0, 1 and 2 are read as high, low and close.
     ''' </summary>
     Public Shared Function WillR(ByVal Data As Object, ByVal days As Integer)
-        Dim headerRow_ As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
+        Dim ohlc As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
         Dim i As Integer
         Dim high() As Double
-        ReDim high(0 To headerRow_.GetUpperBound(0))
-        For i = 0 To UBound(headerRow_, 1)
-            high(i) = headerRow_(i, 0)
+        ReDim high(0 To ohlc.GetUpperBound(0))
+        For i = 0 To UBound(ohlc, 1)
+            high(i) = ohlc(i, 0)
         Next i
         Dim low() As Double
-        ReDim low(0 To headerRow_.GetUpperBound(0))
-        For i = 0 To UBound(headerRow_, 1)
-            low(i) = headerRow_(i, 1)
+        ReDim low(0 To ohlc.GetUpperBound(0))
+        For i = 0 To UBound(ohlc, 1)
+            low(i) = ohlc(i, 1)
         Next i
         Dim close() As Double
-        ReDim close(0 To headerRow_.GetUpperBound(0))
-        For i = 0 To UBound(headerRow_, 1)
-            close(i) = headerRow_(i, 2)
+        ReDim close(0 To ohlc.GetUpperBound(0))
+        For i = 0 To UBound(ohlc, 1)
+            close(i) = ohlc(i, 2)
         Next i
 
         Array.Reverse(close)
@@ -458,8 +458,8 @@ Partial Public Class TechnicalIndicatorFunctions
 
         ' For example, 20 rows and the default period of 14 give a lookback of 13, so 7 values
         ' come back, one for each of the newest 7 rows.
-        Dim outReal(0 To UBound(headerRow_, 1) - TA.WillRLookback(timePeriod)) As Double
-        Dim retCode As Core.RetCode = TA.WillR(0, UBound(headerRow_, 1), high, low, close, timePeriod, outBegIdx, outNBElement, outReal)
+        Dim outReal(0 To UBound(ohlc, 1) - TA.WillRLookback(timePeriod)) As Double
+        Dim retCode As Core.RetCode = TA.WillR(0, UBound(ohlc, 1), high, low, close, timePeriod, outBegIdx, outNBElement, outReal)
         If retCode <> Core.RetCode.Success Then
             Throw New InvalidOperationException(retCode.ToString())
         End If
@@ -472,23 +472,23 @@ Partial Public Class TechnicalIndicatorFunctions
     ''' </summary>
     Public Shared Function UltimateOscillator(ByVal Data As Object, ByVal timePeriod As Integer, ByVal timePeriod1 As Integer, ByVal timePeriod2 As Integer)
 
-        Dim headerRow_ As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
+        Dim ohlc As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
 
         Dim i As Integer
         Dim high() As Double
-        ReDim high(0 To headerRow_.GetUpperBound(0))
-        For i = 0 To UBound(headerRow_, 1)
-            high(i) = headerRow_(i, 0)
+        ReDim high(0 To ohlc.GetUpperBound(0))
+        For i = 0 To UBound(ohlc, 1)
+            high(i) = ohlc(i, 0)
         Next i
         Dim low() As Double
-        ReDim low(0 To headerRow_.GetUpperBound(0))
-        For i = 0 To UBound(headerRow_, 1)
-            low(i) = headerRow_(i, 1)
+        ReDim low(0 To ohlc.GetUpperBound(0))
+        For i = 0 To UBound(ohlc, 1)
+            low(i) = ohlc(i, 1)
         Next i
         Dim close() As Double
-        ReDim close(0 To headerRow_.GetUpperBound(0))
-        For i = 0 To UBound(headerRow_, 1)
-            close(i) = headerRow_(i, 2)
+        ReDim close(0 To ohlc.GetUpperBound(0))
+        For i = 0 To UBound(ohlc, 1)
+            close(i) = ohlc(i, 2)
         Next i
 
         Array.Reverse(close)
@@ -510,8 +510,8 @@ Partial Public Class TechnicalIndicatorFunctions
 
         ' The lookback follows from the three periods that are passed to UltOsc. Only bars after
         ' it get a value.
-        Dim outReal(0 To UBound(headerRow_, 1) - TA.UltOscLookback(timePeriod, timePeriod1, timePeriod2)) As Double
-        Dim retCode As Core.RetCode = TA.UltOsc(0, UBound(headerRow_, 1), high, low, close, timePeriod, timePeriod1, timePeriod2, outBegIdx, outNBElement, outReal)
+        Dim outReal(0 To UBound(ohlc, 1) - TA.UltOscLookback(timePeriod, timePeriod1, timePeriod2)) As Double
+        Dim retCode As Core.RetCode = TA.UltOsc(0, UBound(ohlc, 1), high, low, close, timePeriod, timePeriod1, timePeriod2, outBegIdx, outNBElement, outReal)
 
         Array.Reverse(outReal)
         Return outReal

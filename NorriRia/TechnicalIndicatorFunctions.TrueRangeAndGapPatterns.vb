@@ -48,32 +48,32 @@ Partial Public Class TechnicalIndicatorFunctions
         Dim outNBElement As Integer
         Dim outInteger() As Integer
 
-        Dim j As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
+        Dim ohlc As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
 
         ' A separate one-dimensional array is built for each price field because the library takes
         ' one array per field. GetUpperBound(0) is the last row index, so each array gets one slot
         ' per row.
-        Dim tempOpen(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempOpen(Q) = j(Q, 0)
+        Dim tempOpen(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempOpen(Q) = ohlc(Q, 0)
         Next
         inOpen = tempOpen
 
-        Dim tempHigh(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempHigh(Q) = j(Q, 1)
+        Dim tempHigh(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempHigh(Q) = ohlc(Q, 1)
         Next
         inHigh = tempHigh
 
-        Dim tempLow(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempLow(Q) = j(Q, 2)
+        Dim tempLow(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempLow(Q) = ohlc(Q, 2)
         Next
         inLow = tempLow
 
-        Dim tempClose(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempClose(Q) = j(Q, 3)
+        Dim tempClose(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempClose(Q) = ohlc(Q, 3)
         Next
         inClose = tempClose
 
@@ -101,14 +101,14 @@ Partial Public Class TechnicalIndicatorFunctions
         ' flags. With exactly lookback rows the bound is -1 and the array is empty. With fewer
         ' rows the length would be negative, so the allocation throws before the library is
         ' called.
-        ReDim outInteger(Microsoft.VisualBasic.UBound(j) - TicTacTec.TA.Library.Core.CdlMatHoldLookback(penetration))
+        ReDim outInteger(Microsoft.VisualBasic.UBound(ohlc) - TicTacTec.TA.Library.Core.CdlMatHoldLookback(penetration))
 
         ' Passing startIdx 0 and endIdx at the last row asks for every row that can be computed.
         ' outBegIdx and outNBElement are not read because the array was already sized to rows
         ' minus lookback. The return code is kept but never read, so the function returns whatever
         ' the library left in the array, which is zeros from ReDim for any slot it did not write.
         res = TicTacTec.TA.Library.Core.CdlMatHold(startIdx:=0,
-                             endIdx:=UBound(j, 1),
+                             endIdx:=UBound(ohlc, 1),
                              inOpen:=inOpen,
                              inHigh:=inHigh,
                              inLow:=inLow,
@@ -141,23 +141,23 @@ Partial Public Class TechnicalIndicatorFunctions
         Dim inHigh() As Double
         Dim inLow() As Double
         Dim inClose() As Double
-        Dim j As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
+        Dim ohlc As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
         ' TRANGE, NATR and ATR read columns 0, 1 and 2 as high, low and close, and they never read
         ' an open column. This differs from the candle functions, which read high from column 1
         ' and close from column 3, so Data must be laid out to suit the function called.
-        Dim tempHigh(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempHigh(Q) = j(Q, 0)
+        Dim tempHigh(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempHigh(Q) = ohlc(Q, 0)
         Next
         inHigh = tempHigh
-        Dim tempLow(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempLow(Q) = j(Q, 1)
+        Dim tempLow(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempLow(Q) = ohlc(Q, 1)
         Next
         inLow = tempLow
-        Dim tempClose(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempClose(Q) = j(Q, 2)
+        Dim tempClose(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempClose(Q) = ohlc(Q, 2)
         Next
         inClose = tempClose
         'Reverse Array (End of Array is Beg)
@@ -169,10 +169,10 @@ Partial Public Class TechnicalIndicatorFunctions
         Dim outNBElement As Integer
         ' The oldest row has no earlier close to measure against, which is why the lookback is
         ' subtracted from the row count here.
-        Dim outReal(Microsoft.VisualBasic.UBound(j) - TicTacTec.TA.Library.Core.TrueRangeLookback()) As Double
+        Dim outReal(Microsoft.VisualBasic.UBound(ohlc) - TicTacTec.TA.Library.Core.TrueRangeLookback()) As Double
 
         retCode = TicTacTec.TA.Library.Core.TrueRange(startIdx:=0,
-                                                      endIdx:=UBound(j, 1),
+                                                      endIdx:=UBound(ohlc, 1),
                                                       inHigh:=inHigh,
                                                       inLow:=inLow,
                                                       inClose:=inClose,
@@ -198,23 +198,23 @@ Partial Public Class TechnicalIndicatorFunctions
         Dim inClose() As Double
         Dim daysa As Integer
 
-        Dim j As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
+        Dim ohlc As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
 
-        Dim tempHigh(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempHigh(Q) = j(Q, 0)
+        Dim tempHigh(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempHigh(Q) = ohlc(Q, 0)
         Next
         inHigh = tempHigh
 
-        Dim tempLow(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempLow(Q) = j(Q, 1)
+        Dim tempLow(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempLow(Q) = ohlc(Q, 1)
         Next
         inLow = tempLow
 
-        Dim tempClose(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempClose(Q) = j(Q, 2)
+        Dim tempClose(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempClose(Q) = ohlc(Q, 2)
         Next
         inClose = tempClose
 
@@ -237,10 +237,10 @@ Partial Public Class TechnicalIndicatorFunctions
         Dim outNBElement As Integer
         ' With 20 rows and a lookback of 14, the bound is 5 and the array holds 6 values. Any row
         ' count smaller than the lookback throws here.
-        Dim outReal(Microsoft.VisualBasic.UBound(j) - TicTacTec.TA.Library.Core.NatrLookback(daysa)) As Double
+        Dim outReal(Microsoft.VisualBasic.UBound(ohlc) - TicTacTec.TA.Library.Core.NatrLookback(daysa)) As Double
 
         retCode = TicTacTec.TA.Library.Core.Natr(startIdx:=0,
-                             endIdx:=UBound(j, 1),
+                             endIdx:=UBound(ohlc, 1),
                              inHigh:=inHigh,
                              inLow:=inLow,
                              inClose:=inClose,
@@ -271,23 +271,23 @@ Partial Public Class TechnicalIndicatorFunctions
         Dim inClose() As Double
         Dim daysa As Integer
 
-        Dim j As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
+        Dim ohlc As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
 
-        Dim tempHigh(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempHigh(Q) = j(Q, 0)
+        Dim tempHigh(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempHigh(Q) = ohlc(Q, 0)
         Next
         inHigh = tempHigh
 
-        Dim tempLow(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempLow(Q) = j(Q, 1)
+        Dim tempLow(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempLow(Q) = ohlc(Q, 1)
         Next
         inLow = tempLow
 
-        Dim tempClose(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempClose(Q) = j(Q, 2)
+        Dim tempClose(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempClose(Q) = ohlc(Q, 2)
         Next
         inClose = tempClose
 
@@ -310,10 +310,10 @@ Partial Public Class TechnicalIndicatorFunctions
         Dim outNBElement As Integer
         ' The array holds rows minus lookback values, so a period close to the row count leaves
         ' only a few values, and a period larger than the row count throws.
-        Dim outReal(Microsoft.VisualBasic.UBound(j) - TicTacTec.TA.Library.Core.AtrLookback(daysa)) As Double
+        Dim outReal(Microsoft.VisualBasic.UBound(ohlc) - TicTacTec.TA.Library.Core.AtrLookback(daysa)) As Double
 
         retCode = TicTacTec.TA.Library.Core.Atr(startIdx:=0,
-                             endIdx:=UBound(j, 1),
+                             endIdx:=UBound(ohlc, 1),
                              inHigh:=inHigh,
                              inLow:=inLow,
                              inClose:=inClose,
@@ -351,29 +351,29 @@ Partial Public Class TechnicalIndicatorFunctions
         Dim inLow() As Double
         Dim inClose() As Double
 
-        Dim j As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
+        Dim ohlc As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
 
-        Dim tempOpen(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempOpen(Q) = j(Q, 0)
+        Dim tempOpen(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempOpen(Q) = ohlc(Q, 0)
         Next
         inOpen = tempOpen
 
-        Dim tempHigh(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempHigh(Q) = j(Q, 1)
+        Dim tempHigh(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempHigh(Q) = ohlc(Q, 1)
         Next
         inHigh = tempHigh
 
-        Dim tempLow(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempLow(Q) = j(Q, 2)
+        Dim tempLow(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempLow(Q) = ohlc(Q, 2)
         Next
         inLow = tempLow
 
-        Dim tempClose(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempClose(Q) = j(Q, 3)
+        Dim tempClose(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempClose(Q) = ohlc(Q, 3)
         Next
         inClose = tempClose
 
@@ -383,13 +383,13 @@ Partial Public Class TechnicalIndicatorFunctions
         Array.Reverse(inHigh)
         Array.Reverse(inLow)
 
-        ReDim outInteger(Microsoft.VisualBasic.UBound(j) - TicTacTec.TA.Library.Core.CdlXSideGap3MethodsLookback)
+        ReDim outInteger(Microsoft.VisualBasic.UBound(ohlc) - TicTacTec.TA.Library.Core.CdlXSideGap3MethodsLookback)
 
         Dim outBegIdx As Integer
         Dim outNBElement As Integer
 
         res = TicTacTec.TA.Library.Core.CdlXSideGap3Methods(startIdx:=0,
-                             endIdx:=UBound(j, 1),
+                             endIdx:=UBound(ohlc, 1),
                              inOpen:=inOpen,
                              inHigh:=inHigh,
                              inLow:=inLow,
@@ -423,29 +423,29 @@ Partial Public Class TechnicalIndicatorFunctions
         Dim inLow() As Double
         Dim inClose() As Double
 
-        Dim j As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
+        Dim ohlc As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
 
-        Dim tempOpen(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempOpen(Q) = j(Q, 0)
+        Dim tempOpen(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempOpen(Q) = ohlc(Q, 0)
         Next
         inOpen = tempOpen
 
-        Dim tempHigh(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempHigh(Q) = j(Q, 1)
+        Dim tempHigh(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempHigh(Q) = ohlc(Q, 1)
         Next
         inHigh = tempHigh
 
-        Dim tempLow(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempLow(Q) = j(Q, 2)
+        Dim tempLow(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempLow(Q) = ohlc(Q, 2)
         Next
         inLow = tempLow
 
-        Dim tempClose(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempClose(Q) = j(Q, 3)
+        Dim tempClose(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempClose(Q) = ohlc(Q, 3)
         Next
         inClose = tempClose
 
@@ -457,13 +457,13 @@ Partial Public Class TechnicalIndicatorFunctions
 
         ' The lookback is called without arguments, so the result length depends only on the row
         ' count.
-        ReDim outInteger(Microsoft.VisualBasic.UBound(j) - TicTacTec.TA.Library.Core.CdlUpsideGap2CrowsLookback)
+        ReDim outInteger(Microsoft.VisualBasic.UBound(ohlc) - TicTacTec.TA.Library.Core.CdlUpsideGap2CrowsLookback)
 
         Dim outBegIdx As Integer
         Dim outNBElement As Integer
 
         res = TicTacTec.TA.Library.Core.CdlUpsideGap2Crows(startIdx:=0,
-                             endIdx:=UBound(j, 1),
+                             endIdx:=UBound(ohlc, 1),
                              inOpen:=inOpen,
                              inHigh:=inHigh,
                              inLow:=inLow,
@@ -496,29 +496,29 @@ Partial Public Class TechnicalIndicatorFunctions
         Dim inLow() As Double
         Dim inClose() As Double
 
-        Dim j As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
+        Dim ohlc As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
 
-        Dim tempOpen(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempOpen(Q) = j(Q, 0)
+        Dim tempOpen(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempOpen(Q) = ohlc(Q, 0)
         Next
         inOpen = tempOpen
 
-        Dim tempHigh(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempHigh(Q) = j(Q, 1)
+        Dim tempHigh(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempHigh(Q) = ohlc(Q, 1)
         Next
         inHigh = tempHigh
 
-        Dim tempLow(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempLow(Q) = j(Q, 2)
+        Dim tempLow(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempLow(Q) = ohlc(Q, 2)
         Next
         inLow = tempLow
 
-        Dim tempClose(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempClose(Q) = j(Q, 3)
+        Dim tempClose(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempClose(Q) = ohlc(Q, 3)
         Next
         inClose = tempClose
 
@@ -528,13 +528,13 @@ Partial Public Class TechnicalIndicatorFunctions
         Array.Reverse(inHigh)
         Array.Reverse(inLow)
 
-        ReDim outInteger(Microsoft.VisualBasic.UBound(j) - TicTacTec.TA.Library.Core.CdlStalledPatternLookback)
+        ReDim outInteger(Microsoft.VisualBasic.UBound(ohlc) - TicTacTec.TA.Library.Core.CdlStalledPatternLookback)
 
         Dim outBegIdx As Integer
         Dim outNBElement As Integer
 
         res = TicTacTec.TA.Library.Core.CdlStalledPattern(startIdx:=0,
-                             endIdx:=UBound(j, 1),
+                             endIdx:=UBound(ohlc, 1),
                              inOpen:=inOpen,
                              inHigh:=inHigh,
                              inLow:=inLow,
@@ -566,29 +566,29 @@ Partial Public Class TechnicalIndicatorFunctions
         Dim inLow() As Double
         Dim inClose() As Double
 
-        Dim j As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
+        Dim ohlc As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
 
-        Dim tempOpen(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempOpen(Q) = j(Q, 0)
+        Dim tempOpen(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempOpen(Q) = ohlc(Q, 0)
         Next
         inOpen = tempOpen
 
-        Dim tempHigh(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempHigh(Q) = j(Q, 1)
+        Dim tempHigh(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempHigh(Q) = ohlc(Q, 1)
         Next
         inHigh = tempHigh
 
-        Dim tempLow(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempLow(Q) = j(Q, 2)
+        Dim tempLow(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempLow(Q) = ohlc(Q, 2)
         Next
         inLow = tempLow
 
-        Dim tempClose(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempClose(Q) = j(Q, 3)
+        Dim tempClose(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempClose(Q) = ohlc(Q, 3)
         Next
         inClose = tempClose
 
@@ -598,13 +598,13 @@ Partial Public Class TechnicalIndicatorFunctions
         Array.Reverse(inHigh)
         Array.Reverse(inLow)
 
-        ReDim outInteger(Microsoft.VisualBasic.UBound(j) - TicTacTec.TA.Library.Core.CdlUnique3RiverLookback)
+        ReDim outInteger(Microsoft.VisualBasic.UBound(ohlc) - TicTacTec.TA.Library.Core.CdlUnique3RiverLookback)
 
         Dim outBegIdx As Integer
         Dim outNBElement As Integer
 
         res = TicTacTec.TA.Library.Core.CdlUnique3River(startIdx:=0,
-                             endIdx:=UBound(j, 1),
+                             endIdx:=UBound(ohlc, 1),
                              inOpen:=inOpen,
                              inHigh:=inHigh,
                              inLow:=inLow,
@@ -637,29 +637,29 @@ Partial Public Class TechnicalIndicatorFunctions
         Dim inLow() As Double
         Dim inClose() As Double
 
-        Dim j As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
+        Dim ohlc As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
 
-        Dim tempOpen(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempOpen(Q) = j(Q, 0)
+        Dim tempOpen(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempOpen(Q) = ohlc(Q, 0)
         Next
         inOpen = tempOpen
 
-        Dim tempHigh(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempHigh(Q) = j(Q, 1)
+        Dim tempHigh(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempHigh(Q) = ohlc(Q, 1)
         Next
         inHigh = tempHigh
 
-        Dim tempLow(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempLow(Q) = j(Q, 2)
+        Dim tempLow(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempLow(Q) = ohlc(Q, 2)
         Next
         inLow = tempLow
 
-        Dim tempClose(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempClose(Q) = j(Q, 3)
+        Dim tempClose(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempClose(Q) = ohlc(Q, 3)
         Next
         inClose = tempClose
 
@@ -669,13 +669,13 @@ Partial Public Class TechnicalIndicatorFunctions
         Array.Reverse(inHigh)
         Array.Reverse(inLow)
 
-        ReDim outInteger(Microsoft.VisualBasic.UBound(j) - TicTacTec.TA.Library.Core.CdlTristarLookback)
+        ReDim outInteger(Microsoft.VisualBasic.UBound(ohlc) - TicTacTec.TA.Library.Core.CdlTristarLookback)
 
         Dim outBegIdx As Integer
         Dim outNBElement As Integer
 
         res = TicTacTec.TA.Library.Core.CdlTristar(startIdx:=0,
-                             endIdx:=UBound(j, 1),
+                             endIdx:=UBound(ohlc, 1),
                              inOpen:=inOpen,
                              inHigh:=inHigh,
                              inLow:=inLow,
@@ -709,29 +709,29 @@ Partial Public Class TechnicalIndicatorFunctions
         Dim inLow() As Double
         Dim inClose() As Double
 
-        Dim j As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
+        Dim ohlc As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
 
-        Dim tempOpen(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempOpen(Q) = j(Q, 0)
+        Dim tempOpen(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempOpen(Q) = ohlc(Q, 0)
         Next
         inOpen = tempOpen
 
-        Dim tempHigh(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempHigh(Q) = j(Q, 1)
+        Dim tempHigh(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempHigh(Q) = ohlc(Q, 1)
         Next
         inHigh = tempHigh
 
-        Dim tempLow(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempLow(Q) = j(Q, 2)
+        Dim tempLow(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempLow(Q) = ohlc(Q, 2)
         Next
         inLow = tempLow
 
-        Dim tempClose(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempClose(Q) = j(Q, 3)
+        Dim tempClose(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempClose(Q) = ohlc(Q, 3)
         Next
         inClose = tempClose
 
@@ -741,13 +741,13 @@ Partial Public Class TechnicalIndicatorFunctions
         Array.Reverse(inHigh)
         Array.Reverse(inLow)
 
-        ReDim outInteger(Microsoft.VisualBasic.UBound(j) - TicTacTec.TA.Library.Core.CdlThrustingLookback)
+        ReDim outInteger(Microsoft.VisualBasic.UBound(ohlc) - TicTacTec.TA.Library.Core.CdlThrustingLookback)
 
         Dim outBegIdx As Integer
         Dim outNBElement As Integer
 
         res = TicTacTec.TA.Library.Core.CdlThrusting(startIdx:=0,
-                             endIdx:=UBound(j, 1),
+                             endIdx:=UBound(ohlc, 1),
                              inOpen:=inOpen,
                              inHigh:=inHigh,
                              inLow:=inLow,
@@ -779,29 +779,29 @@ Partial Public Class TechnicalIndicatorFunctions
         Dim inLow() As Double
         Dim inClose() As Double
 
-        Dim j As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
+        Dim ohlc As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
 
-        Dim tempOpen(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempOpen(Q) = j(Q, 0)
+        Dim tempOpen(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempOpen(Q) = ohlc(Q, 0)
         Next
         inOpen = tempOpen
 
-        Dim tempHigh(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempHigh(Q) = j(Q, 1)
+        Dim tempHigh(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempHigh(Q) = ohlc(Q, 1)
         Next
         inHigh = tempHigh
 
-        Dim tempLow(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempLow(Q) = j(Q, 2)
+        Dim tempLow(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempLow(Q) = ohlc(Q, 2)
         Next
         inLow = tempLow
 
-        Dim tempClose(j.GetUpperBound(0)) As Double
-        For Q As Integer = 0 To UBound(j, 1)
-            tempClose(Q) = j(Q, 3)
+        Dim tempClose(ohlc.GetUpperBound(0)) As Double
+        For Q As Integer = 0 To UBound(ohlc, 1)
+            tempClose(Q) = ohlc(Q, 3)
         Next
         inClose = tempClose
 
@@ -811,13 +811,13 @@ Partial Public Class TechnicalIndicatorFunctions
         Array.Reverse(inHigh)
         Array.Reverse(inLow)
 
-        ReDim outInteger(Microsoft.VisualBasic.UBound(j) - TicTacTec.TA.Library.Core.CdlTasukiGapLookback)
+        ReDim outInteger(Microsoft.VisualBasic.UBound(ohlc) - TicTacTec.TA.Library.Core.CdlTasukiGapLookback)
 
         Dim outBegIdx As Integer
         Dim outNBElement As Integer
 
         res = TicTacTec.TA.Library.Core.CdlTasukiGap(startIdx:=0,
-                             endIdx:=UBound(j, 1),
+                             endIdx:=UBound(ohlc, 1),
                              inOpen:=inOpen,
                              inHigh:=inHigh,
                              inLow:=inLow,
