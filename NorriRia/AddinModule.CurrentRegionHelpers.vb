@@ -180,13 +180,13 @@ Partial Public Class AddinModule
     End Function
 
     ''' <summary>
-    ''' Header row of the current region: each selected cell's End(xlUp) row, where -4162 is xlUp.
+    ''' Header row of the current region: each selected cell's End(xlUp) row.
     ''' Throws on an empty selection, since L.Max has no value.
     ''' </summary>
     Public Function StartRowCR() As Integer
         Dim L As New List(Of Integer)
         For Each a In ExcelApp.Selection
-            L.Add(a.end(-4162).row)
+            L.Add(a.end(Excel.XlDirection.xlUp).row)
         Next
 
         Dim IsSameRow As Boolean = True
@@ -204,7 +204,7 @@ Partial Public Class AddinModule
             ' one row lower and returns the top of the block above the selection.
             If L(0) = 1 Then
                 If ExcelApp.WorksheetFunction.IsNonText(ExcelApp.ActiveSheet.cells(L(0), ExcelApp.Selection.column).offset(1, 0)) Then
-                    Return ExcelApp.Selection.offset(1, 0).end(-4162).row
+                    Return ExcelApp.Selection.offset(1, 0).end(Excel.XlDirection.xlUp).row
                 End If
 
             End If

@@ -42,8 +42,8 @@ Partial Public Class AddinModule
             ' CurrentRegion is the block of contiguous filled cells around A1, so the formatting
             ' stops at the first fully blank row or column.
             With ExcelApp.Range("A1").CurrentRegion
-                .HorizontalAlignment = -4108 'center
-                .HorizontalAlignment = -4108
+                .HorizontalAlignment = XlHAlign.xlHAlignCenter
+                .HorizontalAlignment = XlHAlign.xlHAlignCenter
             End With
             With ExcelApp.Range("A1").CurrentRegion.Borders(XlBordersIndex.xlInsideVertical)
                 .LineStyle = XlLineStyle.xlContinuous

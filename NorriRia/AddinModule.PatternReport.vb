@@ -344,8 +344,8 @@ Partial Public Class AddinModule
             ' The net result for the header row is centred horizontally and vertically with
             ' wrapping on.
             With oTableRange.Rows(1)
-                .HorizontalAlignment = -4108
-                .VerticalAlignment = -4108
+                .HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
+                .VerticalAlignment = Excel.XlVAlign.xlVAlignCenter
                 .WrapText = True
                 .Orientation = 0
                 .AddIndent = False
@@ -356,8 +356,8 @@ Partial Public Class AddinModule
             End With
 
             With oTableRange.Rows(1)
-                .HorizontalAlignment = -4108
-                .VerticalAlignment = -4107
+                .HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
+                .VerticalAlignment = Excel.XlVAlign.xlVAlignBottom
                 .WrapText = False
                 .Orientation = 0
                 .AddIndent = False
@@ -368,8 +368,8 @@ Partial Public Class AddinModule
             End With
 
             With oTableRange.Rows(1)
-                .HorizontalAlignment = -4108
-                .VerticalAlignment = -4108
+                .HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
+                .VerticalAlignment = Excel.XlVAlign.xlVAlignCenter
                 .WrapText = False
                 .Orientation = 0
                 .AddIndent = False
@@ -381,7 +381,7 @@ Partial Public Class AddinModule
 
             With oTableRange.Rows(1)
                 .HorizontalAlignment = -4131
-                .VerticalAlignment = -4108
+                .VerticalAlignment = Excel.XlVAlign.xlVAlignCenter
                 .WrapText = False
                 .Orientation = 0
                 .AddIndent = False
@@ -394,8 +394,8 @@ Partial Public Class AddinModule
             oTableRange.Rows(1).WrapText = True 'for multiline text
 
             With oTableRange.Rows(1)
-                .HorizontalAlignment = -4108
-                .VerticalAlignment = -4108
+                .HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
+                .VerticalAlignment = Excel.XlVAlign.xlVAlignCenter
             End With
 
 

@@ -147,42 +147,40 @@ Partial Public Class AddinModule
             ' CurrentRegion is the block around myrange bounded by empty rows and columns. All
             ' later formatting applies to that block.
             With myrange.CurrentRegion
-                .HorizontalAlignment = -4108     'centers all text
+                .HorizontalAlignment = XlHAlign.xlHAlignCenter     'centers all text
             End With
 
-            ' Border indexes 11 and 12 are the inside vertical and horizontal lines (thin).
-            ' Indexes 7 to 10 are the left, top, bottom and right edges (medium).
-            With myrange.CurrentRegion.Borders(11)
+            With myrange.CurrentRegion.Borders(XlBordersIndex.xlInsideVertical)
                 .LineStyle = Microsoft.Office.Interop.Excel.XlLineStyle.xlContinuous
                 .Weight = Microsoft.Office.Interop.Excel.XlBorderWeight.xlThin
             End With
 
-            With myrange.CurrentRegion.Borders(12)
+            With myrange.CurrentRegion.Borders(XlBordersIndex.xlInsideHorizontal)
                 .LineStyle = Microsoft.Office.Interop.Excel.XlLineStyle.xlContinuous
                 .Weight = Microsoft.Office.Interop.Excel.XlBorderWeight.xlThin
             End With
 
-            With myrange.CurrentRegion.Borders(7)
+            With myrange.CurrentRegion.Borders(XlBordersIndex.xlEdgeLeft)
                 .LineStyle = Microsoft.Office.Interop.Excel.XlLineStyle.xlContinuous                'line is left border
                 .Weight = Microsoft.Office.Interop.Excel.XlBorderWeight.xlMedium
             End With
 
-            With myrange.CurrentRegion.Borders(7)
+            With myrange.CurrentRegion.Borders(XlBordersIndex.xlEdgeLeft)
                 .LineStyle = Microsoft.Office.Interop.Excel.XlLineStyle.xlContinuous                'line is left border
                 .Weight = Microsoft.Office.Interop.Excel.XlBorderWeight.xlMedium
             End With
 
-            With myrange.CurrentRegion.Borders(10)
+            With myrange.CurrentRegion.Borders(XlBordersIndex.xlEdgeRight)
                 .LineStyle = Microsoft.Office.Interop.Excel.XlLineStyle.xlContinuous
                 .Weight = Microsoft.Office.Interop.Excel.XlBorderWeight.xlMedium
             End With
 
-            With myrange.CurrentRegion.Borders(8)
+            With myrange.CurrentRegion.Borders(XlBordersIndex.xlEdgeTop)
                 .LineStyle = Microsoft.Office.Interop.Excel.XlLineStyle.xlContinuous
                 .Weight = Microsoft.Office.Interop.Excel.XlBorderWeight.xlMedium
             End With
 
-            With myrange.CurrentRegion.Borders(9)
+            With myrange.CurrentRegion.Borders(XlBordersIndex.xlEdgeBottom)
                 .LineStyle = Microsoft.Office.Interop.Excel.XlLineStyle.xlContinuous
                 .Weight = Microsoft.Office.Interop.Excel.XlBorderWeight.xlMedium
             End With
@@ -225,7 +223,7 @@ Partial Public Class AddinModule
 
             ' Searching left from XFD1, the last sheet column, finds the rightmost filled header
             ' cell even when row 1 has gaps. An empty row 1 gives 1.
-            Dim LastColumn As Integer = ExcelApp.ActiveWorkbook.ActiveSheet.Range("XFD1").end(-4159).column
+            Dim LastColumn As Integer = ExcelApp.ActiveWorkbook.ActiveSheet.Range("XFD1").end(XlDirection.xlToLeft).column
 
             ExcelApp.ActiveWorkbook.ActiveSheet.Range("a1").EntireColumn.Resize(, LastColumn).AutoFit()
             Dim LastColumnX As Integer
@@ -238,40 +236,40 @@ Partial Public Class AddinModule
                 End If
             Next
             With ExcelApp.Range("A1").CurrentRegion
-                .HorizontalAlignment = -4108     'centers all text
+                .HorizontalAlignment = XlHAlign.xlHAlignCenter     'centers all text
             End With
 
-            With ExcelApp.Range("A1").CurrentRegion.Borders(11)
+            With ExcelApp.Range("A1").CurrentRegion.Borders(XlBordersIndex.xlInsideVertical)
                 .LineStyle = Microsoft.Office.Interop.Excel.XlLineStyle.xlContinuous
                 .Weight = Microsoft.Office.Interop.Excel.XlBorderWeight.xlThin
             End With
 
-            With ExcelApp.Range("A1").CurrentRegion.Borders(12)
+            With ExcelApp.Range("A1").CurrentRegion.Borders(XlBordersIndex.xlInsideHorizontal)
                 .LineStyle = Microsoft.Office.Interop.Excel.XlLineStyle.xlContinuous
                 .Weight = Microsoft.Office.Interop.Excel.XlBorderWeight.xlThin
             End With
 
-            With ExcelApp.Range("A1").CurrentRegion.Borders(7)
+            With ExcelApp.Range("A1").CurrentRegion.Borders(XlBordersIndex.xlEdgeLeft)
                 .LineStyle = Microsoft.Office.Interop.Excel.XlLineStyle.xlContinuous                'line is left border
                 .Weight = Microsoft.Office.Interop.Excel.XlBorderWeight.xlMedium
             End With
 
-            With ExcelApp.Range("A1").CurrentRegion.Borders(7)
+            With ExcelApp.Range("A1").CurrentRegion.Borders(XlBordersIndex.xlEdgeLeft)
                 .LineStyle = Microsoft.Office.Interop.Excel.XlLineStyle.xlContinuous                'line is left border
                 .Weight = Microsoft.Office.Interop.Excel.XlBorderWeight.xlMedium
             End With
 
-            With ExcelApp.Range("A1").CurrentRegion.Borders(10)
+            With ExcelApp.Range("A1").CurrentRegion.Borders(XlBordersIndex.xlEdgeRight)
                 .LineStyle = Microsoft.Office.Interop.Excel.XlLineStyle.xlContinuous
                 .Weight = Microsoft.Office.Interop.Excel.XlBorderWeight.xlMedium
             End With
 
-            With ExcelApp.Range("A1").CurrentRegion.Borders(8)
+            With ExcelApp.Range("A1").CurrentRegion.Borders(XlBordersIndex.xlEdgeTop)
                 .LineStyle = Microsoft.Office.Interop.Excel.XlLineStyle.xlContinuous
                 .Weight = Microsoft.Office.Interop.Excel.XlBorderWeight.xlMedium
             End With
 
-            With ExcelApp.Range("A1").CurrentRegion.Borders(9)
+            With ExcelApp.Range("A1").CurrentRegion.Borders(XlBordersIndex.xlEdgeBottom)
                 .LineStyle = Microsoft.Office.Interop.Excel.XlLineStyle.xlContinuous
                 .Weight = Microsoft.Office.Interop.Excel.XlBorderWeight.xlMedium
             End With
@@ -332,7 +330,7 @@ Partial Public Class AddinModule
             ' This splits comma-separated text in column A into adjacent columns starting at A1.
             ' LastColumn is read afterwards so it counts the split columns.
             ExcelApp.ActiveWorkbook.ActiveSheet.columns(1).TextToColumns(destination:=ExcelApp.ActiveWorkbook.ActiveSheet.Range("A1"), dataType:=Excel.XlTextParsingType.xlDelimited, comma:=True)
-            Dim LastColumn As Integer = ExcelApp.ActiveWorkbook.ActiveSheet.Range("XFD1").end(-4159).column
+            Dim LastColumn As Integer = ExcelApp.ActiveWorkbook.ActiveSheet.Range("XFD1").end(XlDirection.xlToLeft).column
 
 
             ExcelApp.ActiveWorkbook.ActiveSheet.Range("a1").EntireColumn.Resize(, LastColumn).AutoFit()

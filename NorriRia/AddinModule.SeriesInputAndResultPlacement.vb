@@ -163,7 +163,7 @@ Partial Public Class AddinModule
             With .Borders(Excel.XlBordersIndex.xlEdgeBottom)
                 .LineStyle = Excel.XlLineStyle.xlContinuous
                 .ColorIndex = 0
-                .Weight = 2
+                .Weight = Excel.XlBorderWeight.xlThin
             End With
             .Borders(Excel.XlBordersIndex.xlEdgeRight).LineStyle = Excel.XlLineStyle.xlLineStyleNone
             .Borders(Excel.XlBordersIndex.xlInsideVertical).LineStyle = Excel.XlLineStyle.xlLineStyleNone
