@@ -161,8 +161,8 @@ Partial Public Class AddinModule
         ' Old conditional formats are removed so repeated runs do not stack extra data bars on the
         ' same cells.
         oTableRange.FormatConditions.Delete()
-        ' -4131 is xlLeft. The header row is re-aligned further down.
-        oTableRange.HorizontalAlignment = -4131
+        ' The header row is re-aligned further down.
+        oTableRange.HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
         ' AutoFit only ends up affecting column 1, because columns 2 to 7 get a fixed width later.
         oTableRange.Columns.AutoFit()
 
@@ -192,8 +192,7 @@ Partial Public Class AddinModule
                             .TintAndShade = 0
                         End With
                         .BarFillType = 1
-                        ' -5002 is xlContext.
-                        .Direction = -5002
+                        .Direction = Excel.Constants.xlContext
                         With .NegativeBarFormat
                             .ColorType = 0
                         End With
@@ -235,7 +234,7 @@ Partial Public Class AddinModule
                             .TintAndShade = 0
                         End With
                         .BarFillType = 1
-                        .Direction = -5002
+                        .Direction = Excel.Constants.xlContext
                         With .NegativeBarFormat
                             .ColorType = 0
                         End With
@@ -274,7 +273,7 @@ Partial Public Class AddinModule
                             .TintAndShade = 0
                         End With
                         .BarFillType = 1
-                        .Direction = -5002
+                        .Direction = Excel.Constants.xlContext
                         With .NegativeBarFormat
                             .ColorType = 0
                         End With
@@ -351,7 +350,7 @@ Partial Public Class AddinModule
                 .AddIndent = False
                 .IndentLevel = 0
                 .ShrinkToFit = False
-                .ReadingOrder = -5002
+                .ReadingOrder = Excel.Constants.xlContext
                 .MergeCells = False
             End With
 
@@ -363,7 +362,7 @@ Partial Public Class AddinModule
                 .AddIndent = False
                 .IndentLevel = 0
                 .ShrinkToFit = False
-                .ReadingOrder = -5002
+                .ReadingOrder = Excel.Constants.xlContext
                 .MergeCells = False
             End With
 
@@ -375,19 +374,19 @@ Partial Public Class AddinModule
                 .AddIndent = False
                 .IndentLevel = 0
                 .ShrinkToFit = False
-                .ReadingOrder = -5002
+                .ReadingOrder = Excel.Constants.xlContext
                 .MergeCells = False
             End With
 
             With oTableRange.Rows(1)
-                .HorizontalAlignment = -4131
+                .HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
                 .VerticalAlignment = Excel.XlVAlign.xlVAlignCenter
                 .WrapText = False
                 .Orientation = 0
                 .AddIndent = False
                 .IndentLevel = 0
                 .ShrinkToFit = False
-                .ReadingOrder = -5002
+                .ReadingOrder = Excel.Constants.xlContext
                 .MergeCells = False
             End With
 

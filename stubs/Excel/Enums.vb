@@ -12,6 +12,7 @@ Namespace Microsoft.Office.Interop.Excel
         xlSolid = 1
         xlCenter = -4108
         xlNone = -4142
+        xlContext = -5002
     End Enum
 
     Public Enum XlLineStyle
@@ -104,6 +105,7 @@ Namespace Microsoft.Office.Interop.Excel
     Public Enum XlHAlign
         xlHAlignGeneral = 1
         xlHAlignCenter = -4108
+        xlHAlignLeft = -4131
     End Enum
 
     Public Enum XlVAlign
