@@ -495,11 +495,9 @@ Public Class ChatgptTaskPane
 
                 For col As Integer = 1 To maxCols
                     Dim cellValue = dataTable.Cells(row, col).Value2
-                    ' Quotes are doubled here, and then EscapeJsString adds its own escapes on
-                    ' top.
-                    Dim cellText As String = If(cellValue IsNot Nothing, cellValue.ToString().Replace("""", """"""), "")
+                    Dim cellText As String = If(cellValue IsNot Nothing, cellValue.ToString(), "")
 
-                    jsonBuilder.Append($"""{EscapeJsString(cellText)}""")
+                    jsonBuilder.Append(JsonConvert.ToString(cellText))
 
                     If col < Math.Min(colCount, maxCols) Then
                         jsonBuilder.Append(",")
@@ -520,7 +518,7 @@ Public Class ChatgptTaskPane
             Return jsonBuilder.ToString()
         Catch ex As Exception
             LogMessageToUI($"Error getting whole sheet data: {ex.Message}", "Error")
-            Return $"{{""error"": ""Failed to get whole sheet data: {EscapeJsString(ex.Message)}""}}"
+            Return $"{{""error"": {JsonConvert.ToString("Failed to get whole sheet data: " & ex.Message)}}}"
         End Try
     End Function
 
@@ -551,9 +549,9 @@ Public Class ChatgptTaskPane
 
                 For col As Integer = 1 To maxCols
                     Dim cellValue = activeRange.Cells(row, col).Value2
-                    Dim cellText As String = If(cellValue IsNot Nothing, cellValue.ToString().Replace("""", """"""), "")
+                    Dim cellText As String = If(cellValue IsNot Nothing, cellValue.ToString(), "")
 
-                    jsonBuilder.Append($"""{EscapeJsString(cellText)}""")
+                    jsonBuilder.Append(JsonConvert.ToString(cellText))
 
                     If col < Math.Min(colCount, maxCols) Then
                         jsonBuilder.Append(",")
@@ -574,7 +572,7 @@ Public Class ChatgptTaskPane
             Return jsonBuilder.ToString()
         Catch ex As Exception
             LogMessageToUI($"Error getting active range data: {ex.Message}", "Error")
-            Return $"{{""error"": ""Failed to get active range data: {EscapeJsString(ex.Message)}""}}"
+            Return $"{{""error"": {JsonConvert.ToString("Failed to get active range data: " & ex.Message)}}}"
         End Try
     End Function
 
@@ -605,9 +603,9 @@ Public Class ChatgptTaskPane
 
                 For col As Integer = 1 To maxCols
                     Dim cellValue = usedRange.Cells(row, col).Value2
-                    Dim cellText As String = If(cellValue IsNot Nothing, cellValue.ToString().Replace("""", """"""), "")
+                    Dim cellText As String = If(cellValue IsNot Nothing, cellValue.ToString(), "")
 
-                    jsonBuilder.Append($"""{EscapeJsString(cellText)}""")
+                    jsonBuilder.Append(JsonConvert.ToString(cellText))
 
                     If col < Math.Min(colCount, maxCols) Then
                         jsonBuilder.Append(",")
@@ -628,7 +626,7 @@ Public Class ChatgptTaskPane
             Return jsonBuilder.ToString()
         Catch ex As Exception
             LogMessageToUI($"Error getting used range data: {ex.Message}", "Error")
-            Return $"{{""error"": ""Failed to get used range data: {EscapeJsString(ex.Message)}""}}"
+            Return $"{{""error"": {JsonConvert.ToString("Failed to get used range data: " & ex.Message)}}}"
         End Try
     End Function
 End Class

@@ -97,7 +97,9 @@ Public Class FormsAndRtdTests
         sheet.Range("C2").Value2 = "Last"
         sheet.Range("B3").Value2 = "MSFT"
         sheet.Range("C3").Value2 = 412.5
-        sheet.Range("B2:C3").Select()
+        sheet.Range("D2").Value2 = "Name"
+        sheet.Range("D3").Value2 = "Macy's ""M"" Inc"
+        sheet.Range("B2:D3").Select()
         Dim options = New ApplicationOptions()
         options.Load()
         Dim savedKey = options.ChatGPTApiKey
@@ -106,7 +108,11 @@ Public Class FormsAndRtdTests
             pane.Show()
 
             Dim json = JObject.Parse(CStr(pane.WebView1.InvokeJSExtension("GetActiveRangeData")))
-            Assert.Equal({"Symbol", "Last", "MSFT", "412.5"}, json("data").SelectMany(Function(row) row.Values(Of String)()).ToArray())
+            Assert.Equal({"Symbol", "Last", "Name", "MSFT", "412.5", "Macy's ""M"" Inc"}, json("data").SelectMany(Function(row) row.Values(Of String)()).ToArray())
+            For Each pageCall In {"GetWholeSheetData", "GetUsedRangeData"}
+                json = JObject.Parse(CStr(pane.WebView1.InvokeJSExtension(pageCall)))
+                Assert.Contains("Macy's ""M"" Inc", json("data").SelectMany(Function(row) row.Values(Of String)()))
+            Next
 
             pane.WebView1.InvokeJSExtension("saveOpenAIKey", "sk-test-123")
             Dim reloaded = New ApplicationOptions()
