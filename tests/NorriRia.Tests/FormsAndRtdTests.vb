@@ -163,6 +163,13 @@ Public Class FormsAndRtdTests
         options.QuoteMediaIsActive = True
         Dim quoteMedia = publicvars.QuoteMedia
         Try
+            ' A stream silent for six minutes: the cell shows the lost connection (the refresh that
+            ' follows asks for a licence).
+            publicvars.qmTimeOfLastMessage = Date.Now.AddMinutes(-6)
+            Dim lost As Object = Nothing
+            RibbonTests.AcceptingDialogs(Sub() lost = _excel.Host.Rtd(RtdServer, "", {"RealTime", "MSFT", "LAST", "1"}))
+            Assert.Equal("Connection Lost", lost)
+            publicvars.qmTimeOfLastMessage = Nothing
             publicvars.QuoteMedia = Nothing
             Assert.Equal("QuoteMedia service is down", _excel.Host.Rtd(RtdServer, "", {"RealTime", "MSFT", "LAST", "1"}))
             publicvars.QuoteMedia = quoteMedia
