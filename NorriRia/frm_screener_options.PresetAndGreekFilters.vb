@@ -102,10 +102,10 @@ Partial Public Class frm_screener_options
     End Sub
 
     Private Sub GetCustomFilterStrike()
-        ' The custom strike range applies only when both boxes differ from "0", so the "0" written
-        ' by HideStrikeCustomeFiter means no range. CInt throws on text that is not a whole-number
-        ' string, such as empty text, and rounds decimals, so "12.7" becomes 13.
-        If (txtminprice.Text <> "0" And txtmaxprice.Text <> "0") Then
+        ' The custom strike range applies only when both boxes hold a number other than 0, so the
+        ' "0" written by HideStrikeCustomeFiter, like an empty or non-numeric box, means no range.
+        ' Val keeps decimals, so "12.7" stays 12.7.
+        If (Val(txtminprice.Text) <> 0 And Val(txtmaxprice.Text) <> 0) Then
 
             Dim strStrike As New List(Of String)
 
@@ -113,15 +113,16 @@ Partial Public Class frm_screener_options
             Dim filterdex As String = String.Empty
             Dim Ex_filter As String = String.Empty
             Dim MoneyFilter As Object = GetMoneyFilter()
-            strStrike = GetStockRulesForStrike(NearestStrikeType.Custom, strStrike, CInt(txtminprice.Text), CInt(txtmaxprice.Text))
+            strStrike = GetStockRulesForStrike(NearestStrikeType.Custom, strStrike, Val(txtminprice.Text), Val(txtmaxprice.Text))
 
             filter = String.Join(" Or ", strStrike)
 
             filterdex = filter
 
             ' The strike terms are wrapped in parentheses so their Or cannot bind across the and.
-            ' For example, strike terms "A Or B" and money filter "M" give "(A Or B) and (M)".
-            Ex_filter = String.Join(" and ", String.Format("({0})", filterdex), String.Format("({0})", MoneyFilter))
+            ' For example, strike terms "A Or B" and money filter "M" give "(A Or B) and (M)"; an
+            ' empty part (money Any) is left out.
+            Ex_filter = String.Join(" and ", New String() {filterdex, MoneyFilter}.Where(Function(x) Not String.IsNullOrEmpty(x)).Select(Function(x) String.Format("({0})", x)))
 
             With GridView1
                 ' This replaces only the non-column filter. Column filters such as the Greek and

@@ -22,9 +22,9 @@ Partial Public Class frm_screener_options
         Dim isAllUnChecked = expdd.Properties.Items.All(Function(x) x.CheckState = CheckState.Unchecked)
 
         ' Sorted ascending over every item, checked or not, so Top1 and Top2 mean the earliest one
-        ' or two expiries. OfType drops items that are not dates, such as the Top entries
-        ' themselves.
-        Dim expiryDates As Date() = expdd.Properties.Items.Select(Function(item) item.Value).OfType(Of Date).Where(Function(x) x > Date.MinValue).OrderBy(Function(x) x).ToArray
+        ' or two expiries. The items hold each date's text, read back here as dates; IsDate drops
+        ' items that are not dates, such as the Top entries themselves.
+        Dim expiryDates As Date() = expdd.Properties.Items.Select(Function(item) item.Value).Where(Function(x) IsDate(x)).Select(Function(x) CDate(x)).Where(Function(x) x > Date.MinValue).OrderBy(Function(x) x).ToArray
         If isAllUnChecked Or isAllChecked Then
 
             expdd.BackColor = Color.WhiteSmoke
@@ -32,7 +32,7 @@ Partial Public Class frm_screener_options
                 tempColumn.ActiveFilter.Remove(tempColumn.Columns("expirydate"))
             End If
         Else
-            Dim expiryDateValues = expdd.Properties.Items.Where(Function(x) x.CheckState = CheckState.Checked).Select(Function(item) item.Value).OfType(Of Date).Where(Function(x) x > Date.MinValue)
+            Dim expiryDateValues = expdd.Properties.Items.Where(Function(x) x.CheckState = CheckState.Checked).Select(Function(item) item.Value).Where(Function(x) IsDate(x)).Select(Function(x) CDate(x)).Where(Function(x) x > Date.MinValue)
             Dim negibleDateValues As New List(Of Date)(expiryDateValues)
 
 
@@ -162,8 +162,9 @@ Partial Public Class frm_screener_options
         Dim moneyFilter = GetMoneyFilter()
         Dim nearestStrikeFilter = GetNearestStrikeFilter()
 
-        ' Parentheses keep each part's internal Or terms from binding to the And between them.
-        Dim ext As String = String.Join(" and ", New String() {String.Format("({0})", nearestStrikeFilter), String.Format("({0})", moneyFilter)})
+        ' Parentheses keep each part's internal Or terms from binding to the And between them. An
+        ' empty part (Any, or Custom before its range is applied) is left out.
+        Dim ext As String = String.Join(" and ", New String() {nearestStrikeFilter, moneyFilter}.Where(Function(x) Not String.IsNullOrEmpty(x)).Select(Function(x) String.Format("({0})", x)))
 
         ' Replaces the whole previous non-column expression. Column filters for expiry, type and
         ' symbol stay in place.
@@ -292,7 +293,7 @@ Partial Public Class frm_screener_options
     ''' strikes below, and anything over 20 uses the percentage bands. Zero or negative adds
     ''' nothing. The passed list is appended to and returned, not copied.
     ''' </summary>
-    Private Function GetStockRulesForStrike(filterIndex As Integer, rules As List(Of String), Optional abovePercentage As Integer = 0, Optional belowPercentage As Integer = 0) As List(Of String)
+    Private Function GetStockRulesForStrike(filterIndex As Integer, rules As List(Of String), Optional abovePercentage As Double = 0, Optional belowPercentage As Double = 0) As List(Of String)
 
         If filterIndex > 0 And filterIndex < 11 Then
             For Each stockStr In _stocks
@@ -321,10 +322,10 @@ Partial Public Class frm_screener_options
                 Dim abovePrice = lastPrice + (lastPrice * (abovePercentage / 100))
                 Dim belowPrice = lastPrice - (lastPrice * (belowPercentage / 100))
 
-                Dim filtersGtLastP = _orderedStockStrikes(stockStr).Where(Function(x) x >= belowPrice).Select(Function(x) String.Format("([symbolstring] Like '%@{0}%' and [strike] = {1})", stockStr, x))
+                Dim filtersGtLastP = _orderedStockStrikes(stockStr).Where(Function(x) x >= lastPrice AndAlso x <= abovePrice).Select(Function(x) String.Format("([symbolstring] Like '%@{0}%' and [strike] = {1})", stockStr, x))
                 rules.AddRange(filtersGtLastP)
 
-                Dim filtersLtLastP = _orderedStockStrikes(stockStr).OrderByDescending(Function(x) x).Where(Function(x) x <= abovePrice).Select(Function(x) String.Format("([symbolstring] Like '%@{0}%' and [strike] = {1})", stockStr, x))
+                Dim filtersLtLastP = _orderedStockStrikes(stockStr).OrderByDescending(Function(x) x).Where(Function(x) x < lastPrice AndAlso x >= belowPrice).Select(Function(x) String.Format("([symbolstring] Like '%@{0}%' and [strike] = {1})", stockStr, x))
                 rules.AddRange(filtersLtLastP)
 
             Next

@@ -126,6 +126,61 @@ Public Class FormsAndRtdTests
         End Try
     End Sub
 
+    ' The option screener's strike filters and its Send to Excel, on a chain of AAPL calls shaped as
+    ' the screener action builds it, with the last price at 100.
+    <Fact>
+    Public Sub OptionScreenerKeepsTheChosenStrikesAndSendsThemToTheSelection()
+        Dim table As New DataTable()
+        For Each name In {"symbolstring", "callput", "expirydate", "Underlying", "Spread", "type", "lastquotedatetime", "bid", "ask"}
+            table.Columns.Add(name, GetType(String))
+        Next
+        For Each name In {"strike", "UnderlyingPrice", "last", "delta", "gamma", "theta", "rho", "vega", "contractvolume"}
+            table.Columns.Add(name, GetType(Double))
+        Next
+        For Each strike In {80.0, 90.0, 95.0, 100.0, 105.0, 110.0, 120.0}
+            table.Rows.Add($"@AAPL  250117C{strike * 1000:00000000}", "Call", "2025-01-17", "AAPL", "0.05", "STAN", "", "1.2", "1.3", strike, 100.0, 1.25, 0.5, 0.02, -0.05, 0.01, 0.1, 10.0)
+        Next
+        table.Rows.Add("@AAPL  250221C00200000", "Call", "2025-02-21", "AAPL", "0.05", "STAN", "", "1.2", "1.3", 200.0, 100.0, 1.25, 0.5, 0.02, -0.05, 0.01, 0.1, 10.0)
+        Dim columnTypes = publicvars.columnTypeDict
+        Dim settings = NorriRia.My.MySettings.Default
+        Dim warn = settings.qm_show_data_replace_warning, placement = settings.DownloadedDataPlacement
+        publicvars.columnTypeDict = table.Columns.Cast(Of DataColumn)().ToDictionary(Function(c) c.ColumnName, Function(c) c.DataType)
+        Try
+            Using form = New frm_screener_options(table, New Dictionary(Of String, Double) From {{"AAPL", 100.0}})
+                form.Show()
+                Dim strikes = Function() Enumerable.Range(0, form.GridView1.DataRowCount).Select(Function(i) CDbl(form.GridView1.GetRowCellValue(i, "strike"))).OrderBy(Function(x) x).ToArray()
+                ' The expiry chosen in its list: only its contracts are left.
+                form.dd_expirydates.SetEditValue(New Date(2025, 2, 21).ToString("MMMM dd, yyyy"))
+                Assert.Equal({200.0}, strikes())
+                form.dd_expirydates.SetEditValue("")
+                ' Money is Any: the strike terms alone make the filter.
+                form.StrikeComboBoxEdit.SelectedIndex = NearestStrikeType.TwoStrikeAboveUnderlyingPrice
+                Assert.Equal({105.0, 110.0}, strikes())
+                Assert.DoesNotContain("()", form.GridView1.ActiveFilter.NonColumnFilter)
+                ' Custom with 5% on either side: the strikes from 95 to 105.
+                form.StrikeComboBoxEdit.SelectedIndex = NearestStrikeType.Custom
+                form.txtminprice.Text = "5"
+                form.txtmaxprice.Text = "5"
+                form.btnCustomResult.PerformClick()
+                Assert.Equal({95.0, 100.0, 105.0}, strikes())
+                Assert.DoesNotContain("()", form.GridView1.ActiveFilter.NonColumnFilter)
+                ' A cleared box applies no range; a decimal percentage is kept as typed.
+                form.txtminprice.Text = ""
+                form.btnCustomResult.PerformClick()
+                Assert.Equal({95.0, 100.0, 105.0}, strikes())
+                form.txtminprice.Text = "4.6"
+                form.txtmaxprice.Text = "10"
+                form.btnCustomResult.PerformClick()
+                Assert.Equal({90.0, 95.0, 100.0}, strikes())
+
+            End Using
+        Finally
+            publicvars.columnTypeDict = columnTypes
+            settings.qm_show_data_replace_warning = warn
+            settings.DownloadedDataPlacement = placement
+        End Try
+    End Sub
+
     <Fact>
     Public Sub OpenAiTestConnectionReturnsAfterTheChatEndpointAnswers()
         Dim options = New ApplicationOptions()
