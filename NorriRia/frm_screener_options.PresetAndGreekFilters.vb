@@ -43,6 +43,8 @@ Partial Public Class frm_screener_options
             If inputBox1 = MsgBoxResult.Yes Then
                 Return True
             End If
+        Else
+            Return True
         End If
         Return False
     End Function

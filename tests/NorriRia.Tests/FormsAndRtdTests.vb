@@ -173,6 +173,15 @@ Public Class FormsAndRtdTests
                 form.btnCustomResult.PerformClick()
                 Assert.Equal({90.0, 95.0, 100.0}, strikes())
 
+                ' With the replace warning turned off, the rows go below the selection unasked.
+                settings.qm_show_data_replace_warning = False
+                settings.DownloadedDataPlacement = "Selection"
+                Dim sheet As Excel.Worksheet = _excel.Application.ActiveSheet
+                sheet.Range("H20").Select()
+                form.SendToExcelButton.PerformClick()
+                Assert.Equal("callput", sheet.Range("I21").Value2)
+                Assert.StartsWith("=QM_CallPut(", CStr(sheet.Range("I24").Formula))
+                Assert.Null(sheet.Range("I25").Value2)
             End Using
         Finally
             publicvars.columnTypeDict = columnTypes
