@@ -283,7 +283,7 @@ namespace DevExpress.XtraGrid.Views.Base
             IEnumerable<object> all;
             if (table != null)
             {
-                var filter = string.Join(" And ", ActiveFilter.Expressions.Select(x => "(" + x.Replace("()", "(true)") + ")"));
+                var filter = string.Join(" And ", ActiveFilter.Expressions.Where(x => x.Length > 0).Select(x => "(" + x + ")"));
                 all = table.Select(filter);
             }
             else
