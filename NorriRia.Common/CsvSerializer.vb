@@ -39,7 +39,7 @@ Public Class CsvSerializer
 				For i = 0 To iTopColumn
 					' Bare LF breaks inside fields become Environment.NewLine, and U+FFFD
 					' characters become underscores.
-					Dim sValue = asFields(i).ToString.Replace("""", """").Replace("�", "_").Replace(vbLf, Environment.NewLine)
+					Dim sValue = Text.RegularExpressions.Regex.Replace(asFields(i).ToString.Replace("""", """").Replace("�", "_"), "(?<!\r)\n", Environment.NewLine)
 					drNewRow.Item(i) = If(asFields(i) Is Nothing, String.Empty, sValue)
 				Next
 

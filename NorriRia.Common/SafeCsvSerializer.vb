@@ -37,7 +37,7 @@ Public Class SafeCsvSerializer
 						' These replacements run after the fields are split. A # inside a
 						' field therefore yields a comma without splitting it, and ' yields a
 						' double quote.
-						Dim sValue = asFields(i).ToString.Replace("""", """").Replace("'", """").Replace("#", ",").Replace("�", "_").Replace(vbLf, Environment.NewLine)
+						Dim sValue = Text.RegularExpressions.Regex.Replace(asFields(i).ToString.Replace("""", """").Replace("'", """").Replace("#", ",").Replace("�", "_"), "(?<!\r)\n", Environment.NewLine)
 						drNewRow.Item(i) = If(asFields(i) Is Nothing, String.Empty, sValue)
 					Next
 					dtDeserialize.Rows.Add(drNewRow)
