@@ -34,8 +34,8 @@ namespace NorriRia.Utilities.Tests
         {
             Assert.Throws<NotImplementedException>(() => _factory.Create("x", BrokerCodes.QuoteMedia));
             Assert.Throws<NotImplementedException>(() => _factory.Create("", BrokerCodes.QuoteMedia));
-            // Too short after the ticker for a date and a type letter.
-            foreach (var text in new[] { "ABCDE_12345", "ROKU 2409P300.0", "AAPLX 1705", "AAPLX 170505" })
+            // Too short after the ticker for a date and a type letter; E*TRADE's form without its "$" or its type.
+            foreach (var text in new[] { "ABCDE_12345", "ROKU 2409P300.0", "AAPLX 1705", "AAPLX 170505", "AAPL Jan 15 '21 150 Call", "AAPL Jan 15 '21 $150Call" })
                 Assert.Throws<NotImplementedException>(() => _factory.Create(text, BrokerCodes.QuoteMedia));
             Assert.Throws<NotImplementedException>(() => _factory.Create("AAPL", DateTime.Today, OptionSymbolType.Call, 1, "qm"));
         }
