@@ -93,14 +93,14 @@ Partial Public Class TechnicalIndicatorFunctions
 
 
     ''' <summary>
-    ''' Reads columns 0, 1 and 2 and passes them to TypPrice in that order. Column 3 is not read.
+    ''' Reads columns 1, 2 and 3 and passes them to TypPrice as high, low and close. Column 0 is not read.
     ''' </summary>
     Public Shared Function TypicalPrice(ByVal Data As Object)
         Dim ohlc As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
-        Dim open(0 To ohlc.GetUpperBound(0)) As Double
+        Dim close(0 To ohlc.GetUpperBound(0)) As Double
         Dim i As Integer
         For i = 0 To UBound(ohlc, 1)
-            open(i) = ohlc(i, 0)
+            close(i) = ohlc(i, 3)
         Next i
         Dim high() As Double
         ReDim high(0 To ohlc.GetUpperBound(0))
@@ -113,14 +113,14 @@ Partial Public Class TechnicalIndicatorFunctions
             low(i) = ohlc(i, 2)
         Next i
         Array.Reverse(low)
-        Array.Reverse(open)
+        Array.Reverse(close)
         Array.Reverse(high)
 
         Dim outBegIdx As Integer
         Dim outNBElement As Integer
 
         Dim outReal(0 To UBound(ohlc, 1) - TA.TypPriceLookback()) As Double
-        Dim retCode As Core.RetCode = TA.TypPrice(0, UBound(ohlc, 1), open, high, low, outBegIdx, outNBElement, outReal)
+        Dim retCode As Core.RetCode = TA.TypPrice(0, UBound(ohlc, 1), high, low, close, outBegIdx, outNBElement, outReal)
         Array.Reverse(outReal)
         Return outReal
     End Function
