@@ -42,7 +42,7 @@ Partial Public Class XLLModule1
                 ' "2020" and a blank quarter, the path is "getFundamentalValue/msft/ACCDEP/", then
                 ' those three characters, then "/2020/2".
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 ' IsNumeric and CDbl both follow the current culture's number format, so they read
                 ' the reply the same way. Returning a Double lets Excel treat the cell as a
                 ' number: a reply of "1234.5" becomes 1234.5, not text.
@@ -84,7 +84,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     hf_Revenue_per_Dollar_Cash = CDbl(replyText)
                     Exit Function
@@ -118,7 +118,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     hf_Return_Equity_Indicator = CDbl(replyText)
                     Exit Function
@@ -152,7 +152,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     hf_Basic_EPS_from_Cumulative_Effect_of_Accounting_chg = CDbl(replyText)
                     Exit Function
@@ -186,7 +186,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     hf_Auditors_Report_Aud_Name_and_Aud_Op = CDbl(replyText)
                     Exit Function
@@ -220,7 +220,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     hf_Price_Cash_Flow_Ratio = CDbl(replyText)
                     Exit Function
@@ -254,7 +254,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     hf_Net_Change_in_Cash_and_Cash_Equivalents = CDbl(replyText)
                     Exit Function
@@ -288,7 +288,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     hf_Revenues_Year_to_Date = CDbl(replyText)
                     Exit Function
@@ -322,7 +322,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     hf_Intangibles_as_Percentage_Book_Value = CDbl(replyText)
                     Exit Function
@@ -356,7 +356,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     hf_Price_Cash_Indicator = CDbl(replyText)
                     Exit Function
@@ -390,7 +390,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     hf_Adjustments_to_Revenue = CDbl(replyText)
                     Exit Function
@@ -424,7 +424,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     hf_RandD_Expense_as_Percentage_of_Revenue = CDbl(replyText)
                     Exit Function
@@ -458,7 +458,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     hf_Other_Inventories = CDbl(replyText)
                     Exit Function
@@ -492,7 +492,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     hf_Level_Rate_Indicator = CDbl(replyText)
                     Exit Function
@@ -526,7 +526,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     hf_Total_Liabilities_as_a_Percentage_of_Total_Assets = CDbl(replyText)
                     Exit Function
@@ -560,7 +560,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     hf_Foreign_Sales = CDbl(replyText)
                     Exit Function
@@ -594,7 +594,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     hf_Interest_Income = CDbl(replyText)
                     Exit Function
@@ -628,7 +628,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     hf_Issuance_of_Capital_Stock = CDbl(replyText)
                     Exit Function
@@ -662,7 +662,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     hf_Depreciation_Unreconciled = CDbl(replyText)
                     Exit Function
@@ -696,7 +696,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     hf_Long_Term_Debt_as_Percentage_of_Total_Liabilities = CDbl(replyText)
                     Exit Function
@@ -730,7 +730,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     hf_Net_Profit_Indicator = CDbl(replyText)
                     Exit Function

@@ -77,7 +77,7 @@ Partial Public Class XLLModule1
                 ' "2020" and quarter "3" give
                 ' ".../getFundamentalValue/msft/ASSETSNC/<tail>/2020/3".
                 sUrl = publicvars.MainUrlForAPISetting + "getFundamentalValue/" + Symbol + "/" + sMetric + "/" + Right(sQuery, 3) + "/" + year + "/" + quarter
-                Dim result As String = getURLString(sUrl, True)
+                Dim result As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(sUrl, True))
                 ' IsNumeric and CDbl both read the text with the current culture's number format.
                 ' Where "." is the decimal separator, "1234.5" becomes the Double 1234.5. Any
                 ' other reply, such as a message from the service, is returned to the cell as
@@ -118,7 +118,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 sUrl = publicvars.MainUrlForAPISetting + "getFundamentalValue/" + Symbol + "/" + sMetric + "/" + Right(sQuery, 3) + "/" + year + "/" + quarter
-                Dim result As String = getURLString(sUrl, True)
+                Dim result As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(sUrl, True))
                 If (IsNumeric(result)) Then
                     Return CDbl(result)
                 End If
@@ -152,7 +152,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 sUrl = publicvars.MainUrlForAPISetting + "getFundamentalValue/" + Symbol + "/" + sMetric + "/" + Right(sQuery, 3) + "/" + year + "/" + quarter
-                Dim result As String = getURLString(sUrl, True)
+                Dim result As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(sUrl, True))
                 If (IsNumeric(result)) Then
                     Return CDbl(result)
                 End If
@@ -185,7 +185,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 sUrl = publicvars.MainUrlForAPISetting + "getFundamentalValue/" + Symbol + "/" + sMetric + "/" + Right(sQuery, 3) + "/" + year + "/" + quarter
-                Dim result As String = getURLString(sUrl, True)
+                Dim result As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(sUrl, True))
                 If (IsNumeric(result)) Then
                     Return CDbl(result)
                 End If
@@ -218,7 +218,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 sUrl = publicvars.MainUrlForAPISetting + "getFundamentalValue/" + Symbol + "/" + sMetric + "/" + Right(sQuery, 3) + "/" + year + "/" + quarter
-                Dim result As String = getURLString(sUrl, True)
+                Dim result As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(sUrl, True))
                 If (IsNumeric(result)) Then
                     Return CDbl(result)
                 End If
@@ -252,7 +252,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 sUrl = publicvars.MainUrlForAPISetting + "getFundamentalValue/" + Symbol + "/" + sMetric + "/" + Right(sQuery, 3) + "/" + year + "/" + quarter
-                Dim result As String = getURLString(sUrl, True)
+                Dim result As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(sUrl, True))
                 If (IsNumeric(result)) Then
                     Return CDbl(result)
                 End If
@@ -286,7 +286,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 sUrl = publicvars.MainUrlForAPISetting + "getFundamentalValue/" + Symbol + "/" + sMetric + "/" + Right(sQuery, 3) + "/" + year + "/" + quarter
-                Dim result As String = getURLString(sUrl, True)
+                Dim result As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(sUrl, True))
                 If (IsNumeric(result)) Then
                     Return CDbl(result)
                 End If
@@ -320,7 +320,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 sUrl = publicvars.MainUrlForAPISetting + "getFundamentalValue/" + Symbol + "/" + sMetric + "/" + Right(sQuery, 3) + "/" + year + "/" + quarter
-                Dim result As String = getURLString(sUrl, True)
+                Dim result As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(sUrl, True))
                 If (IsNumeric(result)) Then
                     Return CDbl(result)
                 End If
@@ -354,7 +354,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 sUrl = publicvars.MainUrlForAPISetting + "getFundamentalValue/" + Symbol + "/" + sMetric + "/" + Right(sQuery, 3) + "/" + year + "/" + quarter
-                Dim result As String = getURLString(sUrl, True)
+                Dim result As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(sUrl, True))
                 If (IsNumeric(result)) Then
                     Return CDbl(result)
                 End If
@@ -387,7 +387,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 sUrl = publicvars.MainUrlForAPISetting + "getFundamentalValue/" + Symbol + "/" + sMetric + "/" + Right(sQuery, 3) + "/" + year + "/" + quarter
-                Dim result As String = getURLString(sUrl, True)
+                Dim result As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(sUrl, True))
                 If (IsNumeric(result)) Then
                     Return CDbl(result)
                 End If
@@ -420,7 +420,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 sUrl = publicvars.MainUrlForAPISetting + "getFundamentalValue/" + Symbol + "/" + sMetric + "/" + Right(sQuery, 3) + "/" + year + "/" + quarter
-                Dim result As String = getURLString(sUrl, True)
+                Dim result As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(sUrl, True))
                 If (IsNumeric(result)) Then
                     Return CDbl(result)
                 End If
@@ -453,7 +453,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 sUrl = publicvars.MainUrlForAPISetting + "getFundamentalValue/" + Symbol + "/" + sMetric + "/" + Right(sQuery, 3) + "/" + year + "/" + quarter
-                Dim result As String = getURLString(sUrl, True)
+                Dim result As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(sUrl, True))
                 If (IsNumeric(result)) Then
                     Return CDbl(result)
                 End If
@@ -486,7 +486,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 sUrl = publicvars.MainUrlForAPISetting + "getFundamentalValue/" + Symbol + "/" + sMetric + "/" + Right(sQuery, 3) + "/" + year + "/" + quarter
-                Dim result As String = getURLString(sUrl, True)
+                Dim result As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(sUrl, True))
                 If (IsNumeric(result)) Then
                     Return CDbl(result)
                 End If
@@ -520,7 +520,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 sUrl = publicvars.MainUrlForAPISetting + "getFundamentalValue/" + Symbol + "/" + sMetric + "/" + Right(sQuery, 3) + "/" + year + "/" + quarter
-                Dim result As String = getURLString(sUrl, True)
+                Dim result As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(sUrl, True))
                 If (IsNumeric(result)) Then
                     Return CDbl(result)
                 End If
@@ -554,7 +554,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 sUrl = publicvars.MainUrlForAPISetting + "getFundamentalValue/" + Symbol + "/" + sMetric + "/" + Right(sQuery, 3) + "/" + year + "/" + quarter
-                Dim result As String = getURLString(sUrl, True)
+                Dim result As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(sUrl, True))
                 If (IsNumeric(result)) Then
                     Return CDbl(result)
                 End If
@@ -588,7 +588,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 sUrl = publicvars.MainUrlForAPISetting + "getFundamentalValue/" + Symbol + "/" + sMetric + "/" + Right(sQuery, 3) + "/" + year + "/" + quarter
-                Dim result As String = getURLString(sUrl, True)
+                Dim result As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(sUrl, True))
                 If (IsNumeric(result)) Then
                     Return CDbl(result)
                 End If
@@ -621,7 +621,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 sUrl = publicvars.MainUrlForAPISetting + "getFundamentalValue/" + Symbol + "/" + sMetric + "/" + Right(sQuery, 3) + "/" + year + "/" + quarter
-                Dim result As String = getURLString(sUrl, True)
+                Dim result As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(sUrl, True))
                 If (IsNumeric(result)) Then
                     Return CDbl(result)
                 End If
@@ -654,7 +654,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 sUrl = publicvars.MainUrlForAPISetting + "getFundamentalValue/" + Symbol + "/" + sMetric + "/" + Right(sQuery, 3) + "/" + year + "/" + quarter
-                Dim result As String = getURLString(sUrl, True)
+                Dim result As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(sUrl, True))
                 If (IsNumeric(result)) Then
                     Return CDbl(result)
                 End If
@@ -687,7 +687,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 sUrl = publicvars.MainUrlForAPISetting + "getFundamentalValue/" + Symbol + "/" + sMetric + "/" + Right(sQuery, 3) + "/" + year + "/" + quarter
-                Dim result As String = getURLString(sUrl, True)
+                Dim result As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(sUrl, True))
                 If (IsNumeric(result)) Then
                     Return CDbl(result)
                 End If
@@ -724,7 +724,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 sUrl = publicvars.MainUrlForAPISetting + "getFundamentalValue/" + Symbol + "/" + sMetric + "/" + Right(sQuery, 3) + "/" + year + "/" + quarter
-                Dim result As String = getURLString(sUrl, True)
+                Dim result As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(sUrl, True))
                 If (IsNumeric(result)) Then
                     Return CDbl(result)
                 End If
@@ -760,7 +760,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 sUrl = publicvars.MainUrlForAPISetting + "getFundamentalValue/" + Symbol + "/" + sMetric + "/" + Right(sQuery, 3) + "/" + year + "/" + quarter
-                Dim result As String = getURLString(sUrl, True)
+                Dim result As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(sUrl, True))
                 If (IsNumeric(result)) Then
                     Return CDbl(result)
                 End If
@@ -794,7 +794,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 sUrl = publicvars.MainUrlForAPISetting + "getFundamentalValue/" + Symbol + "/" + sMetric + "/" + Right(sQuery, 3) + "/" + year + "/" + quarter
-                Dim result As String = getURLString(sUrl, True)
+                Dim result As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(sUrl, True))
                 If (IsNumeric(result)) Then
                     Return CDbl(result)
                 End If

@@ -40,9 +40,9 @@ Partial Public Class XLLModule1
                 ' Year is passed through unchecked. Example: Symbol "abc", year "2020" and quarter
                 ' "" give .../getFundamentalValue/abc/TAXLIABILITIES/<last 3 of findString>/2020/2.
                 requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
-                Dim replyText = getURLString(requestUrl, True)
-                ' IsNumeric and CDbl both follow the current culture, so the same reply can parse
-                ' differently per locale. Under en-US, "1,234.5" becomes 1234.5. Returning a
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
+                ' The reply's "." is first swapped for the culture's decimal separator, so IsNumeric
+                ' and CDbl read it the same in every locale. Under en-US, "1,234.5" becomes 1234.5. Returning a
                 ' Double lets Excel treat the cell as a number.
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -77,7 +77,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 End If
@@ -107,7 +107,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 End If
@@ -137,7 +137,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 End If
@@ -167,7 +167,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 End If
@@ -196,7 +196,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 End If
@@ -226,7 +226,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 End If
@@ -256,7 +256,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 End If
@@ -286,7 +286,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 End If
@@ -316,7 +316,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 End If
@@ -346,7 +346,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 End If
@@ -376,7 +376,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 End If
@@ -406,7 +406,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 End If
@@ -436,7 +436,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 End If
@@ -466,7 +466,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 End If
@@ -496,7 +496,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 End If
@@ -526,7 +526,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 End If
@@ -556,7 +556,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 End If
@@ -586,7 +586,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 End If
@@ -616,7 +616,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 End If
@@ -646,7 +646,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 requestUrl = (publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter)
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 End If

@@ -54,10 +54,10 @@ Partial Public Class XLLModule1
                 ' when it is shorter than three characters.
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(URL, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
 
-                ' IsNumeric and CDbl both follow the current culture, so one reply can parse
-                ' differently on machines with other decimal or group separators. A numeric reply
+                ' The reply's "." is first swapped for the culture's decimal separator, so one reply
+                ' parses the same on machines with other decimal separators. A numeric reply
                 ' goes back as Double so Excel can calculate with it. An empty reply is not
                 ' numeric and comes back as empty text.
                 If IsNumeric(replyText) Then
@@ -89,7 +89,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(URL, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -119,7 +119,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(URL, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -148,7 +148,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(URL, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -177,7 +177,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(URL, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -206,7 +206,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(URL, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -236,7 +236,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(URL, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -265,7 +265,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(URL, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -294,7 +294,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(URL, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -324,7 +324,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(URL, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -354,7 +354,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(URL, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -384,7 +384,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(URL, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -413,7 +413,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(URL, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -444,7 +444,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(URL, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -473,7 +473,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(URL, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -502,7 +502,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(URL, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -531,7 +531,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(URL, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -560,7 +560,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(URL, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -590,7 +590,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(URL, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -619,7 +619,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(URL, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -648,7 +648,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 URL = mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fItem & "/" & Right(queryExpression, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(URL, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)

@@ -93,7 +93,7 @@ Partial Public Class XLLModule1
 
 
                 ' If getURLString throws, the Catch below returns "NA".
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 ' IsNumeric and CDbl both follow the current culture. Under a culture with ","
                 ' as the thousands separator, a reply of "1,234.5" passes and is returned as
                 ' 1234.5.
@@ -145,7 +145,7 @@ Partial Public Class XLLModule1
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If (IsNumeric(replyText)) Then
                     Return CDbl(replyText)
                 Else
@@ -185,7 +185,7 @@ Partial Public Class XLLModule1
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If (IsNumeric(replyText)) Then
                     Return CDbl(replyText)
                 Else
@@ -224,7 +224,7 @@ Partial Public Class XLLModule1
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If (IsNumeric(replyText)) Then
                     Return CDbl(replyText)
                 Else
@@ -262,7 +262,7 @@ Partial Public Class XLLModule1
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If (IsNumeric(replyText)) Then
                     Return CDbl(replyText)
                 Else
@@ -301,7 +301,7 @@ Partial Public Class XLLModule1
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If (IsNumeric(replyText)) Then
                     Return CDbl(replyText)
                 Else
@@ -340,7 +340,7 @@ Partial Public Class XLLModule1
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If (IsNumeric(replyText)) Then
                     Return CDbl(replyText)
                 Else
@@ -379,7 +379,7 @@ Partial Public Class XLLModule1
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If (IsNumeric(replyText)) Then
                     Return CDbl(replyText)
                 Else
@@ -418,7 +418,7 @@ Partial Public Class XLLModule1
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If (IsNumeric(replyText)) Then
                     Return CDbl(replyText)
                 Else
@@ -456,7 +456,7 @@ Partial Public Class XLLModule1
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If (IsNumeric(replyText)) Then
                     Return CDbl(replyText)
                 Else
@@ -495,7 +495,7 @@ Partial Public Class XLLModule1
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If (IsNumeric(replyText)) Then
                     Return CDbl(replyText)
                 Else
@@ -534,7 +534,7 @@ Partial Public Class XLLModule1
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If (IsNumeric(replyText)) Then
                     Return CDbl(replyText)
                 Else
@@ -573,7 +573,7 @@ Partial Public Class XLLModule1
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If (IsNumeric(replyText)) Then
                     Return CDbl(replyText)
                 Else
@@ -612,7 +612,7 @@ Partial Public Class XLLModule1
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If (IsNumeric(replyText)) Then
                     Return CDbl(replyText)
                 Else
@@ -651,7 +651,7 @@ Partial Public Class XLLModule1
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If (IsNumeric(replyText)) Then
                     Return CDbl(replyText)
                 Else
@@ -689,7 +689,7 @@ Partial Public Class XLLModule1
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If (IsNumeric(replyText)) Then
                     Return CDbl(replyText)
                 Else
@@ -728,7 +728,7 @@ Partial Public Class XLLModule1
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If (IsNumeric(replyText)) Then
                     Return CDbl(replyText)
                 Else
@@ -767,7 +767,7 @@ Partial Public Class XLLModule1
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If (IsNumeric(replyText)) Then
                     Return CDbl(replyText)
                 Else
@@ -806,7 +806,7 @@ Partial Public Class XLLModule1
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If (IsNumeric(replyText)) Then
                     Return CDbl(replyText)
                 Else
@@ -845,7 +845,7 @@ Partial Public Class XLLModule1
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If (IsNumeric(replyText)) Then
                     Return CDbl(replyText)
                 Else
@@ -884,7 +884,7 @@ Partial Public Class XLLModule1
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" & Microsoft.VisualBasic.Right(findString, 3) + "/" + year + "/" + quarter
 
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If (IsNumeric(replyText)) Then
                     Return CDbl(replyText)
                 Else

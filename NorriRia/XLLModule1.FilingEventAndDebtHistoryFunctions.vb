@@ -39,7 +39,7 @@ Partial Public Class XLLModule1
                 ' the path.
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
 
                 ' Numeric text becomes a Double so the cell holds a number, e.g. "1234.5" becomes
                 ' 1234.5. Anything else, including text the service sends instead of a value, goes
@@ -221,7 +221,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
 
                 ' Numeric replies become a Double so spreadsheet arithmetic works on the cell,
                 ' e.g. "52.10" becomes 52.1.
@@ -256,7 +256,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -291,7 +291,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -323,7 +323,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -354,7 +354,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -385,7 +385,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -416,7 +416,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -447,7 +447,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -478,7 +478,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -509,7 +509,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -540,7 +540,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -571,7 +571,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -602,7 +602,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -633,7 +633,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -664,7 +664,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -698,7 +698,7 @@ Partial Public Class XLLModule1
                 ' its own segment.
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)

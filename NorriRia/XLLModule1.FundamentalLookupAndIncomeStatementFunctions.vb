@@ -246,7 +246,7 @@ skip:
                 Dim url As String = ""
                 If quarter = "" Then quarter = "2"
                 url = publicvars.mainurlforapisetting + "getFundamentalValue/" & Symbol & "/" & ruleParameter & "/" & Right(typeOfParam, 3) & "/" & year & "/" & quarter
-                Dim retur As String = getURLString(url, True)
+                Dim retur As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(url, True))
                 If IsNumeric(retur) Then Return CDbl(retur) Else Return retur
             Catch ex As Exception
                 Return "NA"
@@ -270,7 +270,7 @@ skip:
                 url = publicvars.mainurlforapisetting + "getFundamentalValue/" & Symbol & "/" & ruleParameter & "/" & Right(typeOfParam, 3) & "/" & year & "/" & quarter
                 stpWatch.Stop()
                 Debug.WriteLine(stpWatch.ElapsedMilliseconds)
-                Dim retur As String = getURLString(url, True)
+                Dim retur As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(url, True))
                 If IsNumeric(retur) Then Return CDbl(retur) Else Return retur
             Catch ex As Exception
                 Return "NA"
@@ -294,7 +294,7 @@ skip:
                 If quarter = "" Then quarter = "2"
                 url = publicvars.mainurlforapisetting + "getFundamentalValue/" & Symbol & "/" & ruleParameter & "/" & Right(typeOfParam, 3) & "/" & year & "/" & quarter
                 Try
-                    Dim retur As String = getURLString(url, True)
+                    Dim retur As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(url, True))
                     If IsNumeric(retur) Then Return CDbl(retur) Else Return retur
                 Catch ex As Exception
                     Return "NA"
@@ -320,7 +320,7 @@ skip:
                 If quarter = "" Then quarter = "2"
                 url = publicvars.mainurlforapisetting + "getFundamentalValue/" & Symbol & "/" & ruleParameter & "/" & Right(typeOfParam, 3) & "/" & year & "/" & quarter
 
-                Dim retur As String = getURLString(url, True)
+                Dim retur As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(url, True))
                 If IsNumeric(retur) Then Return CDbl(retur) Else Return retur
 
             Catch ex As Exception
@@ -344,7 +344,7 @@ skip:
                 If quarter = "" Then quarter = "2"
                 url = publicvars.mainurlforapisetting + "getFundamentalValue/" & Symbol & "/" & ruleParameter & "/" & Right(typeOfParam, 3) & "/" & year & "/" & quarter
 
-                Dim retur As String = getURLString(url, True)
+                Dim retur As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(url, True))
                 If IsNumeric(retur) Then Return CDbl(retur) Else Return retur
 
             Catch ex As Exception
@@ -367,7 +367,7 @@ skip:
                 If quarter = "" Then quarter = "2"
                 url = publicvars.mainurlforapisetting + "getFundamentalValue/" & Symbol & "/" & ruleParameter & "/" & Right(typeOfParam, 3) & "/" & year & "/" & quarter
 
-                Dim retur As String = getURLString(url, True)
+                Dim retur As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(url, True))
                 If IsNumeric(retur) Then Return CDbl(retur) Else Return retur
 
             Catch ex As Exception
@@ -389,7 +389,7 @@ skip:
                 If quarter = "" Then quarter = "2"
                 url = publicvars.mainurlforapisetting + "getFundamentalValue/" & Symbol & "/" & ruleParameter & "/" & Right(typeOfParam, 3) & "/" & year & "/" & quarter
 
-                Dim retur As String = getURLString(url, True)
+                Dim retur As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(url, True))
                 If IsNumeric(retur) Then Return CDbl(retur) Else Return retur
             Catch ex As Exception
                 Return "NA"
@@ -410,7 +410,7 @@ skip:
                 If quarter = "" Then quarter = "2"
                 url = publicvars.mainurlforapisetting + "getFundamentalValue/" & Symbol & "/" & ruleParameter & "/" & Right(typeOfParam, 3) & "/" & year & "/" & quarter
 
-                Dim retur As String = getURLString(url, True)
+                Dim retur As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(url, True))
                 If IsNumeric(retur) Then Return CDbl(retur) Else Return retur
             Catch ex As Exception
                 Return "NA"
@@ -431,7 +431,7 @@ skip:
                 If quarter = "" Then quarter = "2"
                 url = publicvars.mainurlforapisetting + "getFundamentalValue/" & Symbol & "/" & ruleParameter & "/" & Right(typeOfParam, 3) & "/" & year & "/" & quarter
 
-                Dim retur As String = getURLString(url, True)
+                Dim retur As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(url, True))
                 If IsNumeric(retur) Then Return CDbl(retur) Else Return retur
             Catch ex As Exception
                 Return "NA"
@@ -452,7 +452,7 @@ skip:
                 If quarter = "" Then quarter = "2"
                 url = publicvars.mainurlforapisetting + "getFundamentalValue/" & Symbol & "/" & ruleParameter & "/" & Right(typeOfParam, 3) & "/" & year & "/" & quarter
 
-                Dim retur As String = getURLString(url, True)
+                Dim retur As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(url, True))
                 If IsNumeric(retur) Then Return CDbl(retur) Else Return retur
             Catch ex As Exception
                 Return "NA"
@@ -474,7 +474,7 @@ skip:
                 If quarter = "" Then quarter = "2"
                 url = publicvars.mainurlforapisetting + "getFundamentalValue/" & Symbol & "/" & ruleParameter & "/" & Right(typeOfParam, 3) & "/" & year & "/" & quarter
 
-                Dim retur As String = getURLString(url, True)
+                Dim retur As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(url, True))
                 If IsNumeric(retur) Then Return CDbl(retur) Else Return retur
             Catch ex As Exception
                 Return "NA"
@@ -495,7 +495,7 @@ skip:
                 If quarter = "" Then quarter = "2"
                 url = publicvars.mainurlforapisetting + "getFundamentalValue/" & Symbol & "/" & ruleParameter & "/" & Right(typeOfParam, 3) & "/" & year & "/" & quarter
 
-                Dim retur As String = getURLString(url, True)
+                Dim retur As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(url, True))
                 If IsNumeric(retur) Then Return CDbl(retur) Else Return retur
             Catch ex As Exception
                 Return "NA"
@@ -516,7 +516,7 @@ skip:
                 If quarter = "" Then quarter = "2"
                 url = publicvars.mainurlforapisetting + "getFundamentalValue/" & Symbol & "/" & ruleParameter & "/" & Right(typeOfParam, 3) & "/" & year & "/" & quarter
 
-                Dim retur As String = getURLString(url, True)
+                Dim retur As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(url, True))
                 If IsNumeric(retur) Then Return CDbl(retur) Else Return retur
             Catch ex As Exception
                 Return "NA"
@@ -538,7 +538,7 @@ skip:
                 If quarter = "" Then quarter = "2"
                 url = publicvars.mainurlforapisetting + "getFundamentalValue/" & Symbol & "/" & ruleParameter & "/" & Right(typeOfParam, 3) & "/" & year & "/" & quarter
 
-                Dim retur As String = getURLString(url, True)
+                Dim retur As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(url, True))
                 If IsNumeric(retur) Then Return CDbl(retur) Else Return retur
             Catch ex As Exception
                 Return "NA"

@@ -39,7 +39,7 @@ Partial Public Class XLLModule1
                 ' X, year 2020 and quarter 2 give the path
                 ' getFundamentalValue/X/INTCOVCONTOP/<last 3 of findString>/2020/2.
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 ' Numeric text is converted so that Excel can treat the cell as a number. Any
                 ' other reply, such as a service message, is passed to the cell unchanged.
                 If IsNumeric(replyText) Then
@@ -67,7 +67,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -90,7 +90,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -114,7 +114,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -138,7 +138,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -162,7 +162,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -186,7 +186,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -209,7 +209,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -233,7 +233,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -256,7 +256,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -279,7 +279,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -302,7 +302,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -325,7 +325,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -348,7 +348,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -371,7 +371,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -394,7 +394,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -417,7 +417,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -440,7 +440,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -463,7 +463,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -486,7 +486,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -511,7 +511,7 @@ Partial Public Class XLLModule1
                 Dim requestUrl As String = ""
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim replyText = getURLString(requestUrl, True)
+                Dim replyText = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else

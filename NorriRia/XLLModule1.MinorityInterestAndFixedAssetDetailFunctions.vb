@@ -57,7 +57,7 @@ Partial Public Class XLLModule1
                 ' "2020" and a blank quarter, the path ends in "getFundamentalValue/abc/MINORINT/"
                 ' & Right(findString, 3) & "/2020/2".
                 URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim res As String = getURLString(URL, True)
+                Dim res As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
                 ' IsNumeric and CDbl both follow the current culture, so under a culture that uses
                 ' "," as the group separator a reply of "1,234.5" becomes 1234.5. Any other reply,
                 ' including an empty one, reaches the cell as text.
@@ -86,7 +86,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim res As String = getURLString(URL, True)
+                Dim res As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res
             Catch ex As Exception
@@ -111,7 +111,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim res As String = getURLString(URL, True)
+                Dim res As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res
             Catch ex As Exception
@@ -136,7 +136,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim res As String = getURLString(URL, True)
+                Dim res As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res
             Catch ex As Exception
@@ -161,7 +161,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim res As String = getURLString(URL, True)
+                Dim res As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res
             Catch ex As Exception
@@ -186,7 +186,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim res As String = getURLString(URL, True)
+                Dim res As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res
             Catch ex As Exception
@@ -212,7 +212,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim res As String = getURLString(URL, True)
+                Dim res As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res
             Catch ex As Exception
@@ -237,7 +237,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim res As String = getURLString(URL, True)
+                Dim res As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res
             Catch ex As Exception
@@ -262,7 +262,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim res As String = getURLString(URL, True)
+                Dim res As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res
             Catch ex As Exception
@@ -288,7 +288,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim res As String = getURLString(URL, True)
+                Dim res As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res
             Catch ex As Exception
@@ -313,7 +313,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim res As String = getURLString(URL, True)
+                Dim res As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res
             Catch ex As Exception
@@ -339,7 +339,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim res As String = getURLString(URL, True)
+                Dim res As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res
             Catch ex As Exception
@@ -364,7 +364,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim res As String = getURLString(URL, True)
+                Dim res As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res
             Catch ex As Exception
@@ -390,7 +390,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim res As String = getURLString(URL, True)
+                Dim res As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res
             Catch ex As Exception
@@ -415,7 +415,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim res As String = getURLString(URL, True)
+                Dim res As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res
             Catch ex As Exception
@@ -440,7 +440,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim res As String = getURLString(URL, True)
+                Dim res As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res
             Catch ex As Exception
@@ -466,7 +466,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim res As String = getURLString(URL, True)
+                Dim res As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res
             Catch ex As Exception
@@ -491,7 +491,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim res As String = getURLString(URL, True)
+                Dim res As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res
             Catch ex As Exception
@@ -516,7 +516,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim res As String = getURLString(URL, True)
+                Dim res As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res
             Catch ex As Exception
@@ -541,7 +541,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim res As String = getURLString(URL, True)
+                Dim res As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res
             Catch ex As Exception
@@ -567,7 +567,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 URL = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Right(findString, 3) & "/" & year & "/" & quarter
-                Dim res As String = getURLString(URL, True)
+                Dim res As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(URL, True))
                 If IsNumeric(res) Then Return CDbl(res)
                 Return res
             Catch ex As Exception

@@ -45,7 +45,7 @@ Partial Public Class XLLModule1
                 ' Right(str, 3) & "/2021/2".
                 myurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldname1 + "/" + Right(str, 3) + "/" + year + "/" + quarter
                 ' A request that throws lands in the Catch below, and the cell shows "NA".
-                Dim resp As String = getURLString(myurl, True)
+                Dim resp As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(myurl, True))
                 ' IsNumeric and CDbl both parse by the current culture, so they agree on
                 ' decimal and thousands separators. Any non-numeric reply, including an empty
                 ' one, is returned as text, so service messages reach the cell unchanged.
@@ -71,7 +71,7 @@ Partial Public Class XLLModule1
                 Dim myurl As String = ""
                 If (quarter = "") Then quarter = "2"
                 myurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldname1 + "/" + Right(str, 3) + "/" + year + "/" + quarter
-                Dim resp As String = getURLString(myurl, True)
+                Dim resp As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(myurl, True))
                 If IsNumeric(resp) Then hf_Debt_to_Equity_Ratio = CDbl(resp) Else hf_Debt_to_Equity_Ratio = resp
             Catch ex As Exception
                 Return "NA"
@@ -92,7 +92,7 @@ Partial Public Class XLLModule1
                 Dim myurl As String = ""
                 If (quarter = "") Then quarter = "2"
                 myurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldname1 + "/" + Right(str, 3) + "/" + year + "/" + quarter
-                Dim resp As String = getURLString(myurl, True)
+                Dim resp As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(myurl, True))
                 If IsNumeric(resp) Then hf_Share_Dilution_Ratio = CDbl(resp) Else hf_Share_Dilution_Ratio = resp
             Catch ex As Exception
                 Return "NA"
@@ -112,7 +112,7 @@ Partial Public Class XLLModule1
                 Dim myurl As String = ""
                 If (quarter = "") Then quarter = "2"
                 myurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldname1 + "/" + Right(str, 3) + "/" + year + "/" + quarter
-                Dim resp As String = getURLString(myurl, True)
+                Dim resp As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(myurl, True))
                 If IsNumeric(resp) Then hf_Dividend_Yield = CDbl(resp) Else hf_Dividend_Yield = resp
             Catch ex As Exception
                 Return "NA"
@@ -132,7 +132,7 @@ Partial Public Class XLLModule1
                 Dim myurl As String = ""
                 If (quarter = "") Then quarter = "2"
                 myurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldname1 + "/" + Right(str, 3) + "/" + year + "/" + quarter
-                Dim resp As String = getURLString(myurl, True)
+                Dim resp As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(myurl, True))
                 If IsNumeric(resp) Then hf_EBITDA = CDbl(resp) Else hf_EBITDA = resp
             Catch ex As Exception
                 Return "NA"
@@ -153,7 +153,7 @@ Partial Public Class XLLModule1
                 Dim myurl As String = ""
                 If (quarter = "") Then quarter = "2"
                 myurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldname1 + "/" + Right(str, 3) + "/" + year + "/" + quarter
-                Dim resp As String = getURLString(myurl, True)
+                Dim resp As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(myurl, True))
                 If IsNumeric(resp) Then hf_EBITDA_USD = CDbl(resp) Else hf_EBITDA_USD = resp
             Catch ex As Exception
                 Return "NA"
@@ -177,7 +177,7 @@ Partial Public Class XLLModule1
                 Dim myurl As String = ""
                 If (quarter = "") Then quarter = "2"
                 myurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldname1 + "/" + Right(str, 3) + "/" + year + "/" + quarter
-                Dim resp As String = getURLString(myurl, True)
+                Dim resp As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(myurl, True))
                 If IsNumeric(resp) Then hf_EBITDA_Margin = CDbl(resp) Else hf_EBITDA_Margin = resp
             Catch ex As Exception
                 Return "NA"
@@ -201,7 +201,7 @@ Partial Public Class XLLModule1
                 Dim myurl As String = ""
                 If (quarter = "") Then quarter = "2"
                 myurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldname1 + "/" + Right(str, 3) + "/" + year + "/" + quarter
-                Dim resp As String = getURLString(myurl, True)
+                Dim resp As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(myurl, True))
                 If IsNumeric(resp) Then hf_EPS_Diluted_Growth = CDbl(resp) Else hf_EPS_Diluted_Growth = resp
             Catch ex As Exception
                 Return "NA"
@@ -225,7 +225,7 @@ Partial Public Class XLLModule1
                 Dim myurl As String = ""
                 If (quarter = "") Then quarter = "2"
                 myurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldname1 + "/" + Right(str, 3) + "/" + year + "/" + quarter
-                Dim resp As String = getURLString(myurl, True)
+                Dim resp As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(myurl, True))
                 If IsNumeric(resp) Then hf_EPS_Growth = CDbl(resp) Else hf_EPS_Growth = resp
             Catch ex As Exception
                 Return "NA"
@@ -249,7 +249,7 @@ Partial Public Class XLLModule1
                 Dim myurl As String = ""
                 If (quarter = "") Then quarter = "2"
                 myurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldname1 + "/" + Right(str, 3) + "/" + year + "/" + quarter
-                Dim resp As String = getURLString(myurl, True)
+                Dim resp As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(myurl, True))
                 If IsNumeric(resp) Then hf_Average_Equity = CDbl(resp) Else hf_Average_Equity = resp
             Catch ex As Exception
                 Return "NA"
@@ -269,7 +269,7 @@ Partial Public Class XLLModule1
                 Dim myurl As String = ""
                 If (quarter = "") Then quarter = "2"
                 myurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldname1 + "/" + Right(str, 3) + "/" + year + "/" + quarter
-                Dim resp As String = getURLString(myurl, True)
+                Dim resp As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(myurl, True))
                 If IsNumeric(resp) Then hf_Enterprise_Value = CDbl(resp) Else hf_Enterprise_Value = resp
             Catch ex As Exception
                 Return "NA"
@@ -292,7 +292,7 @@ Partial Public Class XLLModule1
                 Dim myurl As String = ""
                 If (quarter = "") Then quarter = "2"
                 myurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldname1 + "/" + Right(str, 3) + "/" + year + "/" + quarter
-                Dim resp As String = getURLString(myurl, True)
+                Dim resp As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(myurl, True))
                 If IsNumeric(resp) Then hf_Enterprise_Value_over_EBIT = CDbl(resp) Else hf_Enterprise_Value_over_EBIT = resp
             Catch ex As Exception
                 Return "NA"
@@ -316,7 +316,7 @@ Partial Public Class XLLModule1
                 Dim myurl As String = ""
                 If (quarter = "") Then quarter = "2"
                 myurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldname1 + "/" + Right(str, 3) + "/" + year + "/" + quarter
-                Dim resp As String = getURLString(myurl, True)
+                Dim resp As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(myurl, True))
                 If IsNumeric(resp) Then hf_Enterprise_Value_over_EBITDA = CDbl(resp) Else hf_Enterprise_Value_over_EBITDA = resp
             Catch ex As Exception
                 Return "NA"
@@ -336,7 +336,7 @@ Partial Public Class XLLModule1
                 Dim myurl As String = ""
                 If (quarter = "") Then quarter = "2"
                 myurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldname1 + "/" + Right(str, 3) + "/" + year + "/" + quarter
-                Dim resp As String = getURLString(myurl, True)
+                Dim resp As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(myurl, True))
                 If IsNumeric(resp) Then hf_Free_Cash_Flow = CDbl(resp) Else hf_Free_Cash_Flow = resp
             Catch ex As Exception
                 Return "NA"
@@ -356,7 +356,7 @@ Partial Public Class XLLModule1
                 Dim myurl As String = ""
                 If (quarter = "") Then quarter = "2"
                 myurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldname1 + "/" + Right(str, 3) + "/" + year + "/" + quarter
-                Dim resp As String = getURLString(myurl, True)
+                Dim resp As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(myurl, True))
                 If IsNumeric(resp) Then hf_Free_Cash_Flow_per_Share = CDbl(resp) Else hf_Free_Cash_Flow_per_Share = resp
             Catch ex As Exception
                 Return "NA"
@@ -376,7 +376,7 @@ Partial Public Class XLLModule1
                 Dim myurl As String = ""
                 If (quarter = "") Then quarter = "2"
                 myurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldname1 + "/" + Right(str, 3) + "/" + year + "/" + quarter
-                Dim resp As String = getURLString(myurl, True)
+                Dim resp As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(myurl, True))
                 If IsNumeric(resp) Then hf_Foreign_Currency_to_USD_Exchange_Rate = CDbl(resp) Else hf_Foreign_Currency_to_USD_Exchange_Rate = resp
             Catch ex As Exception
                 Return "NA"
@@ -400,7 +400,7 @@ Partial Public Class XLLModule1
                 Dim myurl As String = ""
                 If (quarter = "") Then quarter = "2"
                 myurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldname1 + "/" + Right(str, 3) + "/" + year + "/" + quarter
-                Dim resp As String = getURLString(myurl, True)
+                Dim resp As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(myurl, True))
                 If IsNumeric(resp) Then hf_Gross_Margin = CDbl(resp) Else hf_Gross_Margin = resp
             Catch ex As Exception
                 Return "NA"
@@ -424,7 +424,7 @@ Partial Public Class XLLModule1
                 Dim myurl As String = ""
                 If (quarter = "") Then quarter = "2"
                 myurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldname1 + "/" + Right(str, 3) + "/" + year + "/" + quarter
-                Dim resp As String = getURLString(myurl, True)
+                Dim resp As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(myurl, True))
                 If IsNumeric(resp) Then hf_Financial_Leverage = CDbl(resp) Else hf_Financial_Leverage = resp
             Catch ex As Exception
                 Return "NA"
@@ -444,7 +444,7 @@ Partial Public Class XLLModule1
                 Dim myurl As String = ""
                 If (quarter = "") Then quarter = "2"
                 myurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldname1 + "/" + Right(str, 3) + "/" + year + "/" + quarter
-                Dim resp As String = getURLString(myurl, True)
+                Dim resp As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(myurl, True))
                 If IsNumeric(resp) Then hf_Invested_Capital = CDbl(resp) Else hf_Invested_Capital = resp
             Catch ex As Exception
                 Return "NA"
@@ -468,7 +468,7 @@ Partial Public Class XLLModule1
                 Dim myurl As String = ""
                 If (quarter = "") Then quarter = "2"
                 myurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldname1 + "/" + Right(str, 3) + "/" + year + "/" + quarter
-                Dim resp As String = getURLString(myurl, True)
+                Dim resp As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(myurl, True))
                 If IsNumeric(resp) Then hf_Invested_Capital_Average = CDbl(resp) Else hf_Invested_Capital_Average = resp
             Catch ex As Exception
                 Return "NA"
@@ -492,7 +492,7 @@ Partial Public Class XLLModule1
                 Dim myurl As String = ""
                 If (quarter = "") Then quarter = "2"
                 myurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldname1 + "/" + Right(str, 3) + "/" + year + "/" + quarter
-                Dim resp As String = getURLString(myurl, True)
+                Dim resp As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(myurl, True))
                 If IsNumeric(resp) Then hf_Leverage_Ratio = CDbl(resp) Else hf_Leverage_Ratio = resp
             Catch ex As Exception
                 Return "NA"

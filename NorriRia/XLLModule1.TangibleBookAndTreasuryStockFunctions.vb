@@ -46,7 +46,7 @@ Partial Public Class XLLModule1
                 ' whole string when findString has fewer than three characters.
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
 
                 ' IsNumeric and CDbl both parse with the current culture. For example, "1234.5"
                 ' becomes the number 1234.5 where "." is the decimal separator. Returning a Double
@@ -84,7 +84,7 @@ Partial Public Class XLLModule1
                 End If
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -114,7 +114,7 @@ Partial Public Class XLLModule1
                 End If
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -144,7 +144,7 @@ Partial Public Class XLLModule1
                 End If
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -174,7 +174,7 @@ Partial Public Class XLLModule1
                 End If
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -204,7 +204,7 @@ Partial Public Class XLLModule1
                 End If
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -234,7 +234,7 @@ Partial Public Class XLLModule1
                 End If
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -263,7 +263,7 @@ Partial Public Class XLLModule1
                 End If
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -293,7 +293,7 @@ Partial Public Class XLLModule1
                 End If
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -323,7 +323,7 @@ Partial Public Class XLLModule1
                 End If
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -353,7 +353,7 @@ Partial Public Class XLLModule1
                 End If
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -383,7 +383,7 @@ Partial Public Class XLLModule1
                 End If
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -413,7 +413,7 @@ Partial Public Class XLLModule1
                 End If
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -443,7 +443,7 @@ Partial Public Class XLLModule1
                 End If
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -473,7 +473,7 @@ Partial Public Class XLLModule1
                 End If
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -503,7 +503,7 @@ Partial Public Class XLLModule1
                 End If
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -532,7 +532,7 @@ Partial Public Class XLLModule1
                 End If
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -562,7 +562,7 @@ Partial Public Class XLLModule1
                 End If
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -591,7 +591,7 @@ Partial Public Class XLLModule1
                 End If
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -621,7 +621,7 @@ Partial Public Class XLLModule1
                 End If
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
@@ -651,7 +651,7 @@ Partial Public Class XLLModule1
                 End If
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
 
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)

@@ -58,7 +58,7 @@ Partial Public Class XLLModule1
                 ' If valtofetch is shorter than three characters, Right returns all of it. Year is
                 ' passed through unchecked.
                 url = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fundamentaltag & "/" & Right(valtofetch, 3) & "/" & year & "/" & quarter
-                Dim strr As String = getURLString(url, True)
+                Dim strr As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(url, True))
                 ' IsNumeric and CDbl both follow the current culture, so any text accepted here
                 ' converts without an error.
                 If IsNumeric(strr) Then
@@ -95,7 +95,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 url = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fundamentaltag & "/" & Right(valtofetch, 3) & "/" & year & "/" & quarter
-                Dim strr As String = getURLString(url, True)
+                Dim strr As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(url, True))
                 If IsNumeric(strr) Then
                     Return CDbl(strr)
                 Else
@@ -126,7 +126,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 url = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fundamentaltag & "/" & Right(valtofetch, 3) & "/" & year & "/" & quarter
-                Dim strr As String = getURLString(url, True)
+                Dim strr As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(url, True))
                 If IsNumeric(strr) Then
                     Return CDbl(strr)
                 Else
@@ -157,7 +157,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 url = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fundamentaltag & "/" & Right(valtofetch, 3) & "/" & year & "/" & quarter
-                Dim strr As String = getURLString(url, True)
+                Dim strr As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(url, True))
                 If IsNumeric(strr) Then
                     Return CDbl(strr)
                 Else
@@ -188,7 +188,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 url = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fundamentaltag & "/" & Right(valtofetch, 3) & "/" & year & "/" & quarter
-                Dim strr As String = getURLString(url, True)
+                Dim strr As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(url, True))
                 If IsNumeric(strr) Then
                     Return CDbl(strr)
                 Else
@@ -219,7 +219,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 url = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fundamentaltag & "/" & Right(valtofetch, 3) & "/" & year & "/" & quarter
-                Dim strr As String = getURLString(url, True)
+                Dim strr As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(url, True))
                 If IsNumeric(strr) Then
                     Return CDbl(strr)
                 Else
@@ -250,7 +250,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 url = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fundamentaltag & "/" & Right(valtofetch, 3) & "/" & year & "/" & quarter
-                Dim strr As String = getURLString(url, True)
+                Dim strr As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(url, True))
                 If IsNumeric(strr) Then
                     Return CDbl(strr)
                 Else
@@ -281,7 +281,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 url = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fundamentaltag & "/" & Right(valtofetch, 3) & "/" & year & "/" & quarter
-                Dim strr As String = getURLString(url, True)
+                Dim strr As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(url, True))
                 If IsNumeric(strr) Then
                     Return CDbl(strr)
                 Else
@@ -312,7 +312,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 url = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fundamentaltag & "/" & Right(valtofetch, 3) & "/" & year & "/" & quarter
-                Dim strr As String = getURLString(url, True)
+                Dim strr As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(url, True))
                 If IsNumeric(strr) Then
                     Return CDbl(strr)
                 Else
@@ -343,7 +343,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 url = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fundamentaltag & "/" & Right(valtofetch, 3) & "/" & year & "/" & quarter
-                Dim strr As String = getURLString(url, True)
+                Dim strr As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(url, True))
                 If IsNumeric(strr) Then
                     Return CDbl(strr)
                 Else
@@ -374,7 +374,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 url = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fundamentaltag & "/" & Right(valtofetch, 3) & "/" & year & "/" & quarter
-                Dim strr As String = getURLString(url, True)
+                Dim strr As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(url, True))
                 If IsNumeric(strr) Then
                     Return CDbl(strr)
                 Else
@@ -405,7 +405,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 url = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fundamentaltag & "/" & Right(valtofetch, 3) & "/" & year & "/" & quarter
-                Dim strr As String = getURLString(url, True)
+                Dim strr As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(url, True))
                 If IsNumeric(strr) Then
                     Return CDbl(strr)
                 Else
@@ -436,7 +436,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 url = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fundamentaltag & "/" & Right(valtofetch, 3) & "/" & year & "/" & quarter
-                Dim strr As String = getURLString(url, True)
+                Dim strr As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(url, True))
                 If IsNumeric(strr) Then
                     Return CDbl(strr)
                 Else
@@ -467,7 +467,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 url = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fundamentaltag & "/" & Right(valtofetch, 3) & "/" & year & "/" & quarter
-                Dim strr As String = getURLString(url, True)
+                Dim strr As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(url, True))
                 If IsNumeric(strr) Then
                     Return CDbl(strr)
                 Else
@@ -498,7 +498,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 url = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fundamentaltag & "/" & Right(valtofetch, 3) & "/" & year & "/" & quarter
-                Dim strr As String = getURLString(url, True)
+                Dim strr As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(url, True))
                 If IsNumeric(strr) Then
                     Return CDbl(strr)
                 Else
@@ -530,7 +530,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 url = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fundamentaltag & "/" & Right(valtofetch, 3) & "/" & year & "/" & quarter
-                Dim strr As String = getURLString(url, True)
+                Dim strr As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(url, True))
                 If IsNumeric(strr) Then
                     Return CDbl(strr)
                 Else
@@ -561,7 +561,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 url = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fundamentaltag & "/" & Right(valtofetch, 3) & "/" & year & "/" & quarter
-                Dim strr As String = getURLString(url, True)
+                Dim strr As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(url, True))
                 If IsNumeric(strr) Then
                     Return CDbl(strr)
                 Else
@@ -592,7 +592,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 url = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fundamentaltag & "/" & Right(valtofetch, 3) & "/" & year & "/" & quarter
-                Dim strr As String = getURLString(url, True)
+                Dim strr As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(url, True))
                 If IsNumeric(strr) Then
                     Return CDbl(strr)
                 Else
@@ -623,7 +623,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 url = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fundamentaltag & "/" & Right(valtofetch, 3) & "/" & year & "/" & quarter
-                Dim strr As String = getURLString(url, True)
+                Dim strr As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(url, True))
                 If IsNumeric(strr) Then
                     Return CDbl(strr)
                 Else
@@ -655,7 +655,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 url = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fundamentaltag & "/" & Right(valtofetch, 3) & "/" & year & "/" & quarter
-                Dim strr As String = getURLString(url, True)
+                Dim strr As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(url, True))
                 If IsNumeric(strr) Then
                     Return CDbl(strr)
                 Else
@@ -686,7 +686,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 url = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fundamentaltag & "/" & Right(valtofetch, 3) & "/" & year & "/" & quarter
-                Dim strr As String = getURLString(url, True)
+                Dim strr As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(url, True))
                 If IsNumeric(strr) Then
                     Return CDbl(strr)
                 Else

@@ -44,7 +44,7 @@ Partial Public Class XLLModule1
                 ' Symbol is inserted as typed, and only the ToFindString lookup gets the
                 ' upper-cased form.
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 ' Numeric replies become Double so the worksheet can calculate with them. Any
                 ' other reply text, such as a service message, is shown in the cell unchanged.
                 If IsNumeric(replyText) Then
@@ -74,7 +74,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -100,7 +100,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -126,7 +126,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -152,7 +152,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -178,7 +178,7 @@ Partial Public Class XLLModule1
                     quarter = "2"
                 End If
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & fieldCode & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else

@@ -41,7 +41,7 @@ Partial Public Class XLLModule1
                 ' of the parts.
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 ' IsNumeric and CDbl both follow the current culture, so a service reply like
                 ' "1234.5" becomes the Double 1234.5 and Excel treats it as a number. An empty
                 ' reply fails IsNumeric and is returned as empty text.
@@ -77,7 +77,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -106,7 +106,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -135,7 +135,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -164,7 +164,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -193,7 +193,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -222,7 +222,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -251,7 +251,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -280,7 +280,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -309,7 +309,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -338,7 +338,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -367,7 +367,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -396,7 +396,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -425,7 +425,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -454,7 +454,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -483,7 +483,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -512,7 +512,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -541,7 +541,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -570,7 +570,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -599,7 +599,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -628,7 +628,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + fieldCode + "/" + Right(findString, 3) + "/" + year + "/" + quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else

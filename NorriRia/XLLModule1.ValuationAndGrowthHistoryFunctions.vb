@@ -52,7 +52,7 @@ Partial Public Class XLLModule1
                 ' ".../getFundamentalValue/msft/MARKETCAP/<last three>/2021/2".
                 newurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + typedata + "/" + Right(findstring, 3) + "/" + year + "/" + quarter
 
-                Dim responsebyHTTP As String = getURLString(newurl, True)
+                Dim responsebyHTTP As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(newurl, True))
                 ' Numeric reply text is converted to a Double so the cell holds a number, for
                 ' example "12.5" becomes 12.5. Any other reply text is shown in the cell
                 ' unchanged. IsNumeric and CDbl both read the text using the current culture.
@@ -91,7 +91,7 @@ Partial Public Class XLLModule1
                 Dim newurl As String = ""
                 newurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + typedata + "/" + Right(findstring, 3) + "/" + year + "/" + quarter
 
-                Dim responsebyHTTP As String = getURLString(newurl, True)
+                Dim responsebyHTTP As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(newurl, True))
                 If IsNumeric(responsebyHTTP) Then
                     Return CDbl(responsebyHTTP)
                 Else
@@ -123,7 +123,7 @@ Partial Public Class XLLModule1
                 Dim newurl As String = ""
                 newurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + typedata + "/" + Right(findstring, 3) + "/" + year + "/" + quarter
 
-                Dim responsebyHTTP As String = getURLString(newurl, True)
+                Dim responsebyHTTP As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(newurl, True))
                 If IsNumeric(responsebyHTTP) Then
                     Return CDbl(responsebyHTTP)
                 Else
@@ -154,7 +154,7 @@ Partial Public Class XLLModule1
                 Dim newurl As String = ""
                 newurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + typedata + "/" + Right(findstring, 3) + "/" + year + "/" + quarter
 
-                Dim responsebyHTTP As String = getURLString(newurl, True)
+                Dim responsebyHTTP As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(newurl, True))
                 If IsNumeric(responsebyHTTP) Then
                     Return CDbl(responsebyHTTP)
                 Else
@@ -186,7 +186,7 @@ Partial Public Class XLLModule1
                 Dim newurl As String = ""
                 newurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + typedata + "/" + Right(findstring, 3) + "/" + year + "/" + quarter
 
-                Dim responsebyHTTP As String = getURLString(newurl, True)
+                Dim responsebyHTTP As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(newurl, True))
                 If IsNumeric(responsebyHTTP) Then
                     Return CDbl(responsebyHTTP)
                 Else
@@ -218,7 +218,7 @@ Partial Public Class XLLModule1
                 Dim newurl As String = ""
                 newurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + typedata + "/" + Right(findstring, 3) + "/" + year + "/" + quarter
 
-                Dim responsebyHTTP As String = getURLString(newurl, True)
+                Dim responsebyHTTP As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(newurl, True))
                 If IsNumeric(responsebyHTTP) Then
                     Return CDbl(responsebyHTTP)
                 Else
@@ -250,7 +250,7 @@ Partial Public Class XLLModule1
                 Dim newurl As String = ""
                 newurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + typedata + "/" + Right(findstring, 3) + "/" + year + "/" + quarter
 
-                Dim responsebyHTTP As String = getURLString(newurl, True)
+                Dim responsebyHTTP As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(newurl, True))
                 If IsNumeric(responsebyHTTP) Then
                     Return CDbl(responsebyHTTP)
                 Else
@@ -281,7 +281,7 @@ Partial Public Class XLLModule1
                 Dim newurl As String = ""
                 newurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + typedata + "/" + Right(findstring, 3) + "/" + year + "/" + quarter
 
-                Dim responsebyHTTP As String = getURLString(newurl, True)
+                Dim responsebyHTTP As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(newurl, True))
                 If IsNumeric(responsebyHTTP) Then
                     Return CDbl(responsebyHTTP)
                 Else
@@ -312,7 +312,7 @@ Partial Public Class XLLModule1
                 Dim newurl As String = ""
                 newurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + typedata + "/" + Right(findstring, 3) + "/" + year + "/" + quarter
 
-                Dim responsebyHTTP As String = getURLString(newurl, True)
+                Dim responsebyHTTP As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(newurl, True))
                 If IsNumeric(responsebyHTTP) Then
                     Return CDbl(responsebyHTTP)
                 Else
@@ -344,7 +344,7 @@ Partial Public Class XLLModule1
                 Dim newurl As String = ""
                 newurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + typedata + "/" + Right(findstring, 3) + "/" + year + "/" + quarter
 
-                Dim responsebyHTTP As String = getURLString(newurl, True)
+                Dim responsebyHTTP As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(newurl, True))
                 If IsNumeric(responsebyHTTP) Then
                     Return CDbl(responsebyHTTP)
                 Else
@@ -375,7 +375,7 @@ Partial Public Class XLLModule1
                 Dim newurl As String = ""
                 newurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + typedata + "/" + Right(findstring, 3) + "/" + year + "/" + quarter
 
-                Dim responsebyHTTP As String = getURLString(newurl, True)
+                Dim responsebyHTTP As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(newurl, True))
                 If IsNumeric(responsebyHTTP) Then
                     Return CDbl(responsebyHTTP)
                 Else
@@ -407,7 +407,7 @@ Partial Public Class XLLModule1
                 Dim newurl As String = ""
                 newurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + typedata + "/" + Right(findstring, 3) + "/" + year + "/" + quarter
 
-                Dim responsebyHTTP As String = getURLString(newurl, True)
+                Dim responsebyHTTP As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(newurl, True))
                 If IsNumeric(responsebyHTTP) Then
                     Return CDbl(responsebyHTTP)
                 Else
@@ -438,7 +438,7 @@ Partial Public Class XLLModule1
                 Dim newurl As String = ""
                 newurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + typedata + "/" + Right(findstring, 3) + "/" + year + "/" + quarter
 
-                Dim responsebyHTTP As String = getURLString(newurl, True)
+                Dim responsebyHTTP As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(newurl, True))
                 If IsNumeric(responsebyHTTP) Then
                     Return CDbl(responsebyHTTP)
                 Else
@@ -469,7 +469,7 @@ Partial Public Class XLLModule1
                 Dim newurl As String = ""
                 newurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + typedata + "/" + Right(findstring, 3) + "/" + year + "/" + quarter
 
-                Dim responsebyHTTP As String = getURLString(newurl, True)
+                Dim responsebyHTTP As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(newurl, True))
                 If IsNumeric(responsebyHTTP) Then
                     Return CDbl(responsebyHTTP)
                 Else
@@ -500,7 +500,7 @@ Partial Public Class XLLModule1
                 Dim newurl As String = ""
                 newurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + typedata + "/" + Right(findstring, 3) + "/" + year + "/" + quarter
 
-                Dim responsebyHTTP As String = getURLString(newurl, True)
+                Dim responsebyHTTP As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(newurl, True))
                 If IsNumeric(responsebyHTTP) Then
                     Return CDbl(responsebyHTTP)
                 Else
@@ -531,7 +531,7 @@ Partial Public Class XLLModule1
                 Dim newurl As String = ""
                 newurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + typedata + "/" + Right(findstring, 3) + "/" + year + "/" + quarter
 
-                Dim responsebyHTTP As String = getURLString(newurl, True)
+                Dim responsebyHTTP As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(newurl, True))
                 If IsNumeric(responsebyHTTP) Then
                     Return CDbl(responsebyHTTP)
                 Else
@@ -562,7 +562,7 @@ Partial Public Class XLLModule1
                 Dim newurl As String = ""
                 newurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + typedata + "/" + Right(findstring, 3) + "/" + year + "/" + quarter
 
-                Dim responsebyHTTP As String = getURLString(newurl, True)
+                Dim responsebyHTTP As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(newurl, True))
                 If IsNumeric(responsebyHTTP) Then
                     Return CDbl(responsebyHTTP)
                 Else
@@ -592,7 +592,7 @@ Partial Public Class XLLModule1
                 Dim newurl As String = ""
                 newurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + typedata + "/" + Right(findstring, 3) + "/" + year + "/" + quarter
 
-                Dim responsebyHTTP As String = getURLString(newurl, True)
+                Dim responsebyHTTP As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(newurl, True))
                 If IsNumeric(responsebyHTTP) Then
                     Return CDbl(responsebyHTTP)
                 Else
@@ -623,7 +623,7 @@ Partial Public Class XLLModule1
                 Dim newurl As String = ""
                 newurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + typedata + "/" + Right(findstring, 3) + "/" + year + "/" + quarter
 
-                Dim responsebyHTTP As String = getURLString(newurl, True)
+                Dim responsebyHTTP As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(newurl, True))
                 If IsNumeric(responsebyHTTP) Then
                     Return CDbl(responsebyHTTP)
                 Else
@@ -654,7 +654,7 @@ Partial Public Class XLLModule1
                 Dim newurl As String = ""
                 newurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + typedata + "/" + Right(findstring, 3) + "/" + year + "/" + quarter
 
-                Dim responsebyHTTP As String = getURLString(newurl, True)
+                Dim responsebyHTTP As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(newurl, True))
                 If IsNumeric(responsebyHTTP) Then
                     Return CDbl(responsebyHTTP)
                 Else
@@ -690,7 +690,7 @@ Partial Public Class XLLModule1
                 ' of them.
                 newurl = publicvars.mainurlforapisetting + "getFundamentalValue/" + Symbol + "/" + typedata + "/" + Right(findstring, 3) + "/" + year + "/" + quarter
 
-                Dim responsebyHTTP As String = getURLString(newurl, True)
+                Dim responsebyHTTP As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(newurl, True))
                 If IsNumeric(responsebyHTTP) Then
                     Return CDbl(responsebyHTTP)
                 Else

@@ -81,7 +81,7 @@ Partial Public Class XLLModule1
 
                 ' Any exception from the request or from building the URL ends in the Catch below,
                 ' so the cell shows "NA" rather than an Excel error.
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 ' IsNumeric and CDbl both follow the current culture, so any text accepted here
                 ' converts below. Returning a Double lets Excel use the value in formulas. An
                 ' empty or non-numeric answer is returned as text unchanged.
@@ -119,7 +119,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -151,7 +151,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -183,7 +183,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -215,7 +215,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -247,7 +247,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -279,7 +279,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -311,7 +311,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -343,7 +343,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -375,7 +375,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -407,7 +407,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -439,7 +439,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -471,7 +471,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -503,7 +503,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -535,7 +535,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -567,7 +567,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -599,7 +599,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -631,7 +631,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -663,7 +663,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -695,7 +695,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
@@ -727,7 +727,7 @@ Partial Public Class XLLModule1
                 If quarter = "" Then quarter = "2"
                 requestUrl = publicvars.mainurlforapisetting & "getFundamentalValue/" & Symbol & "/" & acronym & "/" & Microsoft.VisualBasic.Right(findString, 3) & "/" & year & "/" & quarter
 
-                Dim replyText As String = getURLString(requestUrl, True)
+                Dim replyText As String = GeneralFunctions.normalizeDecimalSeparator(getURLString(requestUrl, True))
                 If IsNumeric(replyText) Then
                     Return CDbl(replyText)
                 Else
