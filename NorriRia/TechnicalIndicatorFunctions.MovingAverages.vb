@@ -48,19 +48,19 @@ Partial Public Class TechnicalIndicatorFunctions
         Return outcome
     End Function
     ''' <summary>
-    ''' Columns here are high then low, not the open-first layout DojiStar reads. Each value is (H +
-    ''' L) / 2, so H=12 and L=8 give 10.
+    ''' Columns are open, high, low, close, the layout DojiStar reads; columns 1 and 2 are read. Each
+    ''' value is (H + L) / 2, so H=12 and L=8 give 10.
     ''' </summary>
     Public Shared Function MedianPrice(ByVal Data As Object) As Object
         Dim Data1 As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
         Dim high(Data1.GetUpperBound(0)) As Double
         For Count = 0 To UBound(Data1, 1)
-            high(Count) = Data1(Count, 0)
+            high(Count) = Data1(Count, 1)
         Next
 
         Dim low(Data1.GetUpperBound(0)) As Double
         For Count = 0 To UBound(Data1, 1)
-            low(Count) = Data1(Count, 1)
+            low(Count) = Data1(Count, 2)
         Next
 
         Array.Reverse(high)
@@ -74,23 +74,23 @@ Partial Public Class TechnicalIndicatorFunctions
         Return outreal
     End Function
     ''' <summary>
-    ''' Columns are high, low, close. Each value is (H + L + 2C) / 4, so H=12, L=8, C=11 give (12 +
-    ''' 8 + 22) / 4 = 10.5.
+    ''' Columns are open, high, low, close; columns 1 to 3 are read. Each value is (H + L + 2C) / 4,
+    ''' so H=12, L=8, C=11 give (12 + 8 + 22) / 4 = 10.5.
     ''' </summary>
     Public Shared Function WeightedPrice(ByVal Data As Object) As Object
         Dim Data1 As Array = TechnicalCommonMethods.OHLCDoubleData(Data)
         Dim high(Data1.GetUpperBound(0)) As Double
         For Count = 0 To UBound(Data1, 1)
-            high(Count) = Data1(Count, 0)
+            high(Count) = Data1(Count, 1)
         Next
 
         Dim low(Data1.GetUpperBound(0)) As Double
         For Count = 0 To UBound(Data1, 1)
-            low(Count) = Data1(Count, 1)
+            low(Count) = Data1(Count, 2)
         Next
         Dim close(Data1.GetUpperBound(0)) As Double
         For Count = 0 To UBound(Data1, 1)
-            close(Count) = Data1(Count, 2)
+            close(Count) = Data1(Count, 3)
         Next
 
         Array.Reverse(close)

@@ -98,6 +98,9 @@ Public Class IndicatorFunctionTests
         Assert.Equal(2.476033, atr(0), 5)
         ' Typical price over Open, High, Low, Close: (H + L + C) / 3 of each bar, (20.75 + 18.15 + 20) / 3 at the top.
         Assert.Equal(19.633333, CType(TechnicalIndicatorFunctions.TypicalPrice(Cells("A1:D15")), Double())(0), 5)
+        ' Median (H + L) / 2 and weighted close (H + L + 2C) / 4 over the same range.
+        Assert.Equal(19.45, CType(TechnicalIndicatorFunctions.MedianPrice(Cells("A1:D15")), Double())(0), 6)
+        Assert.Equal(19.725, CType(TechnicalIndicatorFunctions.WeightedPrice(Cells("A1:D15")), Double())(0), 6)
         ' Stochastic(5, 3 SMA, 3 SMA): %K over the five-bar range, smoothed twice.
         Dim stoch As Double(,) = TechnicalIndicatorFunctions.stoch(Cells("B1:D15"), 5, 3, 0, 3, 0)
         Assert.Equal(7, stoch.GetLength(0))
