@@ -330,7 +330,7 @@ Partial Public Class AddinModule
         Else
             lastValue = r.Value
         End If
-        r.FormulaR1C1 = String.Format("={0}(""MSFT"",""ADX"",""14"")", "TechnicalIndicator")
+        r.FormulaR1C1 = String.Format("={0}(""MSFT"")", "ReturnOnAssets")
         Dim resultWizard = r.FunctionWizard()
         If Not resultWizard Then retainLastValue(lastFormula, lastValue, r)
     End Sub
@@ -344,7 +344,7 @@ Partial Public Class AddinModule
         Else
             lastValue = r.Value
         End If
-        r.FormulaR1C1 = String.Format("={0}(""MSFT"",""PLUS_DI"",""14"")", "TechnicalIndicator")
+        r.FormulaR1C1 = String.Format("={0}(""MSFT"")", "ReturnOnCapital")
         Dim resultWizard = r.FunctionWizard()
         If Not resultWizard Then retainLastValue(lastFormula, lastValue, r)
     End Sub

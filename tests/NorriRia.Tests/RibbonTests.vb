@@ -101,6 +101,10 @@ Public Class RibbonTests
                       app.ActiveSheet.Range("C3").Select()
                       Assert.True(host.Click("btnPopularLastPrice"))
                       Assert.Equal("=Last(""MSFT"")", app.ActiveSheet.Range("C3").Formula)
+                      Assert.True(host.Click("btnKeyRatioReturnOnAssets"))
+                      Assert.Equal("=ReturnOnAssets(""MSFT"")", app.ActiveSheet.Range("C3").Formula)
+                      Assert.True(host.Click("btnKeyRatioReturnOnCapital"))
+                      Assert.Equal("=ReturnOnCapital(""MSFT"")", app.ActiveSheet.Range("C3").Formula)
                   End Sub)
     End Sub
 
@@ -274,6 +278,38 @@ Public Class RibbonTests
                                    {sheet.Range("E1").Value, sheet.Range("F1").Value, sheet.Range("G1").Value, sheet.Range("H1").Value})
                       Assert.IsType(Of Double)(sheet.Range("F2").Value)
                       Assert.IsType(Of Double)(sheet.Range("H2").Value)
+                  End Sub)
+    End Sub
+
+    ' The pattern report asks for the prices, then for one result cell, and writes a row per
+    ' pattern with its count.
+    <Fact>
+    Public Sub PatternReportCountsEachPatternOnItsOwnRow()
+        WithAddin(Sub(app, host, addin)
+                      Dim sheet = CType(app.ActiveSheet, Excel.Worksheet)
+                      For i = 0 To 39
+                          sheet.Range("A" & (i + 2) & ":D" & (i + 2)).Value = New Double() {100 + i Mod 7, 103 + i Mod 7, 98 + i Mod 5, 101 + i Mod 3}
+                      Next
+                      ' Newest on top: two white candles side by side above a gap.
+                      sheet.Range("A5:D7").Value = New Double(,) {{104.2, 106, 103.5, 105.3}, {104, 106, 103.5, 105}, {100, 102, 98, 101}}
+                      sheet.Range("A2:D41").Select()
+                      Using timer As New Windows.Forms.Timer With {.Interval = 200}
+                          AddHandler timer.Tick, Sub()
+                                                     For Each dialog In Windows.Forms.Application.OpenForms.OfType(Of Windows.Forms.Form)().Where(Function(f) f.Modal).ToList()
+                                                         If dialog.Controls(0).Text.StartsWith("Select only one cell") Then dialog.Controls(1).Text = "F2"
+                                                         If dialog.AcceptButton IsNot Nothing Then dialog.AcceptButton.PerformClick() Else dialog.Close()
+                                                     Next
+                                                 End Sub
+                          timer.Start()
+                          addin.PatternReport()
+                      End Using
+                      Dim names = Enumerable.Range(1, 80).Select(Function(r) CStr(sheet.Cells(r, 6).Value)).ToList()
+                      Dim count = Function(name As String) CInt(sheet.Cells(names.IndexOf(name) + 1, 7).Value)
+                      Assert.Equal(addin.CountNonZeros(addin.HaramiPattern()), count("Harami Pattern"))
+                      Assert.Equal(addin.CountNonZeros(addin.HaramiCross()), count("Harami Cross Pattern"))
+                      Assert.NotEqual(count("Harami Pattern"), count("Harami Cross Pattern"))
+                      Assert.Equal(addin.CountNonZeros(addin.UpSideLine()), count("Up/Down-gap side-by-side white lines"))
+                      Assert.NotEqual(0, count("Up/Down-gap side-by-side white lines"))
                   End Sub)
     End Sub
 
