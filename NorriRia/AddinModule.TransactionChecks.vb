@@ -135,12 +135,11 @@ Partial Public Class AddinModule
     End Function
 
     Function IsValidDate(ByVal dateString As String) As Boolean
-        Dim dateFormats() = {"m/d/yyyy", "m/dd/yyyy", "mm/d/yyyy", "mm/dd/yyyy"}
+        Dim dateFormats() = {"M/d/yyyy", "M/dd/yyyy", "MM/d/yyyy", "MM/dd/yyyy"}
         Try
             Dim myDate As Date
-            Date.TryParseExact(dateString, dateFormats, System.Globalization.CultureInfo.InvariantCulture,
+            IsValidDate = Date.TryParseExact(dateString, dateFormats, System.Globalization.CultureInfo.InvariantCulture,
                                Globalization.DateTimeStyles.None, myDate)
-            IsValidDate = True
         Catch fe As FormatException
             IsValidDate = False
         End Try

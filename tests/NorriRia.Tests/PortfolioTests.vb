@@ -131,4 +131,18 @@ Public Class PortfolioTests
                       End Sub)
     End Sub
 
+    ' A full row passes with a plain date; a date with a time of day is not in MM/dd/yyyy.
+    <Fact>
+    Public Sub TransactionRowWithADateAndTimeIsRefused()
+        WithPortfolio(Sub(app, addin)
+                          Dim sheet = CType(app.ActiveSheet, Excel.Worksheet)
+                          sheet.Range("A2:J2").Value = New Object() {"O'Neil Growth", "AAPL", "Buy", 10, 1, 0, 100, "3/15/2024", "USD", 10}
+                          Assert.True(addin.ValidateTransactionRow(2, 1))
+                          sheet.Range("H2").Value = "3/15/2024 10:30"
+                          Dim valid = True
+                          Assert.Contains("MM/dd/YYYY", RibbonTests.AcceptingDialogs(Sub() valid = addin.ValidateTransactionRow(2, 1)).Single())
+                          Assert.False(valid)
+                      End Sub)
+    End Sub
+
 End Class
