@@ -408,7 +408,7 @@ Partial Public Class AddinModule
             End If
             indicatorIndex = Array.IndexOf(Indicators, "Up/Down-gap side-by-side white lines")
             If (indicatorIndex > -1) Then
-                PlaceTechResultMulti(resultCell, UpsideDownGap(), 1, "Up/Down-gap side-by-side white lines", "", "")
+                PlaceTechResultMulti(resultCell, UpSideLine(), 1, "Up/Down-gap side-by-side white lines", "", "")
             End If
             indicatorIndex = Array.IndexOf(Indicators, "Gravestone Doji")
             If (indicatorIndex > -1) Then
@@ -428,7 +428,7 @@ Partial Public Class AddinModule
             End If
             indicatorIndex = Array.IndexOf(Indicators, "Harami Cross Pattern")
             If (indicatorIndex > -1) Then
-                PlaceTechResultMulti(resultCell, HaramiPattern(), 1, "Harami Cross Pattern", "", "")
+                PlaceTechResultMulti(resultCell, HaramiCross(), 1, "Harami Cross Pattern", "", "")
             End If
             indicatorIndex = Array.IndexOf(Indicators, "High-Wave Candle")
             If (indicatorIndex > -1) Then

@@ -310,6 +310,11 @@ Public Class RibbonTests
                       Assert.NotEqual(count("Harami Pattern"), count("Harami Cross Pattern"))
                       Assert.Equal(addin.CountNonZeros(addin.UpSideLine()), count("Up/Down-gap side-by-side white lines"))
                       Assert.NotEqual(0, count("Up/Down-gap side-by-side white lines"))
+                      ' Run Indicator Groups writes the same two patterns' own values, from E2 over the report's names.
+                      sheet.Range("A2:D41").Select()
+                      AcceptingDialogs(Sub() addin.RunMultipleIndicators({"Harami Cross Pattern", "Up/Down-gap side-by-side white lines"}))
+                      Dim column = Function(c As String) Enumerable.Range(2, 40).Count(Function(r) TypeOf sheet.Range(c & r).Value Is Double AndAlso CDbl(sheet.Range(c & r).Value) <> 0)
+                      Assert.Equal({addin.CountNonZeros(addin.UpSideLine()), addin.CountNonZeros(addin.HaramiCross())}, {column("E"), column("F")})
                   End Sub)
     End Sub
 
