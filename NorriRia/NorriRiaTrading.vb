@@ -1143,7 +1143,7 @@ Public Class NorriRiaTrading
                 Duration = "ext_pm"
             ElseIf Duration.Contains("EXTENDED HOURS") Then
                 Duration = "extended_hours"
-            ElseIf Duration.Contains("GTC EXTENDED") Then
+            ElseIf Duration.Contains("GTC+EXTENDED") Then
                 Duration = "gtc_extended"
             End If
         End If
@@ -1181,7 +1181,7 @@ Public Class NorriRiaTrading
         side = side.ToUpper
         symbol = symbol.ToUpper
         type = type.ToUpper
-        duration = duration.ToUpper
+        duration = duration.ToUpper.Replace("GTC_", "GTC+").Replace("_", " ")
 
         Dim space As String = " "
 

@@ -127,6 +127,8 @@ Public Class WorksheetFunctionTests
         Assert.Equal("BUY +5 MSFT STP 10  [TO OPEN]", Behind(GetType(NorriRia.NorriRiaTrading.XLLContainer), "SingleLegTradeTos", "equity", "msft", 5, "buy", "stop", 10.0, 0.0, "day"))
         ' Extended hours are open to limit orders only.
         Assert.Equal("SELL -5 MSFT @10 LMT EXT AM [TO CLOSE]", Behind(GetType(NorriRia.NorriRiaTrading.XLLContainer), "SingleLegTradeTos", "equity", "msft", 5, "sell", "limit", 10.0, 0.0, "ext am"))
+        ' TradeSingleLegThinkOrSwim hands the duration on by its TradingDuration name.
+        Assert.Equal("SELL -5 MSFT @10 LMT GTC+EXTENDED [TO CLOSE]", Behind(GetType(NorriRia.NorriRiaTrading.XLLContainer), "SingleLegTradeTos", "equity", "msft", 5, "sell", "limit", 10.0, 0.0, "gtc_extended"))
         Assert.Equal("Please enter a valid trade duration", Behind(GetType(NorriRia.NorriRiaTrading.XLLContainer), "SingleLegTradeTos", "equity", "msft", 5, "sell", "market", 0.0, 0.0, "ext am"))
         Assert.Equal("https://dash.tradier.com/tradelink?class=equity&symbol=msft&quantity=5&side=sell_short&type=limit&duration=gtc&price=310.5",
                      Behind(GetType(NorriRia.NorriRiaTrading.XLLContainer), "SingleLegTradeTradierLOgic", "equity", "MSFT", 5, "sellshort", "limit", "310.5", "", "gtc"))
