@@ -237,7 +237,7 @@ Partial Public Class AddinModule
         query = Replace(query, "(", "QstartBracket")
         query = Replace(query, ")", "QendBracket")
         query = Replace(query, "@", "QatSign")
-        Return query
+        Return Uri.EscapeDataString(query)
     End Function
 
     Public Function RunDBScalarInt(ByVal Query As String, Optional connectionString As String = "") As Integer
