@@ -368,7 +368,7 @@ Partial Public Class AddinModule
             End If
             indicatorIndex = Array.IndexOf(Indicators, "Closing Marubozu")
             If (indicatorIndex > -1) Then
-                PlaceTechResultMulti(resultCell, Marubozu(), 1, "Closing Marubozu", "", "")
+                PlaceTechResultMulti(resultCell, ClosingMarubozu(), 1, "Closing Marubozu", "", "")
             End If
             indicatorIndex = Array.IndexOf(Indicators, "Concealing Baby Swallow")
             If (indicatorIndex > -1) Then

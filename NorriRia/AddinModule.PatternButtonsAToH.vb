@@ -270,7 +270,7 @@ Partial Public Class AddinModule
 #Region " Marabozu"
 
     ''' <summary>
-    ''' Marubozu command. It writes one series named by the caption.
+    ''' Closing Marubozu command. It writes one series named by the caption.
     ''' </summary>
     Private Sub AdxRibbonButton97_OnClick(sender As Object, control As AddinExpress.MSO.IRibbonControl, pressed As Boolean) Handles AdxRibbonButton97.OnClick
 
@@ -279,7 +279,7 @@ Partial Public Class AddinModule
         Dim b As AddinExpress.MSO.ADXRibbonButton = sender
         Try
             SetupEnvForSingle()
-            PlaceTechResults(Marubozu(), 1, b.Caption, "", "")
+            PlaceTechResults(ClosingMarubozu(), 1, b.Caption, "", "")
         Catch ex As Exception
             MsgBox("Possibly wrong inputs, try again.", MsgBoxStyle.SystemModal, "NorriRia")
         End Try

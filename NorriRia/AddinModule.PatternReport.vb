@@ -93,7 +93,7 @@ Partial Public Class AddinModule
         PlacePatternResult(oResultCell, AbondonedBaby, "Abandoned Baby")
         PlacePatternResult(oResultCell, AdvancedBlock, "Advance Block")
         PlacePatternResult(oResultCell, BetHold, "Belt-hold")
-        PlacePatternResult(oResultCell, Marubozu, "Closing Marubozu")
+        PlacePatternResult(oResultCell, ClosingMarubozu, "Closing Marubozu")
         PlacePatternResult(oResultCell, ConcealingBabySwallow, "Concealing Baby Swallow")
         PlacePatternResult(oResultCell, CounterAttack, "Counterattack")
         PlacePatternResult(oResultCell, DarkCloudColor, "Dark Cloud Cover")

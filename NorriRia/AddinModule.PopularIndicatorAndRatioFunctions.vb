@@ -29,8 +29,9 @@ Partial Public Class AddinModule
             lastValue = r.Value
         End If
         ' Doubled quotes inside the literal become single quotes in the formula, so this writes
-        ' =TechnicalIndicator("MSFT","ADX","14"). The "14" is passed as text, not as a number.
-        r.FormulaR1C1 = String.Format("={0}(""MSFT"",""ADX"",""14"")", "TechnicalIndicator")
+        ' =TechnicalIndicator("MSFT","MACDSIGNAL"): MACD's signal line, named as STOCHFASTK and
+        ' STOCHSLOWK are, by the study and its output.
+        r.FormulaR1C1 = String.Format("={0}(""MSFT"",""MACDSIGNAL"")", "TechnicalIndicator")
         ' The dialog opens on the cell that already holds the sample, so the user starts from
         ' filled-in arguments rather than an empty call.
         Dim resultWizard = r.FunctionWizard()

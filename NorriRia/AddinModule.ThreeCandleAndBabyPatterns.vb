@@ -242,6 +242,13 @@ Partial Public Class AddinModule
     End Function
 
     ''' <summary>
+    ''' The closing marubozu test on the same data as Marubozu, in the same row order.
+    ''' </summary>
+    Public Function ClosingMarubozu()
+        Return TechnicalIndicatorFunctions.ClosingMarubozu(OHLCDoubleData(Nothing, False))
+    End Function
+
+    ''' <summary>
     ''' Same steps as ThreeLineStrike, using the belt hold test.
     ''' </summary>
     Public Function BetHold()

@@ -224,8 +224,7 @@ Public Class ChatgptTaskPane
                     ' rather than through e.ReturnValue.
                     Dim rangeData As String = InvokeExcelRangeSelection()
                     ' The branch depends on the shared address, not on rangeData. The selection
-                    ' routine clears the address on cancel and sets it only after the cells are
-                    ' read.
+                    ' routine clears the address first and sets it only after the cells are read.
                     If String.IsNullOrEmpty(publicvars.SelectedAIRangeAddress) Then
                         LogMessageToUI("Range selection cancelled/no address.", "Info")
                         WebView1.QueueScriptTask("if(window.updateExcelContext_Wrapper) window.updateExcelContext_Wrapper(null, null);")
@@ -286,6 +285,7 @@ Public Class ChatgptTaskPane
     ''' </summary>
     Private Function InvokeExcelRangeSelection() As String
         Dim selectedRange As office.Range = Nothing
+        publicvars.SelectedAIRangeAddress = String.Empty : publicvars.SelectedAIRangeData = String.Empty
 
         Try
             ' Type 8 makes InputBox return a Range. Cancel returns the Boolean False instead,
@@ -365,7 +365,7 @@ Public Class ChatgptTaskPane
         Catch ex As Exception
             LogMessageToUI("Error reading cell data: " & ex.Message, "Error")
             ' With partial data, the error is logged and processing continues with what was read.
-            ' With none, this text is returned and the address stays unchanged.
+            ' With none, this text is returned and the address stays empty.
             If dataBuilder.Length = 0 Then Return "Error reading cell data."
         End Try
 

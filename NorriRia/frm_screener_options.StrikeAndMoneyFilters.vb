@@ -185,15 +185,15 @@ Partial Public Class frm_screener_options
                     For Each stockStr In _stocks
                         ' Every symbol in _stocks must have a last price; a missing key throws.
                         Dim lastPrice As Double = _lastPrices(stockStr)
-                        Dim filterCall As String = String.Format("([symbolstring] Like '%@{0}%' and [callput] = 'Call' and [strike] < {1})", stockStr, lastPrice)
-                        Dim filterPut As String = String.Format("([symbolstring] Like '%@{0}%' and [callput] = 'Put' and [strike] > {1})", stockStr, lastPrice)
+                        Dim filterCall As String = String.Format(Globalization.CultureInfo.InvariantCulture, "([symbolstring] Like '%@{0}%' and [callput] = 'Call' and [strike] < {1})", stockStr, lastPrice)
+                        Dim filterPut As String = String.Format(Globalization.CultureInfo.InvariantCulture, "([symbolstring] Like '%@{0}%' and [callput] = 'Put' and [strike] > {1})", stockStr, lastPrice)
                         allStocksFilter.Add(String.Format("({0} or {1})", filterCall, filterPut))
                     Next
                 Case MoneyOption.OutOfTheMoney
                     For Each stockStr In _stocks
                         Dim lastPrice As Double = _lastPrices(stockStr)
-                        Dim filterCall As String = String.Format("([symbolstring] Like '%@{0}%' and [callput] = 'Call' and [strike] > {1})", stockStr, lastPrice)
-                        Dim filterPut As String = String.Format("([symbolstring] Like '%@{0}%' and [callput] = 'Put' and [strike] < {1})", stockStr, lastPrice)
+                        Dim filterCall As String = String.Format(Globalization.CultureInfo.InvariantCulture, "([symbolstring] Like '%@{0}%' and [callput] = 'Call' and [strike] > {1})", stockStr, lastPrice)
+                        Dim filterPut As String = String.Format(Globalization.CultureInfo.InvariantCulture, "([symbolstring] Like '%@{0}%' and [callput] = 'Put' and [strike] < {1})", stockStr, lastPrice)
                         allStocksFilter.Add(String.Format("({0} or {1})", filterCall, filterPut))
                     Next
             End Select
@@ -302,7 +302,7 @@ Partial Public Class frm_screener_options
                 ' strikes above the last price gives the n nearest. With last price 102 and
                 ' strikes 95, 100, 105, 110, index 2 keeps 105 and 110. A strike equal to the last
                 ' price is never kept by either direction.
-                Dim filters = _orderedStockStrikes(stockStr).Where(Function(x) x > lastPrice).Take(filterIndex).Select(Function(x) String.Format("([symbolstring] Like '%@{0}%' and [strike] = {1})", stockStr, x))
+                Dim filters = _orderedStockStrikes(stockStr).Where(Function(x) x > lastPrice).Take(filterIndex).Select(Function(x) String.Format(Globalization.CultureInfo.InvariantCulture, "([symbolstring] Like '%@{0}%' and [strike] = {1})", stockStr, x))
                 rules.AddRange(filters)
             Next
         ElseIf filterIndex > 10 And filterIndex < 21 Then
@@ -310,7 +310,7 @@ Partial Public Class frm_screener_options
                 Dim lastPrice As Double = _lastPrices(stockStr)
                 ' Sorting descending first makes Take return the nearest strikes below the price;
                 ' index 12 with the same numbers keeps 100 and 95.
-                Dim filters = _orderedStockStrikes(stockStr).OrderByDescending(Function(x) x).Where(Function(x) x < lastPrice).Take(filterIndex - 10).Select(Function(x) String.Format("([symbolstring] Like '%@{0}%' and [strike] = {1})", stockStr, x))
+                Dim filters = _orderedStockStrikes(stockStr).OrderByDescending(Function(x) x).Where(Function(x) x < lastPrice).Take(filterIndex - 10).Select(Function(x) String.Format(Globalization.CultureInfo.InvariantCulture, "([symbolstring] Like '%@{0}%' and [strike] = {1})", stockStr, x))
                 rules.AddRange(filters)
             Next
         ElseIf filterIndex > 20 Then
@@ -322,10 +322,10 @@ Partial Public Class frm_screener_options
                 Dim abovePrice = lastPrice + (lastPrice * (abovePercentage / 100))
                 Dim belowPrice = lastPrice - (lastPrice * (belowPercentage / 100))
 
-                Dim filtersGtLastP = _orderedStockStrikes(stockStr).Where(Function(x) x >= lastPrice AndAlso x <= abovePrice).Select(Function(x) String.Format("([symbolstring] Like '%@{0}%' and [strike] = {1})", stockStr, x))
+                Dim filtersGtLastP = _orderedStockStrikes(stockStr).Where(Function(x) x >= lastPrice AndAlso x <= abovePrice).Select(Function(x) String.Format(Globalization.CultureInfo.InvariantCulture, "([symbolstring] Like '%@{0}%' and [strike] = {1})", stockStr, x))
                 rules.AddRange(filtersGtLastP)
 
-                Dim filtersLtLastP = _orderedStockStrikes(stockStr).OrderByDescending(Function(x) x).Where(Function(x) x < lastPrice AndAlso x >= belowPrice).Select(Function(x) String.Format("([symbolstring] Like '%@{0}%' and [strike] = {1})", stockStr, x))
+                Dim filtersLtLastP = _orderedStockStrikes(stockStr).OrderByDescending(Function(x) x).Where(Function(x) x < lastPrice AndAlso x >= belowPrice).Select(Function(x) String.Format(Globalization.CultureInfo.InvariantCulture, "([symbolstring] Like '%@{0}%' and [strike] = {1})", stockStr, x))
                 rules.AddRange(filtersLtLastP)
 
             Next
@@ -344,13 +344,13 @@ Partial Public Class frm_screener_options
         If filterIndex > 0 And filterIndex < 11 Then
             For Each stockStr In _stocks
                 Dim lastPrice As Double = _lastPrices(stockStr)
-                Dim filters = _orderedStockStrikes(stockStr).Where(Function(x) x > lastPrice).Take(filterIndex).Select(Function(x) String.Format("([symbolstring] Like '%@{0}%' and [strike] = {1})", stockStr, x))
+                Dim filters = _orderedStockStrikes(stockStr).Where(Function(x) x > lastPrice).Take(filterIndex).Select(Function(x) String.Format(Globalization.CultureInfo.InvariantCulture, "([symbolstring] Like '%@{0}%' and [strike] = {1})", stockStr, x))
                 rules.AddRange(filters)
             Next
         ElseIf filterIndex > 10 And filterIndex < 21 Then
             For Each stockStr In _stocks
                 Dim lastPrice As Double = _lastPrices(stockStr)
-                Dim filters = _orderedStockStrikes(stockStr).OrderByDescending(Function(x) x).Where(Function(x) x < lastPrice).Take(filterIndex - 10).Select(Function(x) String.Format("([symbolstring] Like '%@{0}%' and [strike] = {1})", stockStr, x))
+                Dim filters = _orderedStockStrikes(stockStr).OrderByDescending(Function(x) x).Where(Function(x) x < lastPrice).Take(filterIndex - 10).Select(Function(x) String.Format(Globalization.CultureInfo.InvariantCulture, "([symbolstring] Like '%@{0}%' and [strike] = {1})", stockStr, x))
                 rules.AddRange(filters)
             Next
         End If

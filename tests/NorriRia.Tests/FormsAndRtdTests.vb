@@ -120,6 +120,13 @@ Public Class FormsAndRtdTests
             Assert.Equal("sk-test-123", reloaded.ChatGPTApiKey)
             pane.WebView1.InvokeJSExtension("excelChatWrapperReady")
             Assert.Contains(pane.WebView1.QueuedScripts, Function(script) script.Contains("setOpenAIKey_Wrapper('sk-test-123')"))
+            ' A range picked, then a large one whose warning is cancelled: the page's context is
+            ' cleared, not left on the first range.
+            RibbonTests.AcceptingDialogs(Sub() pane.WebView1.InvokeJSExtension("selectRange"))
+            Assert.Contains("B2:D3", pane.WebView1.QueuedScripts.Last())
+            sheet.Range("A1:Z500").Select()
+            RibbonTests.AcceptingDialogs(Sub() pane.WebView1.InvokeJSExtension("selectRange"), cancelMessages:=True)
+            Assert.EndsWith("updateExcelContext_Wrapper(null, null);", pane.WebView1.QueuedScripts.Last())
         Finally
             options.ChatGPTApiKey = savedKey
             options.Save()
@@ -137,13 +144,13 @@ Public Class FormsAndRtdTests
         For Each name In {"strike", "UnderlyingPrice", "last", "delta", "gamma", "theta", "rho", "vega", "contractvolume"}
             table.Columns.Add(name, GetType(Double))
         Next
-        For Each strike In {80.0, 90.0, 95.0, 100.0, 105.0, 110.0, 120.0}
+        For Each strike In {80.0, 90.0, 95.0, 97.5, 100.0, 105.0, 110.0, 120.0}
             table.Rows.Add($"@AAPL  250117C{strike * 1000:00000000}", "Call", "2025-01-17", "AAPL", "0.05", "STAN", "", "1.2", "1.3", strike, 100.0, 1.25, 0.5, 0.02, -0.05, 0.01, 0.1, 10.0)
         Next
         table.Rows.Add("@AAPL  250221C00200000", "Call", "2025-02-21", "AAPL", "0.05", "STAN", "", "1.2", "1.3", 200.0, 100.0, 1.25, 0.5, 0.02, -0.05, 0.01, 0.1, 10.0)
         Dim columnTypes = publicvars.columnTypeDict
         Dim settings = NorriRia.My.MySettings.Default
-        Dim warn = settings.qm_show_data_replace_warning, placement = settings.DownloadedDataPlacement
+        Dim warn = settings.qm_show_data_replace_warning, placement = settings.DownloadedDataPlacement, culture = Threading.Thread.CurrentThread.CurrentCulture
         publicvars.columnTypeDict = table.Columns.Cast(Of DataColumn)().ToDictionary(Function(c) c.ColumnName, Function(c) c.DataType)
         Try
             Using form = New frm_screener_options(table, New Dictionary(Of String, Double) From {{"AAPL", 100.0}})
@@ -162,16 +169,16 @@ Public Class FormsAndRtdTests
                 form.txtminprice.Text = "5"
                 form.txtmaxprice.Text = "5"
                 form.btnCustomResult.PerformClick()
-                Assert.Equal({95.0, 100.0, 105.0}, strikes())
+                Assert.Equal({95.0, 97.5, 100.0, 105.0}, strikes())
                 Assert.DoesNotContain("()", form.GridView1.ActiveFilter.NonColumnFilter)
                 ' A cleared box applies no range; a decimal percentage is kept as typed.
                 form.txtminprice.Text = ""
                 form.btnCustomResult.PerformClick()
-                Assert.Equal({95.0, 100.0, 105.0}, strikes())
+                Assert.Equal({95.0, 97.5, 100.0, 105.0}, strikes())
                 form.txtminprice.Text = "4.6"
                 form.txtmaxprice.Text = "10"
                 form.btnCustomResult.PerformClick()
-                Assert.Equal({90.0, 95.0, 100.0}, strikes())
+                Assert.Equal({90.0, 95.0, 97.5, 100.0}, strikes())
 
                 ' With the replace warning turned off, the rows go below the selection unasked.
                 settings.qm_show_data_replace_warning = False
@@ -181,9 +188,15 @@ Public Class FormsAndRtdTests
                 form.SendToExcelButton.PerformClick()
                 Assert.Equal("callput", sheet.Range("I21").Value2)
                 Assert.StartsWith("=QM_CallPut(", CStr(sheet.Range("I24").Formula))
-                Assert.Null(sheet.Range("I25").Value2)
+                Assert.Null(sheet.Range("I26").Value2)
+
+                ' Under a comma-decimal culture a fractional strike still makes a valid filter.
+                Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+                form.StrikeComboBoxEdit.SelectedIndex = NearestStrikeType.OneStrikeBelowUnderlyingPrice
+                Assert.Equal({97.5}, strikes())
             End Using
         Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
             publicvars.columnTypeDict = columnTypes
             settings.qm_show_data_replace_warning = warn
             settings.DownloadedDataPlacement = placement

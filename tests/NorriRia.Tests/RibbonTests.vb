@@ -25,14 +25,15 @@ Public Class RibbonTests
     End Sub
 
     ''' <summary>Runs action, pressing the default button of each modal dialog (a message or an
-    ''' input box) that it opens, or closing one that has none; gives the message boxes' texts.</summary>
-    Friend Shared Function AcceptingDialogs(action As Action) As List(Of String)
+    ''' input box) that it opens, or closing one that has none (and each message box, to cancel it,
+    ''' with cancelMessages); gives the message boxes' texts.</summary>
+    Friend Shared Function AcceptingDialogs(action As Action, Optional cancelMessages As Boolean = False) As List(Of String)
         Dim texts As New List(Of String)
         Using timer As New Windows.Forms.Timer With {.Interval = 200}
             AddHandler timer.Tick, Sub()
                                        For Each dialog In Windows.Forms.Application.OpenForms.OfType(Of Windows.Forms.Form)().Where(Function(f) f.Modal).ToList()
                                            If dialog.GetType().Name = "MessageBoxForm" Then texts.Add(CStr(dialog.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(dialog)))
-                                           If dialog.AcceptButton IsNot Nothing Then dialog.AcceptButton.PerformClick() Else dialog.Close()
+                                           If dialog.AcceptButton IsNot Nothing AndAlso Not (cancelMessages AndAlso dialog.GetType().Name = "MessageBoxForm") Then dialog.AcceptButton.PerformClick() Else dialog.Close()
                                        Next
                                    End Sub
             timer.Start()
@@ -105,6 +106,8 @@ Public Class RibbonTests
                       Assert.Equal("=ReturnOnAssets(""MSFT"")", app.ActiveSheet.Range("C3").Formula)
                       Assert.True(host.Click("btnKeyRatioReturnOnCapital"))
                       Assert.Equal("=ReturnOnCapital(""MSFT"")", app.ActiveSheet.Range("C3").Formula)
+                      Assert.True(host.Click("btnIndicatorMACSignal"))
+                      Assert.Equal("=TechnicalIndicator(""MSFT"",""MACDSIGNAL"")", app.ActiveSheet.Range("C3").Formula)
                   End Sub)
     End Sub
 
@@ -290,7 +293,9 @@ Public Class RibbonTests
                       For i = 0 To 39
                           sheet.Range("A" & (i + 2) & ":D" & (i + 2)).Value = New Double() {100 + i Mod 7, 103 + i Mod 7, 98 + i Mod 5, 101 + i Mod 3}
                       Next
-                      ' Newest on top: two white candles side by side above a gap.
+                      ' Newest on top: two white candles side by side above a gap; lower down, a white
+                      ' candle closing on its high above a lower shadow, a closing marubozu only.
+                      sheet.Range("A20:D20").Value = New Double() {100, 106, 99, 106}
                       sheet.Range("A5:D7").Value = New Double(,) {{104.2, 106, 103.5, 105.3}, {104, 106, 103.5, 105}, {100, 102, 98, 101}}
                       sheet.Range("A2:D41").Select()
                       Using timer As New Windows.Forms.Timer With {.Interval = 200}
@@ -310,11 +315,14 @@ Public Class RibbonTests
                       Assert.NotEqual(count("Harami Pattern"), count("Harami Cross Pattern"))
                       Assert.Equal(addin.CountNonZeros(addin.UpSideLine()), count("Up/Down-gap side-by-side white lines"))
                       Assert.NotEqual(0, count("Up/Down-gap side-by-side white lines"))
-                      ' Run Indicator Groups writes the same two patterns' own values, from E2 over the report's names.
+                      Assert.Equal(addin.CountNonZeros(addin.ClosingMarubozu()), count("Closing Marubozu"))
+                      Assert.NotEqual(count("Marubozu"), count("Closing Marubozu"))
+                      ' Run Indicator Groups writes the same three patterns' own values, from E2 where the report was.
+                      sheet.Range("F1:G80").ClearContents()
                       sheet.Range("A2:D41").Select()
-                      AcceptingDialogs(Sub() addin.RunMultipleIndicators({"Harami Cross Pattern", "Up/Down-gap side-by-side white lines"}))
+                      AcceptingDialogs(Sub() addin.RunMultipleIndicators({"Closing Marubozu", "Harami Cross Pattern", "Up/Down-gap side-by-side white lines"}))
                       Dim column = Function(c As String) Enumerable.Range(2, 40).Count(Function(r) TypeOf sheet.Range(c & r).Value Is Double AndAlso CDbl(sheet.Range(c & r).Value) <> 0)
-                      Assert.Equal({addin.CountNonZeros(addin.UpSideLine()), addin.CountNonZeros(addin.HaramiCross())}, {column("E"), column("F")})
+                      Assert.Equal({addin.CountNonZeros(addin.ClosingMarubozu()), addin.CountNonZeros(addin.UpSideLine()), addin.CountNonZeros(addin.HaramiCross())}, {column("E"), column("F"), column("G")})
                   End Sub)
     End Sub
 
